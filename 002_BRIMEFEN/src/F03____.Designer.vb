@@ -1,0 +1,51 @@
+Partial Class F03_製品用
+    Inherits System.Windows.Forms.UserControl
+
+    Public WithEvents F03_Picyure_2_製品 As System.Windows.Forms.PictureBox
+    Public WithEvents F03_Picture7_製品 As System.Windows.Forms.PictureBox
+    Public WithEvents F03_Picture6_製品 As System.Windows.Forms.PictureBox
+    Public WithEvents F03_Picture18_製品 As System.Windows.Forms.PictureBox
+    Public WithEvents F03_Label_069_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_067_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_056_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_054_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_052_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_051_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_024_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_015_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_061_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_064_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_065_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_060_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_011_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_148_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_055_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_057_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_068_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Label_013_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Line_1_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Button_戻る_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_Cancel_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_UpDate_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_GuideIns_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_MenuSel_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_1_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_LineDel_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_LineIns_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_LineChk_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_SheetSum_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_SheetDel_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_SheetAdd_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Button_CADGet_製品 As System.Windows.Forms.Button
+    Public WithEvents F03_Label2_製品 As System.Windows.Forms.Label
+    Public WithEvents F03_Text_開始月 As Dorriria.EcMaskText
+    Public WithEvents F03_Text_終了月 As Dorriria.EcMaskText
+    Public WithEvents F03_製品用_ToolTip As System.Windows.Forms.ToolTip
+    Public WithEvents F03_Text_実施者 As System.Windows.Forms.TextBox
+    Public WithEvents F03_Text_調査年度 As System.Windows.Forms.TextBox
+    Public WithEvents F03_Combo_計上ステージ As System.Windows.Forms.ComboBox
+    Public WithEvents F03_Combo_シート名称 As System.Windows.Forms.ComboBox
+    Public WithEvents F03_Combo_部組名称 As System.Windows.Forms.ComboBox
+    Public WithEvents F03_Combo_影響種別 As System.Windows.Forms.ComboBox
+    Public WithEvents F03_Text_報告場所 As System.Windows.Forms.TextBox
+End Class

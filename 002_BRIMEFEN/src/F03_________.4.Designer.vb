@@ -1,0 +1,709 @@
+Partial Public Class F03_ステージ用_廃棄
+    Inherits System.Windows.Forms.UserControl
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Me.F07_Grid_list = New C1.Win.C1FlexGrid.C1FlexGrid
+        Me.F03_Button_戻る_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_Cancel_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button45_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_LineDel_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_LineIns_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_UpDate_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_GuideIns_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button44_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_LineChk_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button49_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_SheetDel_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_SheetAdd_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Button_CADGet_廃棄 = New System.Windows.Forms.Button
+        Me.F03_Label242_廃棄 = New System.Windows.Forms.Label
+        Me.F03_Combo_部組名称 = New System.Windows.Forms.ComboBox
+        Me.F03_Label1_部組 = New System.Windows.Forms.Label
+        Me.F03_Combo_影響種別 = New System.Windows.Forms.ComboBox
+        Me.F03_Label40_廃棄 = New System.Windows.Forms.Label
+        Me.F03_Combo_計上ステージ = New System.Windows.Forms.ComboBox
+        Me.F03_Combo_シート名称 = New System.Windows.Forms.ComboBox
+        Me.F03_Button_計上ステージ = New System.Windows.Forms.Button
+        Me.F03_Label147_リサイクル = New System.Windows.Forms.Label
+        Me.F03_Label1_シート名称 = New System.Windows.Forms.Label
+        Me.F03_Label145_廃棄 = New System.Windows.Forms.Label
+        Me.F03_Label146_リサイクル = New System.Windows.Forms.Label
+        Me.F03_Label148_リサイクル = New System.Windows.Forms.Label
+        Me.F03_Text_報告場所 = New System.Windows.Forms.TextBox
+        Me.F03_Text_調査年度 = New System.Windows.Forms.TextBox
+        Me.F03_Text_実施者 = New System.Windows.Forms.TextBox
+        Me.F03_Label_製品型式 = New System.Windows.Forms.Label
+        Me.F03_Label_製品分類 = New System.Windows.Forms.Label
+        Me.F03_Label41_廃棄 = New System.Windows.Forms.Label
+        Me.F03_Label42_廃棄 = New System.Windows.Forms.Label
+        Me.F03_Label1_記入完了日 = New System.Windows.Forms.Label
+        Me.F03_Label1_開始月 = New System.Windows.Forms.Label
+        Me.F03_Label1_実施者名 = New System.Windows.Forms.Label
+        Me.F03_Label1_調査年度 = New System.Windows.Forms.Label
+        Me.F03_Label1_製品型式 = New System.Windows.Forms.Label
+        Me.F03_Label1_製品分類名 = New System.Windows.Forms.Label
+        Me.F03_Text_記入完了日 = New Dorriria.EcMaskText(Me.components)
+        Me.F03_Text_開始月 = New Dorriria.EcMaskText(Me.components)
+        Me.F03_Text_終了月 = New Dorriria.EcMaskText(Me.components)
+        Me.Label1 = New System.Windows.Forms.Label
+        CType(Me.F07_Grid_list, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'F07_Grid_list
+        '
+        Me.F07_Grid_list.AllowSorting = C1.Win.C1FlexGrid.AllowSortingEnum.None
+        Me.F07_Grid_list.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.F07_Grid_list.ColumnInfo = "8,1,0,0,0,80,Columns:0{Width:26;}" & Global.Microsoft.VisualBasic.ChrW(9) & "1{Width:62;}" & Global.Microsoft.VisualBasic.ChrW(9) & "2{Width:56;}" & Global.Microsoft.VisualBasic.ChrW(9) & "3{" & _
+            "Width:72;}" & Global.Microsoft.VisualBasic.ChrW(9) & "4{Width:134;}" & Global.Microsoft.VisualBasic.ChrW(9) & "5{Width:76;}" & Global.Microsoft.VisualBasic.ChrW(9) & "6{Width:450;}" & Global.Microsoft.VisualBasic.ChrW(9)
+        Me.F07_Grid_list.ExtendLastCol = True
+        Me.F07_Grid_list.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F07_Grid_list.KeyActionTab = C1.Win.C1FlexGrid.KeyActionEnum.MoveAcrossOut
+        Me.F07_Grid_list.Location = New System.Drawing.Point(80, 89)
+        Me.F07_Grid_list.Name = "F07_Grid_list"
+        Me.F07_Grid_list.Rows.Count = 2
+        Me.F07_Grid_list.Rows.Fixed = 2
+        Me.F07_Grid_list.Size = New System.Drawing.Size(896, 480)
+        Me.F07_Grid_list.Styles = New C1.Win.C1FlexGrid.CellStyleCollection("Normal{Font:MS UI Gothic, 9pt;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Fixed{BackColor:Control;ForeC" & _
+            "olor:ControlText;Border:Flat,1,ControlDark,Both;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Highlight{BackColor:Highlight;ForeColor:HighlightTe" & _
+            "xt;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Search{BackColor:Highlight;ForeColor:HighlightText;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Frozen{BackColo" & _
+            "r:Beige;}" & Global.Microsoft.VisualBasic.ChrW(9) & "EmptyArea{BackColor:AppWorkspace;Border:Flat,1,ControlDarkDark,Both;}" & Global.Microsoft.VisualBasic.ChrW(9) & "GrandTotal{BackC" & _
+            "olor:Black;ForeColor:White;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Subtotal0{BackColor:ControlDarkDark;ForeColor:White;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Subtotal" & _
+            "1{BackColor:ControlDarkDark;ForeColor:White;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Subtotal2{BackColor:ControlDarkDark;ForeColor:White;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Subtotal3{BackCo" & _
+            "lor:ControlDarkDark;ForeColor:White;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Subtotal4{BackColor:ControlDarkDark;ForeColor:White;}" & Global.Microsoft.VisualBasic.ChrW(9) & "Subtotal5{BackC" & _
+            "olor:ControlDarkDark;ForeColor:White;}" & Global.Microsoft.VisualBasic.ChrW(9))
+        Me.F07_Grid_list.TabIndex = 439
+        Me.F07_Grid_list.TabStop = False
+        '
+        'F03_Button_戻る_廃棄
+        '
+        Me.F03_Button_戻る_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_戻る_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_戻る_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_戻る_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_戻る_廃棄.Location = New System.Drawing.Point(920, 585)
+        Me.F03_Button_戻る_廃棄.Name = "F03_Button_戻る_廃棄"
+        Me.F03_Button_戻る_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_戻る_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_戻る_廃棄.TabIndex = 449
+        Me.F03_Button_戻る_廃棄.Text = "戻る"
+        '
+        'F03_Button_Cancel_廃棄
+        '
+        Me.F03_Button_Cancel_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_Cancel_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_Cancel_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_Cancel_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_Cancel_廃棄.Location = New System.Drawing.Point(848, 585)
+        Me.F03_Button_Cancel_廃棄.Name = "F03_Button_Cancel_廃棄"
+        Me.F03_Button_Cancel_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_Cancel_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_Cancel_廃棄.TabIndex = 448
+        Me.F03_Button_Cancel_廃棄.Text = "キャンセル"
+        '
+        'F03_Button45_廃棄
+        '
+        Me.F03_Button45_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button45_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button45_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button45_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button45_廃棄.Location = New System.Drawing.Point(464, 585)
+        Me.F03_Button45_廃棄.Name = "F03_Button45_廃棄"
+        Me.F03_Button45_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button45_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button45_廃棄.TabIndex = 470
+        Me.F03_Button45_廃棄.TabStop = False
+        '
+        'F03_Button_LineDel_廃棄
+        '
+        Me.F03_Button_LineDel_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_LineDel_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_LineDel_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_LineDel_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_LineDel_廃棄.Location = New System.Drawing.Point(392, 585)
+        Me.F03_Button_LineDel_廃棄.Name = "F03_Button_LineDel_廃棄"
+        Me.F03_Button_LineDel_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_LineDel_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_LineDel_廃棄.TabIndex = 444
+        Me.F03_Button_LineDel_廃棄.Text = "行削除"
+        '
+        'F03_Button_LineIns_廃棄
+        '
+        Me.F03_Button_LineIns_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_LineIns_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_LineIns_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_LineIns_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_LineIns_廃棄.Location = New System.Drawing.Point(320, 585)
+        Me.F03_Button_LineIns_廃棄.Name = "F03_Button_LineIns_廃棄"
+        Me.F03_Button_LineIns_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_LineIns_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_LineIns_廃棄.TabIndex = 443
+        Me.F03_Button_LineIns_廃棄.Text = "行挿入"
+        '
+        'F03_Button_UpDate_廃棄
+        '
+        Me.F03_Button_UpDate_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_UpDate_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_UpDate_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_UpDate_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_UpDate_廃棄.Location = New System.Drawing.Point(776, 585)
+        Me.F03_Button_UpDate_廃棄.Name = "F03_Button_UpDate_廃棄"
+        Me.F03_Button_UpDate_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_UpDate_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_UpDate_廃棄.TabIndex = 447
+        Me.F03_Button_UpDate_廃棄.Text = "更新"
+        '
+        'F03_Button_GuideIns_廃棄
+        '
+        Me.F03_Button_GuideIns_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_GuideIns_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_GuideIns_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_GuideIns_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_GuideIns_廃棄.Location = New System.Drawing.Point(608, 585)
+        Me.F03_Button_GuideIns_廃棄.Name = "F03_Button_GuideIns_廃棄"
+        Me.F03_Button_GuideIns_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_GuideIns_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_GuideIns_廃棄.TabIndex = 445
+        Me.F03_Button_GuideIns_廃棄.Text = "解説入力"
+        '
+        'F03_Button44_廃棄
+        '
+        Me.F03_Button44_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button44_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button44_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button44_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button44_廃棄.Location = New System.Drawing.Point(536, 585)
+        Me.F03_Button44_廃棄.Name = "F03_Button44_廃棄"
+        Me.F03_Button44_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button44_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button44_廃棄.TabIndex = 471
+        Me.F03_Button44_廃棄.TabStop = False
+        '
+        'F03_Button_LineChk_廃棄
+        '
+        Me.F03_Button_LineChk_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_LineChk_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_LineChk_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_LineChk_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_LineChk_廃棄.Location = New System.Drawing.Point(248, 585)
+        Me.F03_Button_LineChk_廃棄.Name = "F03_Button_LineChk_廃棄"
+        Me.F03_Button_LineChk_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_LineChk_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_LineChk_廃棄.TabIndex = 442
+        Me.F03_Button_LineChk_廃棄.Text = "全行選択"
+        '
+        'F03_Button49_廃棄
+        '
+        Me.F03_Button49_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button49_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button49_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button49_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button49_廃棄.Location = New System.Drawing.Point(152, 585)
+        Me.F03_Button49_廃棄.Name = "F03_Button49_廃棄"
+        Me.F03_Button49_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button49_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button49_廃棄.TabIndex = 469
+        Me.F03_Button49_廃棄.TabStop = False
+        '
+        'F03_Button_SheetDel_廃棄
+        '
+        Me.F03_Button_SheetDel_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_SheetDel_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_SheetDel_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_SheetDel_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_SheetDel_廃棄.Location = New System.Drawing.Point(80, 585)
+        Me.F03_Button_SheetDel_廃棄.Name = "F03_Button_SheetDel_廃棄"
+        Me.F03_Button_SheetDel_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_SheetDel_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_SheetDel_廃棄.TabIndex = 441
+        Me.F03_Button_SheetDel_廃棄.Text = "シート削除"
+        '
+        'F03_Button_SheetAdd_廃棄
+        '
+        Me.F03_Button_SheetAdd_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_SheetAdd_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_SheetAdd_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_SheetAdd_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_SheetAdd_廃棄.Location = New System.Drawing.Point(8, 585)
+        Me.F03_Button_SheetAdd_廃棄.Name = "F03_Button_SheetAdd_廃棄"
+        Me.F03_Button_SheetAdd_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_SheetAdd_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_SheetAdd_廃棄.TabIndex = 440
+        Me.F03_Button_SheetAdd_廃棄.Text = "シート追加"
+        '
+        'F03_Button_CADGet_廃棄
+        '
+        Me.F03_Button_CADGet_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Button_CADGet_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_CADGet_廃棄.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 10.0!)
+        Me.F03_Button_CADGet_廃棄.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Button_CADGet_廃棄.Location = New System.Drawing.Point(680, 585)
+        Me.F03_Button_CADGet_廃棄.Name = "F03_Button_CADGet_廃棄"
+        Me.F03_Button_CADGet_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Button_CADGet_廃棄.Size = New System.Drawing.Size(72, 49)
+        Me.F03_Button_CADGet_廃棄.TabIndex = 446
+        Me.F03_Button_CADGet_廃棄.Text = "CSVデータ取込"
+        '
+        'F03_Label242_廃棄
+        '
+        Me.F03_Label242_廃棄.BackColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Label242_廃棄.Location = New System.Drawing.Point(8, 577)
+        Me.F03_Label242_廃棄.Name = "F03_Label242_廃棄"
+        Me.F03_Label242_廃棄.Size = New System.Drawing.Size(982, 1)
+        Me.F03_Label242_廃棄.TabIndex = 468
+        '
+        'F03_Combo_部組名称
+        '
+        Me.F03_Combo_部組名称.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.F03_Combo_部組名称.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Combo_部組名称.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.F03_Combo_部組名称.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Combo_部組名称.Location = New System.Drawing.Point(96, 9)
+        Me.F03_Combo_部組名称.Name = "F03_Combo_部組名称"
+        Me.F03_Combo_部組名称.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Combo_部組名称.Size = New System.Drawing.Size(168, 20)
+        Me.F03_Combo_部組名称.TabIndex = 429
+        '
+        'F03_Label1_部組
+        '
+        Me.F03_Label1_部組.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label1_部組.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label1_部組.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label1_部組.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label1_部組.ForeColor = System.Drawing.Color.White
+        Me.F03_Label1_部組.Location = New System.Drawing.Point(8, 9)
+        Me.F03_Label1_部組.Name = "F03_Label1_部組"
+        Me.F03_Label1_部組.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label1_部組.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label1_部組.TabIndex = 467
+        Me.F03_Label1_部組.Text = "部組"
+        Me.F03_Label1_部組.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Combo_影響種別
+        '
+        Me.F03_Combo_影響種別.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.F03_Combo_影響種別.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Combo_影響種別.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.F03_Combo_影響種別.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Combo_影響種別.Location = New System.Drawing.Point(855, 9)
+        Me.F03_Combo_影響種別.Name = "F03_Combo_影響種別"
+        Me.F03_Combo_影響種別.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Combo_影響種別.Size = New System.Drawing.Size(128, 20)
+        Me.F03_Combo_影響種別.TabIndex = 432
+        '
+        'F03_Label40_廃棄
+        '
+        Me.F03_Label40_廃棄.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label40_廃棄.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label40_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label40_廃棄.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label40_廃棄.ForeColor = System.Drawing.Color.White
+        Me.F03_Label40_廃棄.Location = New System.Drawing.Point(767, 9)
+        Me.F03_Label40_廃棄.Name = "F03_Label40_廃棄"
+        Me.F03_Label40_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label40_廃棄.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label40_廃棄.TabIndex = 466
+        Me.F03_Label40_廃棄.Text = "影響種別"
+        Me.F03_Label40_廃棄.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Combo_計上ステージ
+        '
+        Me.F03_Combo_計上ステージ.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.F03_Combo_計上ステージ.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Combo_計上ステージ.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.F03_Combo_計上ステージ.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Combo_計上ステージ.Location = New System.Drawing.Point(608, 9)
+        Me.F03_Combo_計上ステージ.Name = "F03_Combo_計上ステージ"
+        Me.F03_Combo_計上ステージ.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Combo_計上ステージ.Size = New System.Drawing.Size(152, 20)
+        Me.F03_Combo_計上ステージ.TabIndex = 431
+        '
+        'F03_Combo_シート名称
+        '
+        Me.F03_Combo_シート名称.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.F03_Combo_シート名称.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Combo_シート名称.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.F03_Combo_シート名称.DropDownWidth = 230
+        Me.F03_Combo_シート名称.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Combo_シート名称.Location = New System.Drawing.Point(360, 9)
+        Me.F03_Combo_シート名称.Name = "F03_Combo_シート名称"
+        Me.F03_Combo_シート名称.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Combo_シート名称.Size = New System.Drawing.Size(152, 20)
+        Me.F03_Combo_シート名称.TabIndex = 430
+        '
+        'F03_Button_計上ステージ
+        '
+        Me.F03_Button_計上ステージ.BackColor = System.Drawing.Color.RoyalBlue
+        Me.F03_Button_計上ステージ.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Button_計上ステージ.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Button_計上ステージ.ForeColor = System.Drawing.Color.White
+        Me.F03_Button_計上ステージ.Location = New System.Drawing.Point(520, 9)
+        Me.F03_Button_計上ステージ.Name = "F03_Button_計上ステージ"
+        Me.F03_Button_計上ステージ.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.F03_Button_計上ステージ.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Button_計上ステージ.TabIndex = 465
+        Me.F03_Button_計上ステージ.Text = "計上ｽﾃｰｼﾞ"
+        '
+        'F03_Label147_リサイクル
+        '
+        Me.F03_Label147_リサイクル.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Label147_リサイクル.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.F03_Label147_リサイクル.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label147_リサイクル.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Label147_リサイクル.Location = New System.Drawing.Point(8, 128)
+        Me.F03_Label147_リサイクル.Name = "F03_Label147_リサイクル"
+        Me.F03_Label147_リサイクル.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label147_リサイクル.Size = New System.Drawing.Size(73, 441)
+        Me.F03_Label147_リサイクル.TabIndex = 460
+        Me.F03_Label147_リサイクル.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'F03_Label1_シート名称
+        '
+        Me.F03_Label1_シート名称.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label1_シート名称.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label1_シート名称.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label1_シート名称.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label1_シート名称.ForeColor = System.Drawing.Color.White
+        Me.F03_Label1_シート名称.Location = New System.Drawing.Point(272, 9)
+        Me.F03_Label1_シート名称.Name = "F03_Label1_シート名称"
+        Me.F03_Label1_シート名称.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.F03_Label1_シート名称.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label1_シート名称.TabIndex = 464
+        Me.F03_Label1_シート名称.Text = "シート名称"
+        Me.F03_Label1_シート名称.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Label145_廃棄
+        '
+        Me.F03_Label145_廃棄.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Label145_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label145_廃棄.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label145_廃棄.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Label145_廃棄.Location = New System.Drawing.Point(16, 105)
+        Me.F03_Label145_廃棄.Name = "F03_Label145_廃棄"
+        Me.F03_Label145_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label145_廃棄.Size = New System.Drawing.Size(56, 16)
+        Me.F03_Label145_廃棄.TabIndex = 463
+        Me.F03_Label145_廃棄.Text = "ｽﾃｰｼﾞ名"
+        Me.F03_Label145_廃棄.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'F03_Label146_リサイクル
+        '
+        Me.F03_Label146_リサイクル.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Label146_リサイクル.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label146_リサイクル.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label146_リサイクル.ForeColor = System.Drawing.Color.Black
+        Me.F03_Label146_リサイクル.Location = New System.Drawing.Point(16, 297)
+        Me.F03_Label146_リサイクル.Name = "F03_Label146_リサイクル"
+        Me.F03_Label146_リサイクル.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label146_リサイクル.Size = New System.Drawing.Size(48, 16)
+        Me.F03_Label146_リサイクル.TabIndex = 461
+        Me.F03_Label146_リサイクル.Text = "廃棄"
+        Me.F03_Label146_リサイクル.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'F03_Label148_リサイクル
+        '
+        Me.F03_Label148_リサイクル.BackColor = System.Drawing.SystemColors.Control
+        Me.F03_Label148_リサイクル.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.F03_Label148_リサイクル.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label148_リサイクル.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label148_リサイクル.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Label148_リサイクル.Location = New System.Drawing.Point(8, 89)
+        Me.F03_Label148_リサイクル.Name = "F03_Label148_リサイクル"
+        Me.F03_Label148_リサイクル.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label148_リサイクル.Size = New System.Drawing.Size(73, 40)
+        Me.F03_Label148_リサイクル.TabIndex = 462
+        Me.F03_Label148_リサイクル.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'F03_Text_報告場所
+        '
+        Me.F03_Text_報告場所.AcceptsReturn = True
+        Me.F03_Text_報告場所.AutoSize = False
+        Me.F03_Text_報告場所.BackColor = System.Drawing.Color.White
+        Me.F03_Text_報告場所.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.F03_Text_報告場所.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Text_報告場所.Location = New System.Drawing.Point(855, 32)
+        Me.F03_Text_報告場所.MaxLength = 30
+        Me.F03_Text_報告場所.Name = "F03_Text_報告場所"
+        Me.F03_Text_報告場所.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Text_報告場所.Size = New System.Drawing.Size(128, 23)
+        Me.F03_Text_報告場所.TabIndex = 435
+        Me.F03_Text_報告場所.Text = ""
+        '
+        'F03_Text_調査年度
+        '
+        Me.F03_Text_調査年度.AcceptsReturn = True
+        Me.F03_Text_調査年度.AutoSize = False
+        Me.F03_Text_調査年度.BackColor = System.Drawing.Color.White
+        Me.F03_Text_調査年度.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.F03_Text_調査年度.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Text_調査年度.Location = New System.Drawing.Point(360, 57)
+        Me.F03_Text_調査年度.MaxLength = 30
+        Me.F03_Text_調査年度.Name = "F03_Text_調査年度"
+        Me.F03_Text_調査年度.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Text_調査年度.Size = New System.Drawing.Size(152, 23)
+        Me.F03_Text_調査年度.TabIndex = 436
+        Me.F03_Text_調査年度.Text = ""
+        '
+        'F03_Text_実施者
+        '
+        Me.F03_Text_実施者.AcceptsReturn = True
+        Me.F03_Text_実施者.AutoSize = False
+        Me.F03_Text_実施者.BackColor = System.Drawing.Color.White
+        Me.F03_Text_実施者.Cursor = System.Windows.Forms.Cursors.IBeam
+        Me.F03_Text_実施者.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.F03_Text_実施者.Location = New System.Drawing.Point(360, 33)
+        Me.F03_Text_実施者.MaxLength = 30
+        Me.F03_Text_実施者.Name = "F03_Text_実施者"
+        Me.F03_Text_実施者.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Text_実施者.Size = New System.Drawing.Size(152, 23)
+        Me.F03_Text_実施者.TabIndex = 433
+        Me.F03_Text_実施者.Text = ""
+        '
+        'F03_Label_製品型式
+        '
+        Me.F03_Label_製品型式.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.F03_Label_製品型式.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label_製品型式.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label_製品型式.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Label_製品型式.Location = New System.Drawing.Point(96, 57)
+        Me.F03_Label_製品型式.Name = "F03_Label_製品型式"
+        Me.F03_Label_製品型式.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label_製品型式.Size = New System.Drawing.Size(168, 23)
+        Me.F03_Label_製品型式.TabIndex = 459
+        '
+        'F03_Label_製品分類
+        '
+        Me.F03_Label_製品分類.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.F03_Label_製品分類.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label_製品分類.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label_製品分類.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.F03_Label_製品分類.Location = New System.Drawing.Point(96, 33)
+        Me.F03_Label_製品分類.Name = "F03_Label_製品分類"
+        Me.F03_Label_製品分類.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label_製品分類.Size = New System.Drawing.Size(168, 23)
+        Me.F03_Label_製品分類.TabIndex = 458
+        '
+        'F03_Label41_廃棄
+        '
+        Me.F03_Label41_廃棄.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label41_廃棄.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label41_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label41_廃棄.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label41_廃棄.ForeColor = System.Drawing.Color.White
+        Me.F03_Label41_廃棄.Location = New System.Drawing.Point(767, 33)
+        Me.F03_Label41_廃棄.Name = "F03_Label41_廃棄"
+        Me.F03_Label41_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label41_廃棄.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label41_廃棄.TabIndex = 457
+        Me.F03_Label41_廃棄.Text = "報告場所名"
+        Me.F03_Label41_廃棄.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Label42_廃棄
+        '
+        Me.F03_Label42_廃棄.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label42_廃棄.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label42_廃棄.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label42_廃棄.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label42_廃棄.ForeColor = System.Drawing.Color.White
+        Me.F03_Label42_廃棄.Location = New System.Drawing.Point(767, 57)
+        Me.F03_Label42_廃棄.Name = "F03_Label42_廃棄"
+        Me.F03_Label42_廃棄.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label42_廃棄.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label42_廃棄.TabIndex = 456
+        Me.F03_Label42_廃棄.Text = "終了月"
+        Me.F03_Label42_廃棄.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Label1_記入完了日
+        '
+        Me.F03_Label1_記入完了日.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label1_記入完了日.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label1_記入完了日.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label1_記入完了日.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label1_記入完了日.ForeColor = System.Drawing.Color.White
+        Me.F03_Label1_記入完了日.Location = New System.Drawing.Point(520, 33)
+        Me.F03_Label1_記入完了日.Name = "F03_Label1_記入完了日"
+        Me.F03_Label1_記入完了日.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label1_記入完了日.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label1_記入完了日.TabIndex = 455
+        Me.F03_Label1_記入完了日.Text = "記入完了日"
+        Me.F03_Label1_記入完了日.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Label1_開始月
+        '
+        Me.F03_Label1_開始月.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label1_開始月.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label1_開始月.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label1_開始月.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label1_開始月.ForeColor = System.Drawing.Color.White
+        Me.F03_Label1_開始月.Location = New System.Drawing.Point(520, 57)
+        Me.F03_Label1_開始月.Name = "F03_Label1_開始月"
+        Me.F03_Label1_開始月.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label1_開始月.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label1_開始月.TabIndex = 454
+        Me.F03_Label1_開始月.Text = "開始月"
+        Me.F03_Label1_開始月.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Label1_実施者名
+        '
+        Me.F03_Label1_実施者名.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label1_実施者名.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label1_実施者名.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label1_実施者名.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label1_実施者名.ForeColor = System.Drawing.Color.White
+        Me.F03_Label1_実施者名.Location = New System.Drawing.Point(272, 33)
+        Me.F03_Label1_実施者名.Name = "F03_Label1_実施者名"
+        Me.F03_Label1_実施者名.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label1_実施者名.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label1_実施者名.TabIndex = 453
+        Me.F03_Label1_実施者名.Text = "実施者名"
+        Me.F03_Label1_実施者名.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Label1_調査年度
+        '
+        Me.F03_Label1_調査年度.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label1_調査年度.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label1_調査年度.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label1_調査年度.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label1_調査年度.ForeColor = System.Drawing.Color.White
+        Me.F03_Label1_調査年度.Location = New System.Drawing.Point(272, 57)
+        Me.F03_Label1_調査年度.Name = "F03_Label1_調査年度"
+        Me.F03_Label1_調査年度.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label1_調査年度.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label1_調査年度.TabIndex = 452
+        Me.F03_Label1_調査年度.Text = "調査年度"
+        Me.F03_Label1_調査年度.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Label1_製品型式
+        '
+        Me.F03_Label1_製品型式.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label1_製品型式.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label1_製品型式.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label1_製品型式.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label1_製品型式.ForeColor = System.Drawing.Color.White
+        Me.F03_Label1_製品型式.Location = New System.Drawing.Point(8, 57)
+        Me.F03_Label1_製品型式.Name = "F03_Label1_製品型式"
+        Me.F03_Label1_製品型式.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label1_製品型式.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label1_製品型式.TabIndex = 451
+        Me.F03_Label1_製品型式.Text = "製品形式"
+        Me.F03_Label1_製品型式.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Label1_製品分類名
+        '
+        Me.F03_Label1_製品分類名.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.F03_Label1_製品分類名.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.F03_Label1_製品分類名.Cursor = System.Windows.Forms.Cursors.Default
+        Me.F03_Label1_製品分類名.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.F03_Label1_製品分類名.ForeColor = System.Drawing.Color.White
+        Me.F03_Label1_製品分類名.Location = New System.Drawing.Point(8, 33)
+        Me.F03_Label1_製品分類名.Name = "F03_Label1_製品分類名"
+        Me.F03_Label1_製品分類名.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.F03_Label1_製品分類名.Size = New System.Drawing.Size(85, 23)
+        Me.F03_Label1_製品分類名.TabIndex = 450
+        Me.F03_Label1_製品分類名.Text = "製品分類名"
+        Me.F03_Label1_製品分類名.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'F03_Text_記入完了日
+        '
+        Me.F03_Text_記入完了日.AutoSize = False
+        Me.F03_Text_記入完了日.ImeMode = System.Windows.Forms.ImeMode.Disable
+        Me.F03_Text_記入完了日.Location = New System.Drawing.Point(608, 33)
+        Me.F03_Text_記入完了日.Mask = "####/##/##"
+        Me.F03_Text_記入完了日.Name = "F03_Text_記入完了日"
+        Me.F03_Text_記入完了日.Size = New System.Drawing.Size(152, 22)
+        Me.F03_Text_記入完了日.TabIndex = 434
+        Me.F03_Text_記入完了日.Text = "____/__/__"
+        '
+        'F03_Text_開始月
+        '
+        Me.F03_Text_開始月.AutoSize = False
+        Me.F03_Text_開始月.ImeMode = System.Windows.Forms.ImeMode.Disable
+        Me.F03_Text_開始月.Location = New System.Drawing.Point(608, 57)
+        Me.F03_Text_開始月.Mask = "####/##"
+        Me.F03_Text_開始月.Name = "F03_Text_開始月"
+        Me.F03_Text_開始月.Size = New System.Drawing.Size(152, 22)
+        Me.F03_Text_開始月.TabIndex = 437
+        Me.F03_Text_開始月.Text = "____/__"
+        '
+        'F03_Text_終了月
+        '
+        Me.F03_Text_終了月.AutoSize = False
+        Me.F03_Text_終了月.ImeMode = System.Windows.Forms.ImeMode.Disable
+        Me.F03_Text_終了月.Location = New System.Drawing.Point(855, 57)
+        Me.F03_Text_終了月.Mask = "####/##"
+        Me.F03_Text_終了月.Name = "F03_Text_終了月"
+        Me.F03_Text_終了月.Size = New System.Drawing.Size(128, 22)
+        Me.F03_Text_終了月.TabIndex = 438
+        Me.F03_Text_終了月.Text = "____/__"
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.SystemColors.Control
+        Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.Label1.Location = New System.Drawing.Point(16, 297)
+        Me.Label1.Name = "Label1"
+        Me.Label1.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Label1.Size = New System.Drawing.Size(56, 24)
+        Me.Label1.TabIndex = 463
+        Me.Label1.Text = "廃棄"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'F03_ステージ用_廃棄
+        '
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.F07_Grid_list)
+        Me.Controls.Add(Me.F03_Button_戻る_廃棄)
+        Me.Controls.Add(Me.F03_Button_Cancel_廃棄)
+        Me.Controls.Add(Me.F03_Button45_廃棄)
+        Me.Controls.Add(Me.F03_Button_LineDel_廃棄)
+        Me.Controls.Add(Me.F03_Button_LineIns_廃棄)
+        Me.Controls.Add(Me.F03_Button_UpDate_廃棄)
+        Me.Controls.Add(Me.F03_Button_GuideIns_廃棄)
+        Me.Controls.Add(Me.F03_Button44_廃棄)
+        Me.Controls.Add(Me.F03_Button_LineChk_廃棄)
+        Me.Controls.Add(Me.F03_Button49_廃棄)
+        Me.Controls.Add(Me.F03_Button_SheetDel_廃棄)
+        Me.Controls.Add(Me.F03_Button_SheetAdd_廃棄)
+        Me.Controls.Add(Me.F03_Button_CADGet_廃棄)
+        Me.Controls.Add(Me.F03_Label242_廃棄)
+        Me.Controls.Add(Me.F03_Combo_部組名称)
+        Me.Controls.Add(Me.F03_Label1_部組)
+        Me.Controls.Add(Me.F03_Combo_影響種別)
+        Me.Controls.Add(Me.F03_Label40_廃棄)
+        Me.Controls.Add(Me.F03_Combo_計上ステージ)
+        Me.Controls.Add(Me.F03_Combo_シート名称)
+        Me.Controls.Add(Me.F03_Button_計上ステージ)
+        Me.Controls.Add(Me.F03_Label147_リサイクル)
+        Me.Controls.Add(Me.F03_Label1_シート名称)
+        Me.Controls.Add(Me.F03_Label145_廃棄)
+        Me.Controls.Add(Me.F03_Label146_リサイクル)
+        Me.Controls.Add(Me.F03_Label148_リサイクル)
+        Me.Controls.Add(Me.F03_Text_報告場所)
+        Me.Controls.Add(Me.F03_Text_調査年度)
+        Me.Controls.Add(Me.F03_Text_実施者)
+        Me.Controls.Add(Me.F03_Label_製品型式)
+        Me.Controls.Add(Me.F03_Label_製品分類)
+        Me.Controls.Add(Me.F03_Label41_廃棄)
+        Me.Controls.Add(Me.F03_Label42_廃棄)
+        Me.Controls.Add(Me.F03_Label1_記入完了日)
+        Me.Controls.Add(Me.F03_Label1_開始月)
+        Me.Controls.Add(Me.F03_Label1_実施者名)
+        Me.Controls.Add(Me.F03_Label1_調査年度)
+        Me.Controls.Add(Me.F03_Label1_製品型式)
+        Me.Controls.Add(Me.F03_Label1_製品分類名)
+        Me.Controls.Add(Me.F03_Text_記入完了日)
+        Me.Controls.Add(Me.F03_Text_開始月)
+        Me.Controls.Add(Me.F03_Text_終了月)
+        Me.Name = "F03_ステージ用_廃棄"
+        Me.Size = New System.Drawing.Size(1000I, 642I)
+        CType(Me.F07_Grid_list, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

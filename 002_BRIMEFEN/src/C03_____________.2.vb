@@ -28,7 +28,7 @@ Public Class C03_内訳データ入力_グリット
     ''' Rows and Cols give one corner of the range, and Rowsel and Colsel give the opposite corner.
     ''' None of the four is changed here.
     ''' </summary>
-    Function Grid_属性変更(ByRef Grid_name As C1FlexGrid, ByRef Rows As Integer, ByRef Cols As Integer, ByRef Rowsel As Integer, ByRef Colsel As Integer, ByRef 属性 As String, ByVal Color As Integer)
+    Function Grid_属性変更(ByRef Grid_name As C1FlexGrid, ByRef Rows As Integer, ByRef Cols As Integer, ByRef Rowsel As Integer, ByRef Colsel As Integer, ByRef 属性 As String, Optional ByVal Color As Integer = 0)
 
         ' An 属性 value that matches no case leaves the grid unchanged.
         Select Case 属性

@@ -2,6 +2,14 @@ Option Strict Off
 Option Explicit On
 Imports ADODB
 Partial Public Class C06_ラベル作成用データ計算
+    ''' <summary>
+    ''' The product this calculation works on (Product_Data.Gai_No).
+    ''' </summary>
+    Private ReadOnly Property Gai_No() As String
+        Get
+            Return Product_Data.Gai_No
+        End Get
+    End Property
 
     ''' <summary>
     ''' Builds the disposal-stage data sheet T750 for product class Gai_No. Rows from the

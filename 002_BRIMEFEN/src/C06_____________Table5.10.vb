@@ -1,6 +1,14 @@
 Imports ADODB
 
 Partial Friend Class C06_ラベル作成用データ計算_Table5
+	''' <summary>
+	''' The product this calculation works on (Product_Data.Gai_No).
+	''' </summary>
+	Private ReadOnly Property Gai_No() As String
+		Get
+			Return Product_Data.Gai_No
+		End Get
+	End Property
 
 #Region "T5X3_Table_Create"
 	''' <summary>

@@ -1,4 +1,12 @@
 Partial Class C06_リサイクル用データ計算_Table5
+	''' <summary>
+	''' The product this calculation works on (Product_Data.Gai_No).
+	''' </summary>
+	Private ReadOnly Property Gai_No() As String
+		Get
+			Return Product_Data.Gai_No
+		End Get
+	End Property
 
     '-------------------------------------------------------------------------------
     '　機能：テーブル5作成

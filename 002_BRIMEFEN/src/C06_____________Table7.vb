@@ -4,6 +4,14 @@
 ''' EcoMDB.Conect.
 ''' </summary>
 Friend Class C06_リサイクル用データ計算_Table7
+	''' <summary>
+	''' DS項目区分 of TT_製品用シート_製品DS項目: 0 材料 (TM_原単位選択), 1 エネルギ (TM_特性化係数選択), 2 マテリアル (TM_インベントリ).
+	''' </summary>
+	Private Enum DS項目区分
+		材料 = 0
+		エネルギ = 1
+		マテリアル = 2
+	End Enum
     Dim Table計算 As New C06_Table計算
 
     ''' <summary>

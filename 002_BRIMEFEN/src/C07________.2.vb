@@ -27,6 +27,7 @@ Public Class C07_解析データ表示
     ''' The ANSI entry point is declared, so string arguments are marshalled as ANSI. Throughout
     ''' this class a result below 32 is treated as failure and shown as the error number.
     ''' </summary>
+    Private Const SW_SHOW As Integer = 5
     Private Declare Function ShellExecute Lib "shell32" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
 #End Region

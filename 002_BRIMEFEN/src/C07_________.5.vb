@@ -3,6 +3,14 @@ Imports System.Math
 Imports VB = Microsoft.VisualBasic
 
 Partial Public Class C07_解析用データ計算
+    ''' <summary>
+    ''' The product this calculation works on (Product_Data.Prod_No).
+    ''' </summary>
+    Private ReadOnly Property Prod_No() As String
+        Get
+            Return Product_Data.Prod_No
+        End Get
+    End Property
 
   Private Function 製品ﾃﾞｰﾀｼｰﾄ_廃棄テーブル作成() As Integer
 

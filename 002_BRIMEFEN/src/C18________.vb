@@ -93,7 +93,7 @@ Public Class C18_ライセンス更新
         sbuf = CStr(Today())
         strLine = CDate(StartDate).AddDays(CDbl(EndDay))
 
-        If DateDiff(DateInterval.Day, CDate(strLine), CDate(sbuf), 1, 1) > 0 Then
+        If DateDiff(DateInterval.Day, CDate(strLine), CDate(sbuf), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
             EMsg.Eco_MsgBox_Cri("ライセンスファイルに誤りがあります。エコリーフ事業センターへお問い合わせ下さい。")
             Return -1
         End If
@@ -107,7 +107,7 @@ Public Class C18_ライセンス更新
         '                   開始日よりライセンス更新の日付が以前なら
         '                   エラーとする
         strFileLine = CStr(CDate(StartDate).AddDays(CDbl(EndDay)))
-        If DateDiff(DateInterval.Day, CDate(EndDate), CDate(strFileLine), 1, 1) < 1 Then
+        If DateDiff(DateInterval.Day, CDate(EndDate), CDate(strFileLine), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 1 Then
             EMsg.Eco_MsgBox_Cri("ライセンスファイルに誤りがあります。エコリーフ事業センターへお問い合わせ下さい。")
 
             Return -1
@@ -116,7 +116,7 @@ Public Class C18_ライセンス更新
         ' 当日
         sbuf = CStr(Today())
 
-        If DateDiff(DateInterval.Day, CDate(EndDate), CDate(sbuf), 1, 1) > 0 Then
+        If DateDiff(DateInterval.Day, CDate(EndDate), CDate(sbuf), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
             ' 更新処理
 
             SQL = "UPDATE TM_お試し版 SET スタート日付 = ? ,試用期限 = ?"
@@ -127,12 +127,12 @@ Public Class C18_ライセンス更新
             cmdUpdate.Parameters.Append(cmdUpdate.CreateParameter("試用期限", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, EndDay))
             cmdUpdate.Execute()
         Else
-            If DateDiff(DateInterval.Day, CDate(EndDate), CDate(StartDate), 1, 1) > 1 Then
+            If DateDiff(DateInterval.Day, CDate(EndDate), CDate(StartDate), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 1 Then
                 EMsg.Eco_MsgBox_Inf("ライセンス契約が継続契約となっていないため、ライセンス契約満了後ライセンス更新を行って下さい。")
                 Return -1
 
             End If
-            i = DateDiff(DateInterval.Day, CDate(strText), CDate(StartDate), 1, 1) + CShort(EndDay)
+            i = DateDiff(DateInterval.Day, CDate(strText), CDate(StartDate), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + CShort(EndDay)
             SQL = "UPDATE TM_お試し版 SET 試用期限 = ?"
             cmdUpdate = New ADODB.Command
             cmdUpdate.ActiveConnection = EcoMDB.Conect

@@ -1,6 +1,17 @@
 Imports Microsoft.VisualBasic.Compatibility
 Imports C1.Win.C1FlexGrid
 Partial Public Class F03_製造サイト用
+	''' <summary>
+	''' Grid numbers of F04_Grid_Select_Release: 1 配分一覧, 2 サイト消耗, 3 サイト排出, 4 製品一覧, 5 製品合計, 6 Sehin_N_S_6.
+	''' </summary>
+	Private Enum C03_Element
+		DG_SH = 1
+		GRID1 = 2
+		GRID2 = 3
+		GRID3 = 4
+		GRID4 = 5
+		GRID5 = 6
+	End Enum
 	Inherits System.Windows.Forms.UserControl
 	
 	'製造サイト用クラス

@@ -65,8 +65,8 @@ Partial Public Class F03_ステージ用_廃棄
         F03_Button_LineDel_廃棄.Enabled = False
 
 
-        F03_Label_製品分類.Text = bunrui_J
-        F03_Label_製品型式.Text = katashiki_J
+        F03_Label_製品分類.Text = Product_Data.bunrui_J
+        F03_Label_製品型式.Text = Product_Data.katashiki_J
 
         MojiSuu = 0
         NucName = ""
@@ -107,14 +107,14 @@ Partial Public Class F03_ステージ用_廃棄
         End If
 
 
-        RS = CLS_03_ステージ用_廃棄.TT_部組管理検索(Gai_No)
+        RS = CLS_03_ステージ用_廃棄.TT_部組管理検索(Product_Data.Gai_No)
         Max_Index = RS.RecordCount - 1
         If Max_Index > -1 Then
 
             Dim BugmiName() As String
             ' Bukumi must contain at least one backslash; for "A\B" the combo shows "B", and with
             ' none BugmiName(1) is out of range.
-            BugmiName = VB.Split(Bukumi, "\")
+            BugmiName = VB.Split(Product_Data.Bukumi, "\")
             ReDim ComboDate(Max_Index)
             For Index = 0 To Max_Index
                 ComboDate(Index) = New ComboDate保持
@@ -180,11 +180,11 @@ Partial Public Class F03_ステージ用_廃棄
 
                 ' These are the same flag changes that follow a save, so a deleted sheet and an
                 ' updated sheet leave the product in the same state.
-                CLS_03_ステージ用_廃棄.Keisan_Flg_Change(1, Gai_No)
-                CLS_03_ステージ用_廃棄.Excel_Flg_Change(0, Gai_No)
+                CLS_03_ステージ用_廃棄.Keisan_Flg_Change(1, Product_Data.Gai_No)
+                CLS_03_ステージ用_廃棄.Excel_Flg_Change(0, Product_Data.Gai_No)
 
-                If G_Keisan_Seihin_NO = CShort(Gai_No) Then
-                    G_Keisan_Seihin_NO = -1
+                If EcoSysInfo.G_Keisan_Seihin_NO = CShort(Product_Data.Gai_No) Then
+                    EcoSysInfo.G_Keisan_Seihin_NO = -1
                 End If
                 RaiseEvent SheetDelete(F03_Combo_シート名称.Text)
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -349,7 +349,7 @@ Partial Public Class F03_ステージ用_廃棄
         End If
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        RS = CLS_03_ステージ用_廃棄.TT_ステージ用内訳概要cunt(Gai_No)
+        RS = CLS_03_ステージ用_廃棄.TT_ステージ用内訳概要cunt(Product_Data.Gai_No)
         ' A count of 0 means no summary record exists yet for Gai_No, so one is added instead of
         ' updated.
         If RS.Fields(0).Value = 0 Then
@@ -376,12 +376,12 @@ Partial Public Class F03_ステージ用_廃棄
         F07_Kousin_Flg_Set(False)
         F03_Button_UpDate_廃棄.Enabled = False
 
-        CLS_03_ステージ用_廃棄.Keisan_Flg_Change(1, Gai_No)
-        CLS_03_ステージ用_廃棄.Excel_Flg_Change(0, Gai_No)
+        CLS_03_ステージ用_廃棄.Keisan_Flg_Change(1, Product_Data.Gai_No)
+        CLS_03_ステージ用_廃棄.Excel_Flg_Change(0, Product_Data.Gai_No)
 
         ' A product marked in G_Keisan_Seihin_NO is cleared only when it is this one.
-        If G_Keisan_Seihin_NO = CShort(Gai_No) Then
-            G_Keisan_Seihin_NO = -1
+        If EcoSysInfo.G_Keisan_Seihin_NO = CShort(Product_Data.Gai_No) Then
+            EcoSysInfo.G_Keisan_Seihin_NO = -1
         End If
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

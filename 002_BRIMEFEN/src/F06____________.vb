@@ -17,7 +17,7 @@ Partial Public Class F06_ラベル作成用データ表示
 
         ' A product with indirect data opens on the recycle tab (index 1), so F06_Folder_Class_Set
         ' below builds that tab's tree instead of the 一括処理 one.
-        If fnCheckIndirectData(Product_Data.Gai_No) = True Then
+        If C06Public.fnCheckIndirectData(Product_Data.Gai_No) = True Then
             F06_TabControl.SelectedIndex = 1
         End If
 
@@ -193,7 +193,7 @@ Partial Public Class F06_ラベル作成用データ表示
             ' Index 0 is taken to be the 一括処理 tab that F06_Folder_Class_Set matches by name;
             ' reordering the tabs breaks this check.
             If Me.F06_TabControl.SelectedIndex = 0 Then
-                If fnCheckIndirectData(Product_Data.Gai_No) = True Then
+                If C06Public.fnCheckIndirectData(Product_Data.Gai_No) = True Then
                     Me.F06_計算_Button.Enabled = False
                     Me.F06_計算_Button_R.Enabled = False
                     EMsg.Eco_MsgBox_Cri(meg)

@@ -1,4 +1,4 @@
-Partial Friend Class C07_解析用データ計算
+Partial Public Class C07_解析用データ計算
     Public Sub New()
     End Sub
 End Class

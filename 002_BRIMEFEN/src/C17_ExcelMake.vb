@@ -122,4 +122,8 @@ Public Class C17_ExcelMake
         Return CStr(w_str)
 
     End Function
+    ' 原単位取込での呼び名（_E と同じ）
+    Public Function BC(ByRef w_str As Object) As String
+        Return _E(w_str)
+    End Function
 End Class

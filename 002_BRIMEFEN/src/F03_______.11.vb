@@ -58,7 +58,7 @@ Partial Public Class F03_製造サイト用
     ''' copied to the other two, and a horizontal scroll in the product grid is copied to
     ''' F04_Grid_Sehin_N_S_6 and back. Redraw is held off until every position is set.
     ''' </summary>
-    Private Sub _flex_AfterScroll(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles F04_Grid_製品一覧.AfterScroll, F04_Grid_配分一覧.AfterScroll, F04_Grid_製品合計.AfterScroll
+    Private Sub _flex_AfterScroll(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles F04_Grid_製品一覧.AfterScroll, F04_Grid_配分一覧.AfterScroll, F04_Grid_製品合計.AfterScroll, F04_Grid_Sehin_N_S_6.AfterScroll
         Me.F04_Grid_配分一覧.Redraw = False
         Me.F04_Grid_製品一覧.Redraw = False
         Me.F04_Grid_製品合計.Redraw = False
@@ -177,7 +177,7 @@ Partial Public Class F03_製造サイト用
 #End Region
 
 #Region "Form_Unload"
-    Private Sub F03_製造サイト用_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub F03_製造サイト用_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         ' IsAltF4 reports this flag.
         _IsDisposed = True
     End Sub

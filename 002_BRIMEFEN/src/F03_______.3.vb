@@ -1,6 +1,7 @@
 Imports Microsoft.VisualBasic.Compatibility
 Imports C1.Win.C1FlexGrid
 Partial Public Class F03_製造サイト用
+	Inherits System.Windows.Forms.UserControl
 	''' <summary>
 	''' Grid numbers of F04_Grid_Select_Release: 1 配分一覧, 2 サイト消耗, 3 サイト排出, 4 製品一覧, 5 製品合計, 6 Sehin_N_S_6.
 	''' </summary>
@@ -12,7 +13,6 @@ Partial Public Class F03_製造サイト用
 		GRID4 = 5
 		GRID5 = 6
 	End Enum
-	Inherits System.Windows.Forms.UserControl
 	
 	'製造サイト用クラス
 	

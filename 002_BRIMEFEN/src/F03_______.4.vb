@@ -221,7 +221,7 @@ Partial Public Class F03_製造サイト用
     '   機能説明  :
     '   備考      :
     '---------------------------------------------------------------------
-    Private Sub F04_Grid_Sehin_N_S_6_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub F04_Grid_Sehin_N_S_6_AfterEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles F04_Grid_Sehin_N_S_6.AfterEdit
         '内部色変更
         CLS_03_グリット属性.Grid_属性変更(F04_Grid_Sehin_N_S_6, 1, F04_Grid_Sehin_N_S_6.Cols.Count - 1, 1, F04_Grid_Sehin_N_S_6.Cols.Count - 1, "無色Center", 0)
 
@@ -233,7 +233,7 @@ Partial Public Class F03_製造サイト用
     '   機能説明  :
     '   備考      :
     '---------------------------------------------------------------------
-    Private Sub F04_Grid_Sehin_N_S_6_BeforeEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs)
+    Private Sub F04_Grid_Sehin_N_S_6_BeforeEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles F04_Grid_Sehin_N_S_6.BeforeEdit
         ' The shared text box gets its length limit again on every edit before it is set as this
         ' column's editor.
         tb1.MaxLength = EcoItemInfo.G_Site_Len.Data.Haibun
@@ -246,7 +246,7 @@ Partial Public Class F03_製造サイト用
     '   機能説明  :
     '   備考      :
     '---------------------------------------------------------------------
-    Private Sub F04_Grid_Sehin_N_S_6_BeforeScroll(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RangeEventArgs)
+    Private Sub F04_Grid_Sehin_N_S_6_BeforeScroll(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RangeEventArgs) Handles F04_Grid_Sehin_N_S_6.BeforeScroll
         If F04_Grid_製品一覧.Editor IsNot Nothing Or F04_Grid_Sehin_N_S_6.Editor IsNot Nothing Then
 
             If eventArgs.OldRange.TopRow <> eventArgs.NewRange.TopRow Or eventArgs.OldRange.LeftCol <> eventArgs.NewRange.LeftCol Then
@@ -261,7 +261,7 @@ Partial Public Class F03_製造サイト用
     '   機能説明  :
     '   備考      :
     '---------------------------------------------------------------------
-    Private Sub F04_Grid_Sehin_N_S_6_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub F04_Grid_Sehin_N_S_6_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F04_Grid_Sehin_N_S_6.Enter
         Active_Grid_No_Set(6)
     End Sub
 
@@ -271,7 +271,7 @@ Partial Public Class F03_製造サイト用
     '   機能説明  :
     '   備考      :
     '---------------------------------------------------------------------
-    Private Sub F04_Grid_Sehin_N_S_6_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub F04_Grid_Sehin_N_S_6_KeyDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles F04_Grid_Sehin_N_S_6.KeyDown
         If eventArgs.KeyCode = System.Windows.Forms.Keys.Delete Then
             Dim Start_Col, End_Col, Start_Row, End_Row As Integer
             Dim Sel_Rev As Boolean
@@ -313,7 +313,7 @@ Partial Public Class F03_製造サイト用
     '   機能説明  :
     '   備考      :
     '---------------------------------------------------------------------
-    Private Sub F04_Grid_Sehin_N_S_6_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub F04_Grid_Sehin_N_S_6_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F04_Grid_Sehin_N_S_6.Leave
 
         If F04_IsSelected_Col(1, F04_Grid_Sehin_N_S_6, -1, False) Then Exit Sub
 
@@ -337,7 +337,7 @@ Partial Public Class F03_製造サイト用
     '   機能説明  :
     '   備考      :
     '---------------------------------------------------------------------
-    Private Sub F04_Grid_Sehin_N_S_6_MouseDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub F04_Grid_Sehin_N_S_6_MouseDownEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles F04_Grid_Sehin_N_S_6.MouseDown
 
         ' Only left clicks act here. Other buttons leave the line-insert buttons and the
         ' selections as they were.
@@ -369,7 +369,7 @@ Partial Public Class F03_製造サイト用
     '   機能説明  :
     '   備考      :
     '---------------------------------------------------------------------
-    Private Sub F04_Grid_Sehin_N_S_6_ValidateEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.ValidateEditEventArgs)
+    Private Sub F04_Grid_Sehin_N_S_6_ValidateEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles F04_Grid_Sehin_N_S_6.ValidateEdit
         '2019 3/13 伝票Enterキーで初期化前にV.Textされるため暫定1111111111111
         F04_Grid_Sehin_N_S_6.Editor.Text = Replace(F04_Grid_Sehin_N_S_6.Editor.Text, vbCrLf, "")
         '-------------------------

@@ -341,7 +341,7 @@ Public Class フォルダー選択
 
             For Each MAllDriveSub In MAllDrive
                 'フロッピの初アクセスはやめる
-                If (MAllDriveSub.Substring(0, 3) = "A:\") Then
+                If MAllDriveSub.StartsWith("A:\") Then
 
                 Else
 

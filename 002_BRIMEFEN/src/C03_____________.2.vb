@@ -36,7 +36,7 @@ Public Class C03_内訳データ入力_グリット
                 cs1_s = Grid_name.Styles.Add("白色Center")
                 ' FromOle reads an OLE colour value, which may name a system colour rather than an
                 ' RGB value.
-                cs1_s.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                cs1_s.BackColor = System.Drawing.SystemColors.Window
                 cs1_s.TextAlign = TextAlignEnum.CenterCenter
                 Grid = Grid_name.GetCellRange(Rows, Cols, Rowsel, Colsel)
                 Grid.Style = cs1_s
@@ -73,7 +73,7 @@ Public Class C03_内訳データ入力_グリット
                 Grid.Style = cs6_s
             Case "白色Left"
                 cs1_l = Grid_name.Styles.Add("白色Left")
-                cs1_l.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                cs1_l.BackColor = System.Drawing.SystemColors.Window
                 cs1_l.TextAlign = TextAlignEnum.LeftCenter
                 Grid = Grid_name.GetCellRange(Rows, Cols, Rowsel, Colsel)
                 Grid.Style = cs1_l

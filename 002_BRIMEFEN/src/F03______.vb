@@ -188,7 +188,7 @@ Partial Public Class F03_ステージ用_リサイクル
         If F03_Text_報告場所.Text.Length > 0 Then
             ' &H80000005 is the system window colour. The highlight is cleared only when the field
             ' has content. Otherwise the current colour stays.
-            F03_Text_報告場所.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_報告場所.BackColor = System.Drawing.SystemColors.Window
         End If
         ' Called on every leave, whatever the content, so title colours follow the current field
         ' state.
@@ -229,7 +229,7 @@ Partial Public Class F03_ステージ用_リサイクル
         ' The colour is reset only for text that parses as a date. Invalid text keeps its current
         ' colour.
         If VB.IsDate(F03_Text_開始月.Text) Then
-            F03_Text_開始月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_開始月.BackColor = System.Drawing.SystemColors.Window
         End If
         F08_Title_colos()
 
@@ -266,7 +266,7 @@ Partial Public Class F03_ステージ用_リサイクル
     '======================================================
     Private Sub F03_Text_Kinyu_リサイクル_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Text_記入完了日.Leave
         If VB.IsDate(F03_Text_記入完了日.Text) Then
-            F03_Text_記入完了日.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_記入完了日.BackColor = System.Drawing.SystemColors.Window
         End If
         F08_Title_colos()
 
@@ -303,7 +303,7 @@ Partial Public Class F03_ステージ用_リサイクル
     '======================================================
     Private Sub F03_Text_Jishisya_リサイクル_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Text_実施者.Leave
         If F03_Text_実施者.Text <> "" Then
-            F03_Text_実施者.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_実施者.BackColor = System.Drawing.SystemColors.Window
         End If
         F08_Title_colos()
 
@@ -340,7 +340,7 @@ Partial Public Class F03_ステージ用_リサイクル
     '======================================================
     Private Sub F03_Text_Syuryo_リサイクル_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Text_終了月.Leave
         If VB.IsDate(F03_Text_終了月.Text) Then 'Upd 2019/08/28
-            F03_Text_終了月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_終了月.BackColor = System.Drawing.SystemColors.Window
         End If
         F08_Title_colos()
 
@@ -381,7 +381,7 @@ Partial Public Class F03_ステージ用_リサイクル
         ' AndAlso skips the numeric check for empty text. Only a non-empty numeric year resets the
         ' colour.
         If (F03_Text_調査年度.Text <> "") AndAlso VB.IsNumeric(F03_Text_調査年度.Text) Then
-            F03_Text_調査年度.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_調査年度.BackColor = System.Drawing.SystemColors.Window
         End If
         F08_Title_colos()
 

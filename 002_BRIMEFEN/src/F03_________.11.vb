@@ -157,18 +157,18 @@ Partial Public Class F03_ステージ用_廃棄
                         End If
 
                         '報告者Text
-                        F03_Text_実施者.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                        F03_Text_実施者.BackColor = System.Drawing.SystemColors.Window
                         '記入完了日Text
-                        F03_Text_記入完了日.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                        F03_Text_記入完了日.BackColor = System.Drawing.SystemColors.Window
                         '報告場所
-                        F03_Text_報告場所.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                        F03_Text_報告場所.BackColor = System.Drawing.SystemColors.Window
                         '調査年度
-                        F03_Text_調査年度.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                        F03_Text_調査年度.BackColor = System.Drawing.SystemColors.Window
 
                         '開始月
-                        F03_Text_開始月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                        F03_Text_開始月.BackColor = System.Drawing.SystemColors.Window
                         '終了月
-                        F03_Text_終了月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                        F03_Text_終了月.BackColor = System.Drawing.SystemColors.Window
 
                         '初期データ再表示
                         CLS_03_ステージ用_廃棄_Rs = CLS_03_ステージ用_廃棄.登録済み廃棄用データ検索(F07_Combo_sheetnameNO.Items(F03_Combo_シート名称.SelectedIndex), Product_Data.Gai_No)

@@ -427,7 +427,7 @@ Partial Public Class F03_ステージ用_廃棄
 		If F03_Text_報告場所.Text.Length > 0 Then
 			' &H80000005 is the OLE system window-background color; it is restored only once text
 			' is present, and an empty field keeps its current color.
-			F03_Text_報告場所.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			F03_Text_報告場所.BackColor = System.Drawing.SystemColors.Window
         End If
         'タイトル・条件部の文字色を黒に設定
         Call F07_Title_colos()
@@ -446,7 +446,7 @@ Partial Public Class F03_ステージ用_廃棄
 		If IsDate(F03_Text_開始月.Text) Then
 			' Only text that parses as a date restores the normal background, so a partial entry
 			' keeps its current color.
-			F03_Text_開始月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			F03_Text_開始月.BackColor = System.Drawing.SystemColors.Window
         End If
         'タイトル・条件部の文字色を黒に設定
         Call F07_Title_colos()
@@ -463,7 +463,7 @@ Partial Public Class F03_ステージ用_廃棄
 	Private Sub F03_Text_Kinyu_廃棄_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Text_記入完了日.Leave
 		'未入力無し画面制御
 		If IsDate(F03_Text_記入完了日.Text) Then
-			F03_Text_記入完了日.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			F03_Text_記入完了日.BackColor = System.Drawing.SystemColors.Window
         End If
         'タイトル・条件部の文字色を黒に設定
         Call F07_Title_colos()
@@ -480,7 +480,7 @@ Partial Public Class F03_ステージ用_廃棄
 	Private Sub F03_Text_Jishisya_廃棄_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Text_実施者.Leave
 		'未入力無し画面制御
 		If F03_Text_実施者.Text <> "" Then
-            F03_Text_実施者.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_実施者.BackColor = System.Drawing.SystemColors.Window
         End If
         'タイトル・条件部の文字色を黒に設定
         Call F07_Title_colos()

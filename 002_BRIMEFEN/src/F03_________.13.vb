@@ -38,7 +38,7 @@ Partial Public Class F03_ステージ用_廃棄
             ' &H80000005 is the OLE system color for the window background. It clears the red mark
             ' only when the text is a date; F07_Title_colos then re-evaluates every required
             ' field.
-            F03_Text_終了月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_終了月.BackColor = System.Drawing.SystemColors.Window
         End If
         Call F07_Title_colos()
     End Sub
@@ -70,7 +70,7 @@ Partial Public Class F03_ステージ用_廃棄
         ' check follows regardless.
         If F03_Text_調査年度.Text <> "" Then
             If IsNumeric(F03_Text_調査年度.Text) Then
-                F03_Text_調査年度.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                F03_Text_調査年度.BackColor = System.Drawing.SystemColors.Window
             End If
         End If
         Call F07_Title_colos()

@@ -132,12 +132,12 @@ Partial Public Class F03_ステージ用_物流
                     End If
 
                     ' &H80000005 is the system window background colour.
-                    F03_Text_実施者.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                    F03_Text_記入完了日.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                    F03_Text_報告場所.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                    F03_Text_調査年度.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                    F03_Text_開始月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                    F03_Text_終了月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                    F03_Text_実施者.BackColor = System.Drawing.SystemColors.Window
+                    F03_Text_記入完了日.BackColor = System.Drawing.SystemColors.Window
+                    F03_Text_報告場所.BackColor = System.Drawing.SystemColors.Window
+                    F03_Text_調査年度.BackColor = System.Drawing.SystemColors.Window
+                    F03_Text_開始月.BackColor = System.Drawing.SystemColors.Window
+                    F03_Text_終了月.BackColor = System.Drawing.SystemColors.Window
                     rst = CLS_03_ステージ用_物流.登録済み物流用データ検索(F05_Combo_None1.Items(F03_Combo_シート名称.SelectedIndex), Product_Data.Gai_No)
                     '計上ステージのリストインデックス用にー１する
                     Keijou_ListIndex = CDbl(Null_Check(rst.Fields(0))) - 1

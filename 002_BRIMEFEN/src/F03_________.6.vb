@@ -269,7 +269,7 @@ Partial Public Class F03_ステージ用_物流
         If F03_Text_報告場所.Text.Length > 0 Then
             ' &H80000005 is the OLE form of the system window color. The background is reset only
             ' when text was entered, so an empty field keeps its current color.
-            F03_Text_報告場所.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_報告場所.BackColor = System.Drawing.SystemColors.Window
         End If
 
         '題名の色変え
@@ -315,7 +315,7 @@ Partial Public Class F03_ステージ用_物流
         '日付かどうかをチェックmask付きテキストにして
         If IsDate(F03_Text_開始月.Text) = True Then
             ' The color is reset only when the text parses as a date.
-            F03_Text_開始月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_開始月.BackColor = System.Drawing.SystemColors.Window
         End If
         Call F05_Title_colos()
     End Sub
@@ -397,7 +397,7 @@ Partial Public Class F03_ステージ用_物流
     Private Sub F03_Text_Jishisya_物流_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Text_実施者.Leave
         '文字列データが入っている場合背景色を元に戻す
         If F03_Text_実施者.Text <> "" Then
-            F03_Text_実施者.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_実施者.BackColor = System.Drawing.SystemColors.Window
         End If
         '題名の色変え
         Call F05_Title_colos()
@@ -482,7 +482,7 @@ Partial Public Class F03_ステージ用_物流
         If F03_Text_調査年度.Text <> "" Then
             ' The year color is reset only for a non-empty numeric entry.
             If IsNumeric(F03_Text_調査年度.Text) = True Then
-                F03_Text_調査年度.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                F03_Text_調査年度.BackColor = System.Drawing.SystemColors.Window
             End If
         End If
         '題名の色変え

@@ -104,7 +104,7 @@ Public Class F03_サイト用配分項目選択
             F03_Text_New_サイト用.Enabled = False
             F03_Text_New_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
             F03_List_Entry_サイト用.Enabled = True
-            F03_List_Entry_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_List_Entry_サイト用.BackColor = System.Drawing.SystemColors.Window
         Else
             F03_Option_New_サイト用.Checked = True
 
@@ -226,7 +226,7 @@ Public Class F03_サイト用配分項目選択
     '********************************************************************************
     Private Sub F03_List_Entry_サイト用_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_List_Entry_サイト用.SelectedIndexChanged
         ' Choosing an entry restores the normal list background.
-        F03_List_Entry_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        F03_List_Entry_サイト用.BackColor = System.Drawing.SystemColors.Window
 
     End Sub
 
@@ -250,7 +250,7 @@ Public Class F03_サイト用配分項目選択
             F03_Text_New_サイト用.Enabled = False
             F03_Text_New_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
             F03_List_Entry_サイト用.Enabled = True
-            F03_List_Entry_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_List_Entry_サイト用.BackColor = System.Drawing.SystemColors.Window
 
         End If
 
@@ -263,7 +263,7 @@ Public Class F03_サイト用配分項目選択
 
         If eventSender.Checked Then
             F03_Text_New_サイト用.Enabled = True
-            F03_Text_New_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F03_Text_New_サイト用.BackColor = System.Drawing.SystemColors.Window
             F03_List_Entry_サイト用.Enabled = False
             F03_List_Entry_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
 
@@ -272,7 +272,7 @@ Public Class F03_サイト用配分項目選択
     End Sub
     Private Sub F03_Text_EntryText_サイト用_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Text_EntryText_サイト用.TextChanged
         ' Any edit restores the normal window background colour.
-        F03_Text_EntryText_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        F03_Text_EntryText_サイト用.BackColor = System.Drawing.SystemColors.Window
     End Sub
     '***********************************************
     '* 名前　：F03_Text_EntryText_サイト用_Leave
@@ -288,7 +288,7 @@ Public Class F03_サイト用配分項目選択
     End Sub
     Private Sub F03_Text_New_サイト用_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Text_New_サイト用.TextChanged
 
-        F03_Text_New_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        F03_Text_New_サイト用.BackColor = System.Drawing.SystemColors.Window
     End Sub
     '***********************************************
     '* 名前　：F03_Text_New_サイト用_Leave

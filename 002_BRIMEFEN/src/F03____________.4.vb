@@ -92,12 +92,12 @@ Partial Public Class F03_ステージ用_リサイクル
                 End If
                 Rs.Close()
 
-                F03_Text_実施者.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                F03_Text_記入完了日.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                F03_Text_報告場所.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                F03_Text_調査年度.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                F03_Text_開始月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                F03_Text_終了月.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                F03_Text_実施者.BackColor = System.Drawing.SystemColors.Window
+                F03_Text_記入完了日.BackColor = System.Drawing.SystemColors.Window
+                F03_Text_報告場所.BackColor = System.Drawing.SystemColors.Window
+                F03_Text_調査年度.BackColor = System.Drawing.SystemColors.Window
+                F03_Text_開始月.BackColor = System.Drawing.SystemColors.Window
+                F03_Text_終了月.BackColor = System.Drawing.SystemColors.Window
 
                 '計上ステージ(番号-1がコンボのインデックス)
                 Rs = CLS_03_ステージ用_リサイクル.登録済みリサイクル用データ検索(F08_Combo_sheetnameNO.Items(F03_Combo_シート名称.SelectedIndex), Product_Data.Gai_No)

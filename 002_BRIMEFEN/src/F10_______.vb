@@ -395,7 +395,7 @@ Public Class F10_名称単位入力
     Private Sub F10_Text_J_Iname_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F10_Text_J_Iname.TextChanged
         ' &H80000005 is the OLE form of the system Window color, so any edit clears the red
         ' warning.
-        F10_Text_J_Iname.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        F10_Text_J_Iname.BackColor = System.Drawing.SystemColors.Window
     End Sub
 
     ''' <summary>

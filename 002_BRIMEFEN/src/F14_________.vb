@@ -265,10 +265,10 @@ Public Class F14_名称単位選択入力
         ' A level 1 change reloads level 2 and empties level 3. A level 2 change reloads level 3.
         If eventSender.Equals(F14_Combo_Kind_0) Then
             Call F14_Peids_Scd_Combo_Set()
-            F14_Combo_Kind_2.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_Combo_Kind_2.BackColor = System.Drawing.SystemColors.Window
         Else
             Call F14_Peids_Thd_Combo_Set()
-            F14_Combo_Kind_3.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_Combo_Kind_3.BackColor = System.Drawing.SystemColors.Window
         End If
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
@@ -284,7 +284,7 @@ Public Class F14_名称単位選択入力
 
     Private Sub F14_List_EntryData_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F14_List_EntryData_0.SelectedIndexChanged
         If F14_List_EntryData_0.SelectedIndex = 0 Then
-            F14_List_EntryData_0.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_List_EntryData_0.BackColor = System.Drawing.SystemColors.Window
         End If
     End Sub
 
@@ -304,11 +304,11 @@ Public Class F14_名称単位選択入力
             F14_Text_IColE.Enabled = False
             F14_Text_IColE.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
             F14_Combo_Cate.Enabled = True
-            F14_Combo_Cate.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_Combo_Cate.BackColor = System.Drawing.SystemColors.Window
             F14_Combo_SKind_0.Enabled = True
-            F14_Combo_SKind_0.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_Combo_SKind_0.BackColor = System.Drawing.SystemColors.Window
             F14_List_EntryData_0.Enabled = True
-            F14_List_EntryData_0.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_List_EntryData_0.BackColor = System.Drawing.SystemColors.Window
             F14_Combo_Kind_0.Enabled = False
             F14_Combo_Kind_1.Enabled = False
             F14_Combo_Kind_2.Enabled = False
@@ -321,13 +321,13 @@ Public Class F14_名称単位選択入力
         If eventSender.Checked Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             F14_Text_IColJ.Enabled = True
-            F14_Text_IColJ.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_Text_IColJ.BackColor = System.Drawing.SystemColors.Window
             F14_Text_IColE.Enabled = True
-            F14_Text_IColE.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_Text_IColE.BackColor = System.Drawing.SystemColors.Window
             F14_Combo_Cate.Enabled = False
-            F14_Combo_Cate.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_Combo_Cate.BackColor = System.Drawing.SystemColors.Window
             F14_Combo_SKind_0.Enabled = False
-            F14_Combo_SKind_0.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            F14_Combo_SKind_0.BackColor = System.Drawing.SystemColors.Window
             F14_List_EntryData_0.Enabled = False
             F14_List_EntryData_0.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
             F14_Combo_Kind_0.Enabled = True
@@ -349,7 +349,7 @@ Public Class F14_名称単位選択入力
 
     '日本語インベントリ項目名の機能
     Private Sub F14_Text_IColJ_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F14_Text_IColJ.TextChanged
-        F14_Text_IColJ.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        F14_Text_IColJ.BackColor = System.Drawing.SystemColors.Window
     End Sub
 
     Private Sub F14_Text_IColJ_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F14_Text_IColJ.Leave
@@ -388,9 +388,9 @@ Public Class F14_名称単位選択入力
         F14_Text_IColE.Enabled = False
         F14_Text_IColE.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
         F14_Combo_Cate.Enabled = True
-        F14_Combo_Cate.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        F14_Combo_Cate.BackColor = System.Drawing.SystemColors.Window
         F14_List_EntryData_0.Enabled = True
-        F14_List_EntryData_0.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+        F14_List_EntryData_0.BackColor = System.Drawing.SystemColors.Window
         Call F14_Peids_Combo_Set()
         '名称単位リスト編集の設定
         Call F14_Edit_ListData_Set()

@@ -47,7 +47,7 @@ Namespace C1.Win.C1FlexGrid
         Private _editRow, _editCol As Integer
         Private _finishing, _loading As Boolean
         Private ReadOnly _tb As New TextBox With {.BorderStyle = System.Windows.Forms.BorderStyle.None, .Visible = False}
-        Private ReadOnly _cb As New ComboBox With {.Visible = False, .FlatStyle = FlatStyle.Flat}
+        Private ReadOnly _cb As New ComboBox With {.Visible = False, .FlatStyle = FlatStyle.Flat, .DrawMode = DrawMode.OwnerDrawFixed}
 
         'mouse: 0 none, 1 cells, 2 rows, 3 columns, 4 column resize
         Private _drag As Integer
@@ -76,6 +76,7 @@ Namespace C1.Win.C1FlexGrid
             AddHandler _vs.Scroll, Sub(s, e) e.NewValue = ScrollTo(_sx, e.NewValue).Y
             AddHandler _hs.Scroll, Sub(s, e) e.NewValue = ScrollTo(e.NewValue, _sy).X
             AddHandler _cb.SelectedIndexChanged, Sub(s, e) If _cb.DropDownStyle = ComboBoxStyle.DropDownList Then Editor_TextChanged(s, e)
+            AddHandler _cb.DrawItem, AddressOf Combo_DrawItem
             AddHandler _cb.DropDownClosed, Sub(s, e) If _editor Is _cb Then BeginInvoke(New MethodInvoker(Sub() FinishEditing(False)))
         End Sub
 
@@ -163,7 +164,7 @@ Namespace C1.Win.C1FlexGrid
             End Set
         End Property
 
-        ''' <summary>False stops painting until it is set True again.</summary>
+        ''' <summary>False holds back repainting until it is set True again.</summary>
         Public Property Redraw As Boolean
             Get
                 Return _redraw
@@ -343,16 +344,28 @@ Namespace C1.Win.C1FlexGrid
             End Get
         End Property
 
+        'running sums of the shown row heights and column widths, made again after each change of sizes
+        Private _ver, _measured As Integer
+        Private _tops(), _lefts() As Integer
+
+        Private Sub Measure()
+            If _measured = _ver AndAlso _tops IsNot Nothing Then Return
+            ReDim _tops(_rows.Count) : ReDim _lefts(_cols.Count)
+            For r As Integer = 0 To _rows.Count - 1 : _tops(r + 1) = _tops(r) + RH(r) : Next
+            For c As Integer = 0 To _cols.Count - 1 : _lefts(c + 1) = _lefts(c) + CW(c) : Next
+            _measured = _ver
+        End Sub
+
         Private Function SumH(ByVal r1 As Integer, ByVal r2 As Integer) As Integer
-            Dim s As Integer = 0
-            For r As Integer = r1 To r2 : s += RH(r) : Next
-            Return s
+            Measure()
+            r1 = Math.Max(0, r1) : r2 = Math.Min(r2, _rows.Count - 1)
+            Return If(r2 < r1, 0, _tops(r2 + 1) - _tops(r1))
         End Function
 
         Private Function SumW(ByVal c1 As Integer, ByVal c2 As Integer) As Integer
-            Dim s As Integer = 0
-            For c As Integer = c1 To c2 : s += CW(c) : Next
-            Return s
+            Measure()
+            c1 = Math.Max(0, c1) : c2 = Math.Min(c2, _cols.Count - 1)
+            Return If(c2 < c1, 0, _lefts(c2 + 1) - _lefts(c1))
         End Function
 
         ''' <summary>The cell area: the client area less the border and the scroll bars.</summary>
@@ -458,6 +471,7 @@ Namespace C1.Win.C1FlexGrid
 
         ''' <summary>Sizes changed: scroll bars and the editor follow.</summary>
         Friend Sub LayoutChanged()
+            _ver += 1
             If Not _redraw OrElse _initializing Then Return
             For i As Integer = 1 To 2         'the bars take room from each other
                 Dim m As Point = MaxScroll()
@@ -711,7 +725,6 @@ Namespace C1.Win.C1FlexGrid
         '------------------------------------------------------------ painting
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            If Not _redraw Then Return
             Dim g As Graphics = e.Graphics
             g.Clear(_styles.EmptyArea.BackColor)
             Dim v As Rectangle = View()
@@ -956,6 +969,8 @@ Namespace C1.Win.C1FlexGrid
                 _cb.Items.Clear()
                 _cb.Items.AddRange(Split(If(list.StartsWith("|"), list.Substring(1), list), "|"))
                 ed = _cb
+                Dim cur As Object = GetData(r, c)         'a value not in the list stays as it is
+                If cur IsNot Nothing AndAlso cur.ToString() <> "" AndAlso _cb.FindStringExact(cur.ToString()) < 0 Then _cb.DropDownStyle = ComboBoxStyle.DropDown
             ElseIf _cols(c).Editor IsNot Nothing Then
                 ed = _cols(c).Editor
             Else
@@ -978,6 +993,7 @@ Namespace C1.Win.C1FlexGrid
             AddHandler ed.KeyDown, AddressOf Editor_KeyDown
             AddHandler ed.PreviewKeyDown, AddressOf Editor_PreviewKeyDown
             AddHandler ed.Leave, AddressOf Editor_Leave
+            AddHandler ed.Validating, AddressOf Editor_Validating
             ed.Visible = True : ed.BringToFront() : ed.Focus()
             Dim box As TextBoxBase = TryCast(ed, TextBoxBase)
             If box IsNot Nothing Then
@@ -986,6 +1002,7 @@ Namespace C1.Win.C1FlexGrid
                 _cb.SelectionStart = _cb.Text.Length
             End If
             _loading = False
+            If ed Is _cb AndAlso ch = ChrW(0) Then _cb.DroppedDown = True
             Invalidate()
             If ch <> ChrW(0) Then RaiseEvent ChangeEdit(Me, EventArgs.Empty)
             Return True
@@ -1025,6 +1042,7 @@ Namespace C1.Win.C1FlexGrid
                 RemoveHandler ed.KeyDown, AddressOf Editor_KeyDown
                 RemoveHandler ed.PreviewKeyDown, AddressOf Editor_PreviewKeyDown
                 RemoveHandler ed.Leave, AddressOf Editor_Leave
+                RemoveHandler ed.Validating, AddressOf Editor_Validating
                 If hadFocus Then Focus()
                 ed.Visible = False
                 Invalidate()
@@ -1034,6 +1052,12 @@ Namespace C1.Win.C1FlexGrid
                 _finishing = False
             End Try
         End Function
+
+        ''' <summary>The list is drawn in the grid's font (Mono's own list drawing shows no Japanese).</summary>
+        Private Sub Combo_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
+            e.DrawBackground()
+            If e.Index >= 0 Then TextRenderer.DrawText(e.Graphics, CStr(_cb.Items(e.Index)), Font, e.Bounds, e.ForeColor, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter)
+        End Sub
 
         Private Sub Editor_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
             If Not _loading AndAlso _editor IsNot Nothing Then RaiseEvent ChangeEdit(Me, EventArgs.Empty)
@@ -1075,10 +1099,16 @@ Namespace C1.Win.C1FlexGrid
             End If
         End Sub
 
+        ''' <summary>Focus going elsewhere ends the edit; a cancelled ValidateEdit keeps the focus in the editor.</summary>
+        Private Sub Editor_Validating(ByVal sender As Object, ByVal e As CancelEventArgs)
+            If _editor Is sender AndAlso Not _finishing AndAlso Not FinishEditing(False) Then e.Cancel = True
+        End Sub
+
         Private Sub Editor_Leave(ByVal sender As Object, ByVal e As EventArgs)
-            If _editor Is sender AndAlso Not _finishing AndAlso Not FinishEditing(False) Then
-                BeginInvoke(New MethodInvoker(Sub() If _editor IsNot Nothing Then _editor.Focus()))
-            End If
+            Dim ed As Control = CType(sender, Control)
+            BeginInvoke(New MethodInvoker(Sub()
+                                              If _editor Is ed AndAlso Not _finishing AndAlso Not ed.ContainsFocus AndAlso Not FinishEditing(False) Then ed.Focus()
+                                          End Sub))
         End Sub
 
     End Class

@@ -12,7 +12,7 @@ Friend Class C06_リサイクル用データ計算_Table3
 
 #Region "T301 サイト用シート 作成"
     Public Sub T301_Table_Create()
-        Dim Fields As String = "製品分類NO,サイト用シート名称NO,サイト用シート名称,部組NO,影響種別,計上ステージNO,実施者名,記入完了日,報告場所名,調査期間,開始月,終了月,新規シートフラグ,中間保存フラグ,PC名,更新日時"
+        Dim Fields As String = "製品分類NO,サイト用シート名称,部組NO,影響種別,計上ステージNO,実施者名,記入完了日,報告場所名,調査期間,開始月,終了月,新規シートフラグ,中間保存フラグ,PC名,更新日時,サイト用シート名称NO"
         Dim SQL As String
         Table計算.Table_Data_Delete("T301_サイト用シート")
         SQL = "INSERT INTO T301_サイト用シート ( " & Fields & " )"

@@ -112,14 +112,19 @@ Namespace C1.Win.C1FlexGrid
             Me.Name = name : Me.BasedOn = basedOn
         End Sub
 
+        ''' <summary>The first value set on this style or the styles it is based on.</summary>
+        Private Function Find(Of T As Structure)(ByVal pick As Func(Of CellStyle, T?), ByVal dflt As T) As T
+            Dim s As CellStyle = Me
+            Do While s IsNot Nothing
+                If pick(s).HasValue Then Return pick(s).Value
+                s = s.BasedOn
+            Loop
+            Return dflt
+        End Function
+
         Public Property BackColor As Color
             Get
-                Dim s As CellStyle = Me
-                Do While s IsNot Nothing
-                    If s.Back.HasValue Then Return s.Back.Value
-                    s = s.BasedOn
-                Loop
-                Return SystemColors.Window
+                Return Find(Function(s) s.Back, SystemColors.Window)
             End Get
             Set(ByVal value As Color)
                 Back = value : Changed()
@@ -128,12 +133,7 @@ Namespace C1.Win.C1FlexGrid
 
         Public Property TextAlign As TextAlignEnum
             Get
-                Dim s As CellStyle = Me
-                Do While s IsNot Nothing
-                    If s.Align.HasValue Then Return s.Align.Value
-                    s = s.BasedOn
-                Loop
-                Return TextAlignEnum.GeneralCenter
+                Return Find(Function(s) s.Align, TextAlignEnum.GeneralCenter)
             End Get
             Set(ByVal value As TextAlignEnum)
                 Align = value : Changed()
@@ -142,12 +142,7 @@ Namespace C1.Win.C1FlexGrid
 
         Public Property WordWrap As Boolean
             Get
-                Dim s As CellStyle = Me
-                Do While s IsNot Nothing
-                    If s.Wrap.HasValue Then Return s.Wrap.Value
-                    s = s.BasedOn
-                Loop
-                Return False
+                Return Find(Function(s) s.Wrap, False)
             End Get
             Set(ByVal value As Boolean)
                 Wrap = value : Changed()
@@ -156,12 +151,7 @@ Namespace C1.Win.C1FlexGrid
 
         Friend ReadOnly Property ForeColor As Color
             Get
-                Dim s As CellStyle = Me
-                Do While s IsNot Nothing
-                    If s.Fore.HasValue Then Return s.Fore.Value
-                    s = s.BasedOn
-                Loop
-                Return SystemColors.WindowText
+                Return Find(Function(s) s.Fore, SystemColors.WindowText)
             End Get
         End Property
 

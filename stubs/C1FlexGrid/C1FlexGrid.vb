@@ -402,13 +402,14 @@ Namespace C1.Win.C1FlexGrid
             Return -1
         End Function
 
+        ''' <summary>The shown width: with ExtendLastCol the last column reaches the right edge.</summary>
+        Private Function ShownW(ByVal c As Integer) As Integer
+            If _extendLastCol AndAlso c = LastVisibleCol() Then Return Math.Max(CW(c), View().Right - ColX(c))
+            Return CW(c)
+        End Function
+
         Private Function CellRect(ByVal r As Integer, ByVal c As Integer) As Rectangle
-            Dim w As Integer = CW(c)
-            If _extendLastCol AndAlso c = LastVisibleCol() Then
-                Dim v As Rectangle = View()
-                w = Math.Max(w, v.Right - ColX(c))
-            End If
-            Return New Rectangle(ColX(c), RowY(r), w, RH(r))
+            Return New Rectangle(ColX(c), RowY(r), ShownW(c), RH(r))
         End Function
 
         Private Function HitRow(ByVal y As Integer) As Integer
@@ -427,8 +428,8 @@ Namespace C1.Win.C1FlexGrid
             If x < v.Left OrElse x >= v.Right Then Return -1
             Dim fw As Integer = v.Left + SumW(0, FixedCols - 1)
             For c As Integer = If(x < fw, 0, FixedCols) To If(x < fw, FixedCols, _cols.Count) - 1
-                Dim rc As Rectangle = CellRect(0, c)
-                If rc.Width > 0 AndAlso x >= rc.Left AndAlso x < rc.Right Then Return c
+                Dim l As Integer = ColX(c), w As Integer = ShownW(c)
+                If w > 0 AndAlso x >= l AndAlso x < l + w Then Return c
             Next
             Return -1
         End Function
@@ -660,7 +661,7 @@ Namespace C1.Win.C1FlexGrid
         End Property
 
         ''' <summary>Makes (row, col) the current cell; col -1 leaves the row with no current column.</summary>
-        Public Sub [Select](ByVal row As Integer, ByVal col As Integer)
+        Public Overloads Sub [Select](ByVal row As Integer, ByVal col As Integer)
             row = Math.Max(-1, Math.Min(row, _rows.Count - 1)) : col = Math.Max(-1, Math.Min(col, _cols.Count - 1))
             SetSel(row, col, row, col)
         End Sub
@@ -760,7 +761,7 @@ Namespace C1.Win.C1FlexGrid
                 Dim rc As Rectangle = CellRect(_row, _col)
                 rc.Intersect(Rectangle.FromLTRB(v.Left + fw, v.Top + fh, v.Right, v.Bottom))
                 If rc.Width > 2 AndAlso rc.Height > 2 Then
-                    rc.Width -= 2 : rc.Height -= 2 : rc.Offset(0, 0)
+                    rc.Width -= 2 : rc.Height -= 2
                     ControlPaint.DrawFocusRectangle(g, rc)
                 End If
             End If
@@ -882,6 +883,7 @@ Namespace C1.Win.C1FlexGrid
             If _drag = 4 Then
                 _drag = 0
                 If _resizeDbl Then AutoSizeCols(_resizeCol, _resizeCol, 0)
+                _resizeDbl = False
                 RaiseEvent AfterResizeColumn(Me, New RowColEventArgs(_resizeRow, _resizeCol))
             End If
             _drag = 0
@@ -890,7 +892,7 @@ Namespace C1.Win.C1FlexGrid
 
         Protected Overrides Sub OnDoubleClick(ByVal e As EventArgs)
             MyBase.OnDoubleClick(e)
-            If _drag = 4 OrElse _resizeDbl Then _resizeDbl = _drag = 4 : Return
+            If _drag = 4 Then Return
             Dim r As Integer = MouseRow, c As Integer = MouseCol
             If r >= FixedRows AndAlso c >= FixedCols AndAlso r = _row AndAlso c = _col Then StartEditing(r, c, ChrW(0))
         End Sub

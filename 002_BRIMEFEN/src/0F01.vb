@@ -34,7 +34,8 @@ Public Class F01_メニュー
 #Region "Windowsフォーム デザイナで生成されたコード "
 
     ''' <summary>
-    ''' Only the end button sets this, and only F01_メニュー_Closing reads it.
+    ''' The end button sets this, and so do the closes after a restore or a licence update (the
+    ''' restart); only F01_メニュー_Closing reads it.
     ''' </summary>
     Private bBackButtonPushed As Boolean = False
 
@@ -361,6 +362,7 @@ Public Class F01_メニュー
         'リストアをした時の処理 -306(2019/3/8)
         'リストアをした時はアプリケーションを終了する
         If btnResult = DialogResult.OK Then
+            bBackButtonPushed = True
             Me.Close()
         End If
 
@@ -415,6 +417,7 @@ Public Class F01_メニュー
 
         License.Dispose()           ' インスタンス開放
         If btnResult = DialogResult.OK Then
+            bBackButtonPushed = True
             Me.Close()
         Else
             'クローズ時に表示
@@ -436,8 +439,7 @@ Public Class F01_メニュー
         Dim w As New WaitDialog2
         '終了しますよろしいですか？
         If Publication.EMsg.Eco_MsgBox_Que(Me, "システムを終了します。") = DialogResult.Yes Then
-            ' This is the only place the flag becomes True, and it must be set before ExitThread
-            ' so the Closing handler does not cancel.
+            ' The flag must be set before ExitThread so the Closing handler does not cancel.
             bBackButtonPushed = True
             System.Windows.Forms.Application.ExitThread()
         End If
@@ -445,8 +447,8 @@ Public Class F01_メニュー
     End Sub
 
     ''' <summary>
-    ''' Closing is cancelled unless the end button has set bBackButtonPushed, so every other request
-    ''' to close this form, from code or from the window, is refused.
+    ''' Closing is cancelled unless bBackButtonPushed is set (end button, or the restart after a
+    ''' restore or licence update), so every other request to close this form is refused.
     ''' </summary>
     Private Sub F01_メニュー_Closing( _
         ByVal sender As System.Object, _

@@ -622,6 +622,7 @@ Public Class C03_内訳データ入力共通
         Dim SQL As String
         Dim Rs As ADODB.Recordset
         Dim i, Max_R As Integer
+        Dim 種別() As ComboDate保持
         SQL = "SELECT 種別,番号 "
         SQL = SQL & "FROM TM_影響種別 "
         SQL = SQL & "ORDER BY 番号 ASC"
@@ -635,14 +636,15 @@ Public Class C03_内訳データ入力共通
         If Max_R < 0 Then
             TM_影響種別検索 = Nothing
         Else
-            ReDim TM_影響種別検索(Max_R)
+            ReDim 種別(Max_R)
             For i = 0 To Max_R
-                TM_影響種別検索(i) = New ComboDate保持
+                種別(i) = New ComboDate保持
                 ' Name takes 種別 and Value takes 番号, in ascending 番号 order.
-                TM_影響種別検索(i).Name = Null_Check(Rs.Fields("種別"))
-                TM_影響種別検索(i).Value = Null_Check(Rs.Fields("番号"))
+                種別(i).Name = Null_Check(Rs.Fields("種別"))
+                種別(i).Value = Null_Check(Rs.Fields("番号"))
                 Rs.MoveNext()
             Next i
+            TM_影響種別検索 = 種別
         End If
         Rs.Close()
     End Function

@@ -53,10 +53,10 @@ Public Class C17_JEMAI提供データ取込_データシート取込
         End Try
         Dim mFile As String
         For Each mFile In mFiles
-            ' The key is the path with the folder prefix removed. For example, "D:\in\prog\" plus
-            ' "a.xls" gives the key "a.xls", matching the FileName column. Hashtable keys are
-            ' case-sensitive, so the names must match exactly.
-            mFilePaths.Item(mFile.Substring(mDirp.Length)) = mFile
+            ' The key is the bare file name. For example, "D:\in\prog\a.xls" gives the key "a.xls",
+            ' matching the FileName column. Hashtable keys are case-sensitive, so the names must
+            ' match exactly.
+            mFilePaths.Item(System.IO.Path.GetFileName(mFile)) = mFile
         Next
         ExitFilelist = ExitFileCheck(mFilePaths)
         If ExitFilelist.Count > 0 Then
@@ -211,9 +211,10 @@ On Error Resume Next
         rs1.Open(wSQL, EcoMDB.Conect, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdText)
         Do Until rs1.EOF
             mFileName = DirectryName & rs1.Fields("FileName").Value
-            ' Renaming a file onto its own name changes nothing but fails while another process
-            ' has it locked. Any error here, including a missing file, adds the name to the list.
-            Rename(mFileName, mFileName)
+            ' Opening the file for exclusive use changes nothing but fails while another process
+            ' has it open (a rename onto its own name, the Windows idiom, always fails under Mono).
+            ' Any error here, including a missing file, adds the name to the list.
+            System.IO.File.Open(mFileName, System.IO.FileMode.Open, System.IO.FileAccess.ReadWrite, System.IO.FileShare.None).Close()
             If Err.Number <> 0 Then
                 Call mRtn.Add(rs1.Fields("FileName").Value)
                 Err.Clear()

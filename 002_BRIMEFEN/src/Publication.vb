@@ -124,6 +124,8 @@ Module Publication
         Dim pathstr As String
 
         pathstr = System.Environment.GetEnvironmentVariable("TEMP")
+        ' Windows always sets TEMP; where it is not set (Mono), the system temporary folder is used.
+        If pathstr Is Nothing Then pathstr = System.IO.Path.GetTempPath()
 
         ' A trailing backslash is guaranteed so callers can append a file name directly.
         If pathstr.EndsWith("\") = False Then

@@ -184,14 +184,17 @@ Public Class フォルダー選択
             End If
             mstrPath = Value
 
+            ' Under Mono the keys below "/" are Linux paths ("/tmp\", "/tmp/a\"), so both sides are
+            ' compared with "\" alone; the leading empty part of "\tmp\a\" then stands for the "/" node.
+            Value = Value.Replace("/", "\")
             'パスを"\"で分割
             MKeys = Split(Value, "\")
 
             strMKey = ""
             For Each MKey In MKeys
                 ' Because Value always ends with "\", Split leaves an empty last element, and the
-                ' loop stops there. A path starting with "\" stops at once and selects nothing.
-                If (MKey = String.Empty) Then
+                ' loop stops there. A leading empty part (a path starting with "\") is kept as the "\" root.
+                If (MKey = String.Empty) And strMKey <> "" Then
                     Exit For
                 End If
 
@@ -204,9 +207,9 @@ Public Class フォルダー選択
                 If (objMNode Is Nothing) Then
                     '最上位のノードから該当キー（パス）を検索
                     For Each objMNodeSub In mctlTreeView.Nodes
-                        If (objMNodeSub.Key.ToUpper = strMKey.ToUpper) Then
+                        If (objMNodeSub.Key.Replace("/", "\").ToUpper = strMKey.ToUpper) Then
                             objMNode = objMNodeSub
-                            If (objMNodeSub.Key.ToUpper = Value.ToUpper) Then   '探しているキー（パス）と一致するなら
+                            If (objMNodeSub.Key.Replace("/", "\").ToUpper = Value.ToUpper) Then   '探しているキー（パス）と一致するなら
                                 mctlTreeView.SelectedNode = objMNodeSub         'フォルダをフォーカス状態にする
                             End If
                             Exit For
@@ -223,9 +226,9 @@ Public Class フォルダー選択
                     End If
 
                     For Each objMNodeSub In objMNode.Nodes
-                        If (objMNodeSub.Key.ToUpper = strMKey.ToUpper) Then
+                        If (objMNodeSub.Key.Replace("/", "\").ToUpper = strMKey.ToUpper) Then
                             objMNode = objMNodeSub
-                            If (objMNodeSub.Key.ToUpper = Value.ToUpper) Then
+                            If (objMNodeSub.Key.Replace("/", "\").ToUpper = Value.ToUpper) Then
                                 mctlTreeView.SelectedNode = objMNodeSub
                             End If
                             Exit For
@@ -535,6 +538,8 @@ Public Class フォルダー選択
         'フォルダ内のファイルとサブフォルダの情報を配列に保持
         '※以降　ファイルに関しては無視
         Dim arrDirInfo As System.IO.DirectoryInfo() = nodeDirInfo.GetDirectories()
+        ' Windows lists folders by name; Mono gives them in directory order, so they are sorted here.
+        Array.Sort(arrDirInfo, Function(x, y) String.Compare(x.Name, y.Name, True))
         Dim strName As String
         Dim strPath As String
         Dim dirInfo As System.IO.DirectoryInfo

@@ -96,6 +96,9 @@ Namespace ADODB
                         j += 1
                         While j < n AndAlso IsIdChar(sql(j)) : j += 1 : End While
                     End If
+                    ' Jet reads "1AND" as a number and a keyword.
+                    Dim nk = Regex.Match(sql.Substring(i, j - i), "^(\d+(?:\.\d+)?)(AND|OR)$", RegexOptions.IgnoreCase)
+                    If nk.Success Then t.AddRange({nk.Groups(1).Value, " ", nk.Groups(2).Value}) : i = j : Continue While
                 ElseIf j < n AndAlso Array.IndexOf({"<>", "<=", ">=", "!=", "||"}, c & sql(j)) >= 0 Then
                     j += 1
                 End If

@@ -41,7 +41,8 @@ Public Module 試験環境
         p.StartInfo = New ProcessStartInfo("sqlite3", """" & Path.Combine(Root, "system/mdb/JEMAIデータ.mdb") & """") With {
             .UseShellExecute = False, .RedirectStandardInput = True}
         p.Start()
-        p.StandardInput.Write(File.ReadAllText(Path.Combine(src, "system/mdb/JEMAIデータ.sql")))
+        Dim sql As Byte() = File.ReadAllBytes(Path.Combine(src, "system/mdb/JEMAIデータ.sql"))
+        p.StandardInput.BaseStream.Write(sql, 0, sql.Length)
         p.StandardInput.Close()
         p.WaitForExit()
         Directory.SetCurrentDirectory(Path.Combine(Root, "system/prog"))

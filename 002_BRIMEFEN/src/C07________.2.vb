@@ -30,6 +30,14 @@ Public Class C07_解析データ表示
     Private Const SW_SHOW As Integer = 5
     Private Declare Function ShellExecute Lib "shell32" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
+    ''' <summary>
+    ''' The in-use checks below rename a file onto its own name, which Windows allows unless the file
+    ''' is open. Mono's Rename refuses any existing target, so the move is made directly.
+    ''' </summary>
+    Private Sub Rename(ByVal OldPath As String, ByVal NewPath As String)
+        System.IO.File.Move(OldPath, NewPath)
+    End Sub
+
 #End Region
 
 #Region " 初期設定    Private Overloads Sub Pattern_File_Refresh()"

@@ -24,11 +24,12 @@ Public Class C16_Csvデータ取込_簡略
 
         Dim strcrLf As String = "," & vbCrLf
 
-        intFile = FreeFile()
+        ' Read in Encoding.Default, the encoding the export writes with. InputString decodes with the
+        ' culture's ANSI code page, which under Mono (UTF-8 locale) is not the encoding of the file.
+        strline = System.IO.File.ReadAllText(FileName, System.Text.Encoding.Default)
 
-        FileOpen(intFile, FileName, OpenMode.Binary)
-        strline = InputString(intFile, CInt(LOF(intFile)))
-        FileClose(intFile)
+        ' Mono ends written lines with LF alone where Windows writes CRLF; both are read as CRLF.
+        strline = strline.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
 
         ' This drops a trailing comma before each line break, so "a,b," followed by CRLF becomes
         ' "a,b" followed by CRLF.

@@ -15,8 +15,10 @@ Public Class フォルダー選択
     '*** シェルで使用するAPIと関連する定数/構造体 ***
 
     'シェルで使用するAPI
+    ' The path is passed in only (LPStr). Without it VB copies the string back after the call, which
+    ' Mono cuts at the character count and so fails on a path with Japanese letters.
     Private Declare Function SHGetFileInfo Lib "shell32.dll" _
-        (ByVal pszPath As String, ByVal dwFileAttributes As Integer, _
+        (<MarshalAs(UnmanagedType.LPStr)> ByVal pszPath As String, ByVal dwFileAttributes As Integer, _
          ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
     ''' <summary>
     ''' The buffer passed as lpszPath must be allocated by the caller before the call.
@@ -185,7 +187,7 @@ Public Class フォルダー選択
             mstrPath = Value
 
             ' Under Mono the keys below "/" are Linux paths ("/tmp\", "/tmp/a\"), so both sides are
-            ' compared with "\" alone; the leading empty part of "\tmp\a\" then stands for the "/" node.
+            ' compared with "\" alone, and the "/" node matches the first (empty) part.
             Value = Value.Replace("/", "\")
             'パスを"\"で分割
             MKeys = Split(Value, "\")
@@ -193,8 +195,8 @@ Public Class フォルダー選択
             strMKey = ""
             For Each MKey In MKeys
                 ' Because Value always ends with "\", Split leaves an empty last element, and the
-                ' loop stops there. A leading empty part (a path starting with "\") is kept as the "\" root.
-                If (MKey = String.Empty) And strMKey <> "" Then
+                ' loop stops there. A path starting with "\" stops at once; one starting with "/" goes on from the "/" root.
+                If (MKey = String.Empty) And Not (strMKey = "" And mstrPath.StartsWith("/")) Then
                     Exit For
                 End If
 

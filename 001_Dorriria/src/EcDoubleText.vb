@@ -279,6 +279,10 @@ Public Class EcDoubleText
     Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
         MyBase.OnValidating(e)
 
+        ' Mono's Form.Close validates every child, not only the focused one: the text shown for
+        ' the held value (number, format and unit) stands for mValue and passes as it is.
+        If MyBase.Text = Format(mValue, mFormat) & " " & mUnit Then Return
+
         If Not (IsNumeric(Text)) Then
             ' Cancelling keeps focus in the control until the text parses.
             e.Cancel = True

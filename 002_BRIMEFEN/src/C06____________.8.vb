@@ -26,6 +26,14 @@ Public Class C06_ラベル作成用データ表示
             ) As Integer
 
     ''' <summary>
+    ''' The in-use checks below rename a file onto its own name, which Windows allows unless the file
+    ''' is open. Mono's Rename refuses any existing target, so the move is made directly.
+    ''' </summary>
+    Private Sub Rename(ByVal OldPath As String, ByVal NewPath As String)
+        System.IO.File.Move(OldPath, NewPath)
+    End Sub
+
+    ''' <summary>
     ''' This replaces the model folder's report workbooks with fresh copies of the thirteen
     ''' templates in excel\sample.
     ''' </summary>

@@ -18,6 +18,14 @@ Public Class C06_リサイクル用データ表示
     ''' </summary>
     Private Declare Function ShellExecute Lib "shell32" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
+    ''' <summary>
+    ''' The in-use checks below rename a file onto its own name, which Windows allows unless the file
+    ''' is open. Mono's Rename refuses any existing target, so the move is made directly.
+    ''' </summary>
+    Private Sub Rename(ByVal OldPath As String, ByVal NewPath As String)
+        System.IO.File.Move(OldPath, NewPath)
+    End Sub
+
     'のシートを複写する
     Public Function ＰＥＡＤシート_R170_複写(ByVal Sheet_Name As String, ByVal 形式_Name As String, ByVal Grf_flg As Boolean, Optional ByRef prog As WaitDialog = Nothing) As Boolean
         Dim xls As Excel_Operation

@@ -28,7 +28,9 @@ Public Class C07_解析データ表示
     ''' this class a result below 32 is treated as failure and shown as the error number.
     ''' </summary>
     Private Const SW_SHOW As Integer = 5
-    Private Declare Function ShellExecute Lib "shell32" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+    ' lpFile is passed in only (LPStr). Without it VB copies the string back after the call, which
+    ' Mono cuts at the character count and so fails on a path with Japanese letters.
+    Private Declare Function ShellExecute Lib "shell32" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
     ''' <summary>
     ''' The in-use checks below rename a file onto its own name, which Windows allows unless the file

@@ -438,12 +438,12 @@ Partial Public Class F03_製造サイト用
 		Call F04_Grid_Select_Release(4)
 		Call F04_Grid_Select_Release(5)
 		Call F04_Grid_Select_Release(6)
-		Call F04_2_3_MouseDown(2, F03_サイト消耗Grid, eventArgs.Button, wRetShift)
+		Call F04_2_3_MouseDown(2, F03_サイト消耗Grid, eventArgs.Button \ &H100000, wRetShift)
 
 	End Sub
 	'２．3．マウスボタンが放された
 	Private Sub F03_サイト消耗Grid_MouseUpEvent(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles F03_サイト消耗Grid.MouseUp
-		Call F04_2_3_MouseUp(2, F03_サイト消耗Grid, eventArgs.Button)
+		Call F04_2_3_MouseUp(2, F03_サイト消耗Grid, eventArgs.Button \ &H100000)
 	End Sub
 	'２．３．データの入力を開始しようとしている
 	Private Sub F03_サイト消耗Grid_StartEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles F03_サイト消耗Grid.StartEdit

@@ -65,11 +65,11 @@ Partial Public Class F03_製造サイト用
 		Call F04_Grid_Select_Release(C03_Element.GRID4)
 		Call F04_Grid_Select_Release(C03_Element.GRID5)
 		
-		Call F04_2_3_MouseDown(3, F03_サイト排出Grid, CStr(eventArgs.Button), Shift)
+		Call F04_2_3_MouseDown(3, F03_サイト排出Grid, CStr(eventArgs.Button \ &H100000), Shift)
 	End Sub
 	
 	Private Sub F03_サイト排出Grid_MouseUpEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles F03_サイト排出Grid.MouseUp
-		Call F04_2_3_MouseUp(3, F03_サイト排出Grid, CStr(eventArgs.Button))
+		Call F04_2_3_MouseUp(3, F03_サイト排出Grid, CStr(eventArgs.Button \ &H100000))
 	End Sub
 	
 	Private Sub F03_サイト排出Grid_StartEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles F03_サイト排出Grid.StartEdit

@@ -465,12 +465,14 @@ Namespace C1.Win.C1FlexGrid
             _grid = grid
         End Sub
 
+        ''' <summary>Fewer rows than fixed rows also lowers Fixed (Rows.Count = 0 leaves a grid with no fixed rows).</summary>
         Public Property Count As Integer
             Get
                 Return List.Count
             End Get
             Set(ByVal value As Integer)
                 If value < 0 Then value = 0
+                If value < _fixed Then _fixed = value
                 Do While List.Count > value
                     List.RemoveAt(List.Count - 1)
                 Loop

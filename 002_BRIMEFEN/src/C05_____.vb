@@ -132,7 +132,9 @@ Public Class C05_製品概要
                     Return False
                 End If
             End If
-        ElseIf Not Product_Data.housou.Trim = "" Then
+        End If
+        ' Each weight is checked on its own: with ElseIf, the defaults above left 包装他 and 全体 unchecked.
+        If Not Product_Data.housou.Trim = "" Then
             If Not IsNumeric(Product_Data.housou) Then
                 Seihin_Erorr_Flg = "housou"
                 EMsg.Eco_MsgBox_Cri("数値入力項目の値が不正です。")
@@ -144,7 +146,8 @@ Public Class C05_製品概要
                     Return False
                 End If
             End If
-        ElseIf Not Product_Data.zentai.Trim = "" Then
+        End If
+        If Not Product_Data.zentai.Trim = "" Then
             If Not IsNumeric(Product_Data.zentai) Then
                 Seihin_Erorr_Flg = "zentai"
                 EMsg.Eco_MsgBox_Cri("数値入力項目の値が不正です。")

@@ -147,11 +147,9 @@ Partial Public Class F03_製品用
         End If
 
         '*** 加工形態・組立形態(合計グリッドの列とコンボリスト)
-        ' The key lists start with a blank entry so that they line up with the combo lists, which
-        ' start with " ".
+        ' The key lists run parallel to the name lists (same index), as F09 keeps them.
         F03_List_002_製品.Items.Clear()
         F03_List_022_製品.Items.Clear()
-        F03_List_022_製品.Items.Add("")
         Rs = CLS_03_製品用.加工形態リストデータを取得(Seihin_NO, Sheet_NO)
         Do Until Rs.EOF
             Col = F03_Grid_加工形態合計.Cols.Count
@@ -166,7 +164,6 @@ Partial Public Class F03_製品用
 
         F03_List_003_製品.Items.Clear()
         F03_List_033_製品.Items.Clear()
-        F03_List_033_製品.Items.Add("")
         Rs = CLS_03_製品用.組立形態リストデータを取得(Seihin_NO, Sheet_NO)
         Do Until Rs.EOF
             Col = F03_Grid_組立形態合計.Cols.Count

@@ -463,11 +463,11 @@ Partial Public Class F03_製品用
                     End If
                 Case 7
                     '加工部品の加工形態
-                    F03_Grid_構成部品情報.SetData(eventArgs.Row, 10, F03_List_022_製品.Items.Item(index)) '体積算出
+                    F03_Grid_構成部品情報.SetData(eventArgs.Row, 10, If(index > 0, F03_List_022_製品.Items.Item(index - 1), "")) '体積算出
 
                 Case 8
                     '組付部品の組付形態
-                    F03_Grid_構成部品情報.SetData(eventArgs.Row, 11, F03_List_033_製品.Items.Item(index)) '体積算出
+                    F03_Grid_構成部品情報.SetData(eventArgs.Row, 11, If(index > 0, F03_List_033_製品.Items.Item(index - 1), "")) '体積算出
             End Select
 
             '削除の時でなく最終行なら行挿入

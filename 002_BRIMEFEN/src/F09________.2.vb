@@ -116,6 +116,7 @@ Partial Public Class F09_製品用項目選択
         ' 1).
         CF03_製品用.F03_Grid_加工形態合計.Cols.Count = 0
         CF03_製品用.F03_List_002_製品.Items.Clear()
+        CF03_製品用.F03_List_022_製品.Items.Clear()
         Recordset = CLS_03_製品用項目選択.加工形態リストデータを取得(SETKBN, SETNO)
 
         J = 0
@@ -169,6 +170,7 @@ Partial Public Class F09_製品用項目選択
         F09_List_dm6.Items.Clear()
         CF03_製品用.F03_Grid_組立形態合計.Cols.Count = 0
         CF03_製品用.F03_List_003_製品.Items.Clear()
+        CF03_製品用.F03_List_033_製品.Items.Clear()
         Recordset = CLS_03_製品用項目選択.組立形態リストデータを取得(SETKBN, SETNO)
 
         J = 0
@@ -305,6 +307,7 @@ Partial Public Class F09_製品用項目選択
             I_Colum = F09_List_002.SelectedIndex + 1
             CF03_製品用.F03_Grid_材料分類名称.SetData(0, I_Colum, name1)
             CF03_製品用.F03_Grid_材料分類質量.SetData(0, I_Colum, [Type])
+            CF03_製品用.F03_Grid_材料分類名称.SetData(3, I_Colum, If(F09_Combo_Category.SelectedIndex = 0, F09_List_001_ENGLISH.Items.Item(F09_List_001.SelectedIndex), ""))
             ' This stores a kind code in row 1. Category index 3 gives 2, index 1 gives 2, and
             ' indexes 0 and 2 are stored as they are.
             If F09_Combo_Category.SelectedIndex = 3 Then

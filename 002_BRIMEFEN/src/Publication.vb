@@ -46,7 +46,7 @@ Module Publication
     ''' Declare Auto binds to the Unicode entry point on Windows NT systems. The call returns the
     ''' number of characters copied, or 0 on failure.
     ''' </summary>
-    Private Declare Auto Function GetShortPathName Lib "kernel32" (ByVal path As String, ByVal shortPath As System.Text.StringBuilder, ByVal shortPathLength As Integer) As Integer
+    Private Declare Auto Function GetShortPathName Lib "kernel32" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal path As String, ByVal shortPath As System.Text.StringBuilder, ByVal shortPathLength As Integer) As Integer
 
     '=================================================================
     '機能：渡されたパスを短いパスに変換する

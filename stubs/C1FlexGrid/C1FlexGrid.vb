@@ -963,7 +963,9 @@ Namespace C1.Win.C1FlexGrid
             If a.Cancel Then Return False
             ShowCell(r, c)
             _editRow = r : _editCol = c
-            RaiseEvent StartEdit(Me, New RowColEventArgs(r, c))
+            a = New RowColEventArgs(r, c)                  'StartEdit may still cancel the edit
+            RaiseEvent StartEdit(Me, a)
+            If a.Cancel Then Return False
             Dim ed As Control
             Dim list As String = If(ComboList, "")
             If list <> "" Then

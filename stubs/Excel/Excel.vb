@@ -17,6 +17,7 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Application
         Private mVisible As Boolean
+        Private ReadOnly mViewers As New List(Of Process)
         Public ReadOnly Property Workbooks As Workbooks
         Public ReadOnly Property Windows As New Windows
         Public Property DisplayAlerts As Boolean = True
@@ -32,16 +33,19 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ' Visible = True shows the open workbooks: each is handed to the desktop's viewer.
+        ' Visible = True shows the open workbooks: each is handed to the desktop's viewer. The window stays
+        ' "visible" while a viewer runs; with none started, or all ended, the user has closed it.
         Public Property Visible As Boolean
             Get
-                Return mVisible
+                Return mVisible AndAlso mViewers.Exists(Function(v) Not v.HasExited)
             End Get
             Set(value As Boolean)
                 mVisible = value
+                mViewers.Clear()
                 If value Then
                     For Each b As Workbook In Workbooks.List
-                        b.Show()
+                        Dim v As Process = b.Show()
+                        If v IsNot Nothing Then mViewers.Add(v)
                     Next
                 End If
             End Set
@@ -173,7 +177,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         ' Hands the workbook to the desktop's viewer; one changed or made in memory is first saved to a temp file.
-        Friend Sub Show()
+        Friend Function Show() As Process
             Dim file As String = mPath
             If file = "" OrElse Dirty OrElse file.ToLower().EndsWith(".csv") Then
                 file = Path.Combine(Path.GetTempPath(), Path.GetFileNameWithoutExtension(mName) & If(TypeOf Book Is HSSFWorkbook, ".xls", ".xlsx"))
@@ -183,8 +187,9 @@ Namespace Microsoft.Office.Interop.Excel
             End If
             Dim opener As String = (If(Environment.GetEnvironmentVariable("PATH"), "")).Split(Path.PathSeparator) _
                 .Select(Function(d) Path.Combine(d, "xdg-open")).FirstOrDefault(AddressOf System.IO.File.Exists)
-            If opener IsNot Nothing Then Process.Start(opener, """" & file & """")
-        End Sub
+            If opener IsNot Nothing Then Return Process.Start(opener, """" & file & """")
+            Return Nothing
+        End Function
 
         ' A cell style like the given one with a solid fill of palette colour n (Excel's ColorIndex n is palette n + 7).
         Friend Function FillStyle(baseStyle As ICellStyle, colorIndex As Integer) As ICellStyle

@@ -306,6 +306,7 @@ Public Class 使用期限情報
             ' InvariantInfo keeps the slash separators literal whatever the current culture.
             EcoMDB.Conect.Execute("UPDATE TM_お試し版 SET TM_お試し版.スタート日付 = '" & Today.ToString("yyyy/MM/dd", System.Globalization.DateTimeFormatInfo.InvariantInfo) & "'", , ADODB.CommandTypeEnum.adCmdText)
 
+            intday = Trial_Day
             EMsg.Eco_MsgBox_Inf(pMsg, "システムの使用期限は残り" & StrConv(Trim(CStr(Trial_Day)), vbNarrow) & "日です。")
 
 

@@ -19,7 +19,7 @@ Public Class C06_ラベル作成用データ表示
         Lib "shell32" Alias "ShellExecuteA" ( _
             ByVal hWnd As Integer, _
             ByVal lpOperation As String, _
-            ByVal lpFile As String, _
+            <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpFile As String, _
             ByVal lpParameters As String, _
             ByVal lpDirectory As String, _
             ByVal nShowCmd As Integer _

@@ -156,7 +156,7 @@ Partial Public Class F03_製造サイト用
 		' it is used.
 		If F04_Text_WFlg = "1" Then
 			F04_Text_WFlg = ""
-		Else
+		ElseIf Me.F03_Combo_シート名称.SelectedIndex <> -1 Then
 			' The sheet is reloaded only when the sheet or part index differs from the last loaded
 			' pair. Setting Sentaku_ListIndex to -1 forces the next change through.
 			If Sentaku_ListIndex <> Me.F03_Combo_シート名称.SelectedIndex Or Bukumi_Index <> Me.F03_Combo_部組名称.SelectedIndex Then

@@ -917,7 +917,7 @@ Public Class F03_内訳データ入力
         ' outside 1 to 6 leaves both names empty.
         Nena = Product_Data.F08_SSNo_Rtn(strTName, strSheetCateNm & "シート名称NO")
 
-        Call Product_Data.G_Update_Date_Up(strTName, strSheetCateNm, 新規名称, strSeihinBunrui, strBukumiNo)
+        Call Product_Data.G_Update_Date_Up(strTName, strSheetCateNm & "シート名称", 新規名称, strSeihinBunrui, strBukumiNo)
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
@@ -971,7 +971,7 @@ Public Class F03_内訳データ入力
         '②個別シートデータを複写
         Call Product_Data.F08_TData_Copy(コピーシートNo, カテゴリNo, Nena)
 
-        Call Product_Data.G_Update_Date_Up(strTName, strSheetCateNm, 新規名称, strSeihinBunrui, strBukumiNo)
+        Call Product_Data.G_Update_Date_Up(strTName, strSheetCateNm & "シート名称", 新規名称, strSeihinBunrui, strBukumiNo)
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 

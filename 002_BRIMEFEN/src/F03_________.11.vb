@@ -30,7 +30,7 @@ Partial Public Class F03_ステージ用_廃棄
 
         ' The flag is False only while this handler changes SelectedIndex itself. That stops the
         ' handler from reloading inside its own assignment.
-        If F07_Combo_sheetname_Click_Flg = True Then
+        If F07_Combo_sheetname_Click_Flg = True AndAlso F03_Combo_シート名称.SelectedIndex <> -1 Then
             Dim ECPG_Flg As Boolean
             ' This is always True here, so the display block below always runs.
             ECPG_Flg = True

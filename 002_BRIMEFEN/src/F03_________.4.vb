@@ -24,7 +24,7 @@ Partial Public Class F03_ステージ用_物流
         Dim J, K As Integer
         Dim DataKubun As Integer
 
-        If F05_Combo_meisyou_Click_Flg = True Then
+        If F05_Combo_meisyou_Click_Flg = True AndAlso F03_Combo_シート名称.SelectedIndex <> -1 Then
 
             Dim SW_New_Write_Flg As Boolean
 

@@ -145,11 +145,11 @@ Public Class F14_名称単位選択入力
             WBeid(2) = F14_List_EntryData_1.Items(F14_List_EntryData_0.SelectedIndex)
             '特性化係数カテゴリーなら、Inventoryへ保存に行き、無ければインサート。
             If F14_Combo_Cate.Text = "特性化係数" Then
-                ' The stored code for a characterisation factor is split by position. The first 14
-                ' characters identify the factor and the last 4 give its category suffix. The code
-                ' must be at least 14 characters long or Substring throws.
+                ' The stored code for a characterisation factor is 縦軸キー-シーケンスNO. The first 14
+                ' characters identify the factor and the part after the last - gives its sequence
+                ' number. The code must be at least 14 characters long or Substring throws.
                 W_Peid = WBeid(2).Substring(0, 14)
-                CateBack = WBeid(2).Substring(WBeid(2).Length - 4, 4)
+                CateBack = WBeid(2).Substring(WBeid(2).LastIndexOf("-") + 1)
                 SAdo = Cls03_名称単位選択.TM_特性化係数選択取得(W_Peid, CateBack)
                 If SAdo.EOF = False Then
                     BSEQNO = SAdo.Fields(0).Value

@@ -137,7 +137,6 @@ Partial Public Class F09_製品用項目選択
 					'インベンったり
 'UPGRADE_WARNING: オブジェクト record1 の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
 					record1 = CLS_03_製品用項目選択.TM_インベントリを取得1(項目キー2, Itm_List)
-					record1.Open(select_data, EcoMDB.Conect, 1, 3)
 'UPGRADE_WARNING: オブジェクト record1.RecordCount の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。
 					If record1.RecordCount <> 0 Then
 						'UPGRADE_WARNING: オブジェクト record1.Fields() の既定プロパティを解決できませんでした。 詳細については、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"' をクリックしてください。

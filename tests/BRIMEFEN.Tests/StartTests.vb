@@ -44,6 +44,7 @@ Public Class StartTests
             Assert.Equal(0, 期限.Check_Status(d))
             Assert.Equal(Today, CDate(値("SELECT スタート日付 FROM TM_お試し版")))
             Assert.Contains("残り90日", Messages(0))
+            Assert.Equal(90, d)
             ' Within the period: the days left, told below 60.
             書く("UPDATE TM_お試し版 SET スタート日付 = ?", Today.AddDays(-40).ToString("yyyy/MM/dd"))
             Assert.Equal(0, 期限.Check_Status(d))

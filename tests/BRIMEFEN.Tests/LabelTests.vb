@@ -6,7 +6,9 @@ Imports System.IO
 ''' </summary>
 Public Class LabelTests
 
-    Private Const 形式 As String = "ラベル試験機"
+    ' Five letters: a report path then ends mid-character when Mono copies the path back after ShellExecute,
+    ' as happens unless lpFile is marked in only.
+    Private Const 形式 As String = "ラベル試験"
 
     ' JEMAI master data through F17's import, then the product of data/calc/製品.sql with its folder (as F05 makes it).
     Private Function 製品入力() As 製品概要画面情報
@@ -98,6 +100,16 @@ Public Class LabelTests
             ' The file passed the existence and in-use checks; no program here opens .xls (ShellExecute gives 31).
             Assert.Equal(n + 1, Messages.Count)
             Assert.Equal("ファイルが存在しないか、関連付けがされていません。" & vbCrLf & "ファイル名：ＰＥＡＤ日本語.xls", Messages(n))
+            ' With a program that opens it, the update history is handed over and nothing is told.
+            Dim bin As String = Path.Combine(Root, "bin")
+            Directory.CreateDirectory(bin)
+            File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf)
+            Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+            Dim 元PATH As String = Environment.GetEnvironmentVariable("PATH")
+            Environment.SetEnvironmentVariable("PATH", bin & ":" & 元PATH)
+            f.F06_更新履歴管理_Button.PerformClick()
+            Environment.SetEnvironmentVariable("PATH", 元PATH)
+            Assert.Equal(n + 1, Messages.Count)
         Finally
             後始末()
         End Try

@@ -770,9 +770,9 @@ Public Class C16_データ保守_インポート
                     Ind_FileList_s.Add(Ind_FileList(0))
                     TextNoList_s.Add(TextNoList(0))
                 End If
-                ' For an assembly source the file name is the third path segment, so the loop
-                ' starts at 1.
-                For i = 1 To TextNoList.Count - 1
+                ' For an assembly source the file name is the third path segment. The two type-0
+                ' files come first, so the loop starts at 2.
+                For i = 2 To TextNoList.Count - 1
                     If My_deta_s.Flg = False Then
                         Exit For
                     End If
@@ -1482,8 +1482,8 @@ Public Class C16_データ保守_インポート
         Dim tmp As String
         Dim N_tmp As String
         If Import_w_str.Length = 1 Then
-            Ind_FileList = DataList
-            TextNoList = NoDataList
+            Ind_FileList.AddRange(DataList.ToArray)
+            TextNoList.AddRange(NoDataList.ToArray)
         ElseIf Import_w_str.Length = 2 Then
             '選択した部組の中身のデータの取得'
             Ind_FileList.Clear()

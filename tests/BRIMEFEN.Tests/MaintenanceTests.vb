@@ -171,6 +171,19 @@ Public Class MaintenanceTests
             Assert.Equal(2, CInt(値("SELECT Count(*) FROM TT_物流シート")))
             Assert.Equal(1, CInt(値("SELECT Count(*) FROM TT_物流シート s, TT_製品概要 p WHERE s.製品分類NO = p.製品分類NO AND p.製品形式日本語 = 'P1B'")))
             Assert.True(File.Exists(Path.Combine(User_Path("P1B"), "内訳シート.xls")))
+            ' 部組 level: P2's Main, with sheets in 製品用 and ステージ-物流, exported, deleted and imported back; then its 製品用 alone into P1's Main.
+            製品作成("P2")
+            Dim p As New 製品概要画面情報
+            p.F08_ShtCrt_New(p.Get_製品分類No("P2"), p.Get_部組番号("P2\Main"), "TT_製品用シート", "製品用", "S1", "1", "直接")
+            元 = エクスポート("P2\Main") & _HZ("P2") & "製品_" & _HZ("Main") & "部組\"
+            Call New C16_データ保守_削除().部組データ_削除("P2", "Main")
+            Dim 数 = Function(表 As String, 製品 As String) CInt(値("SELECT Count(*) FROM " & 表 & " s, TT_部組管理 b, TT_製品概要 p WHERE s.部組NO = b.部組No AND b.製品分類No = p.製品分類NO AND p.製品形式日本語 = '" & 製品 & "'"))
+            Assert.Equal(0, 数("TT_物流シート", "P2"))
+            Assert.True(New C16_データ保守_インポート With {.Import_Directryname = 元, .Import先_Path = "JEMAIデ－タ\P2\"}.新Import設定(New ArrayList({"Main"}), f), String.Join("|", Messages))
+            Assert.Equal(1, 数("TT_物流シート", "P2")) : Assert.Equal(1, 数("TT_製品用シート", "P2"))
+            Assert.True(New C16_データ保守_インポート With {.Import_Directryname = 元, .Import先_Path = "JEMAIデ－タ\P1\Main\"}.新Import設定(New ArrayList({"Main\製品用"}), f), String.Join("|", Messages))
+            Assert.Equal(1, 数("TT_製品用シート", "P1"))
+            Assert.Equal(3, Messages.Where(Function(m) m = "１件のインポート処理に成功しました。").Count())
         Finally
             f.Dispose()
             後始末()

@@ -14,5 +14,3 @@ INSERT INTO TT_製品用シート_製品DS項目 (製品分類NO,製品用シー
 INSERT INTO TT_製品用シート_重量 (製品分類NO,製品用シート名称NO,構成部品NO,製品DS項目NO,重量) VALUES (1,2,1,1,2)
 INSERT INTO TT_サイト用シート (製品分類NO,サイト用シート名称NO,サイト用シート名称,部組NO,影響種別,計上ステージNO,実施者名,新規シートフラグ,中間保存フラグ) VALUES (1,1,'組立工場',2,'直接',2,'試験',1,1)
 INSERT INTO TT_サイト用シート_サイト消耗品 (製品分類NO,サイト用シート名称NO,行番号,サイト消耗品分類NO,区分,名称項目キー,量,期間月,月,台,配分選択NO) VALUES (1,1,1,1,0,'0001-0002-0001',1200,12,12,4,1)
--- JEMAI files the impact categories under 環境排出負荷, which F07 reads to list the impact items of the graph.
-UPDATE TM_特性化係数名称 SET 小分類日本語 = '環境排出負荷'

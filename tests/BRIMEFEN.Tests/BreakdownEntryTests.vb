@@ -3,7 +3,8 @@ Imports C1.Win.C1FlexGrid
 
 ''' <summary>
 ''' Breakdown data entry (F03_内訳データ入力): the sub-assembly tree, its sheets and the 製品用 and
-''' 製造サイト用 pages, each job through F03's own buttons, tabs and the dialogs they open.
+''' 製造サイト用 pages (and シート削除 on the stage pages), each job through F03's own buttons, tabs
+''' and the dialogs they open.
 ''' </summary>
 Public Class BreakdownEntryTests
 
@@ -32,7 +33,9 @@ Public Class BreakdownEntryTests
         p.Add_DB_Data()
         p.Load_DB_Data(型式)
         操作.Clear()
-        If 操作Timer Is Nothing Then 操作Timer = New Timer With {.Interval = 30, .Enabled = True}
+        ' A new timer each test: Mono never fires again a timer whose tick once threw (a failed dialog step).
+        If 操作Timer IsNot Nothing Then 操作Timer.Dispose()
+        操作Timer = New Timer With {.Interval = 30, .Enabled = True}
         Dim f As New F03_内訳データ入力(p)
         f.Show()
         Return f
@@ -204,6 +207,8 @@ Public Class BreakdownEntryTests
             選択(f, "Main", "製品用")
             シート(f, "S2", "S1")
             Assert.Equal("Cover", 値("SELECT 部品名称 FROM TT_製品用シート_構成部品 WHERE 製品用シート名称NO = (SELECT 製品用シート名称NO FROM TT_製品用シート WHERE 製品用シート名称 = 'S2')"))
+            ' Both the new and the copied sheet carry the PC name and the update time.
+            Assert.Equal(2, 件数("TT_製品用シート WHERE PC名 <> '' AND 更新日時 <> ''"))
             ' A name the product already has is refused.
             選択(f, "Main", "製品用")
             シート(f, "S1", 断る:=True)
@@ -227,6 +232,35 @@ Public Class BreakdownEntryTests
             f.F03_Button_SheetDel_部組.PerformClick()
             Assert.Equal(0, 件数("TT_製品用シート") + 件数("TT_製品用シート_構成部品"))
             Assert.Equal(型式 & "\Main\製品用", f.F03_TreeView_部組.SelectedNode.FullPath)
+        Finally
+            閉じる(f)
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J13_頁のシート削除はシートをコンボと木から外す()
+        Dim f As F03_内訳データ入力 = Nothing
+        Try
+            f = 起動()
+            ' The page's own シート削除 on 製造サイト用, 物流 and 廃棄 (each with its one sheet): no error after the two
+            ' confirmations, and the sheet leaves the table, the page's combo and the tree.
+            Dim 種類 As String() = {"製造サイト用", "ステージ-物流", "ステージ-廃棄"}
+            Dim 表 As String() = {"サイト用", "物流", "廃棄"}
+            Dim 釦 As String() = {"製造サイト", "物流", "廃棄"}
+            Dim 頁 As TabPage() = {f.F03_製造サイト用_Page, f.F03_ステージ_物流_Page, f.F03_ステージ_廃棄_Page}
+            For i As Integer = 0 To 2
+                f.F03_内訳データ入力_Tab.SelectedTab = f.F03_部組操作_Page
+                部組とシート(f, 種類(i), "S" & i)
+                f.F03_内訳データ入力_Tab.SelectedTab = 頁(i)
+                Dim pg As Object = 頁(i).Controls.OfType(Of UserControl)().Last()
+                Answers.Enqueue(DialogResult.OK) : Answers.Enqueue(DialogResult.Yes)
+                CallByName(pg, "F03_Button_SheetDel_" & 釦(i), CallType.Get).PerformClick()
+                Assert.Equal("データが削除されます。よろしいですか？", 最後())
+                Assert.Equal(0, 件数("TT_" & 表(i) & "シート"))
+                Assert.Equal(0, pg.F03_Combo_シート名称.Items.Count)
+                Assert.Equal(型式 & "\Main\" & 種類(i) & "|0", f.F03_TreeView_部組.SelectedNode.FullPath & "|" & f.F03_TreeView_部組.SelectedNode.Nodes.Count)
+            Next
         Finally
             閉じる(f)
             後始末()
@@ -293,24 +327,37 @@ Public Class BreakdownEntryTests
     End Sub
 
     <Fact>
-    Public Sub 項目選択の入替と並べ替えの後も選んだ項目で入る()
+    Public Sub 項目選択の全戻しと入替と並べ替えの後も選んだ項目で入る()
         Dim f As F03_内訳データ入力 = Nothing
         Try
             f = 起動()
             For Each v As String In {"'T-1', 0, 1, '金属', '鉄', 'Iron'", "'T-2', 0, 2, '金属', '銅', 'Copper'", "'K-A', 9, 1, '加工', 'プレス', 'Press'", "'K-B', 9, 2, '加工', '切削', 'Cut'"}
                 EcoMDB.Conect.Execute("INSERT INTO TM_原単位選択 (原単位キー, コード1, シーケンスNO, 小分類1, 原単位名称日本語, 小分類英語, 製品用フラグ) VALUES (" & v & ", 1)")
             Next
+            ' A factor whose sequence number has four digits (F09 reads it from the key's last four characters).
+            EcoMDB.Conect.Execute("INSERT INTO TM_特性化係数選択 (特性化係数キー, コード1, コード2, コード3, シーケンスNO, 特性化係数名称日本語, 特性化係数名称英語, 縦軸キー, 値, 選択区分) VALUES ('0001-0001-0001-01001', 1, 1, 1, 1001, '亜酸化窒素', 'N2O', '0002-0001-0001', 298, 0)")
+            Const 鍵 As String = "TM_インベントリ WHERE インベントリキー = '0002-0001-0001-1001'"
             部組とシート(f, "製品用", "S1")
             Dim pg As F03_製品用 = 製品用(f)
-            ' 鉄 to the sheet, then 銅 in its place (項目入替); プレス and 切削 as processing forms, 切削 moved up (↑).
+            ' First the factor 亜酸化窒素 to the sheet and all back (<<): used by no other sheet, its inventory row goes
+            ' and it returns to the list. Then 鉄 to the sheet, 銅 in its place (項目入替); プレス and 切削 as processing
+            ' forms, 切削 moved up (↑).
+            Dim 戻し As String = ""
             操作.Enqueue(Sub(d)
                            Dim s As F09_製品用項目選択 = CType(d, F09_製品用項目選択)
+                           s.F09_Combo_Category.SelectedItem = "特性化係数"
+                           s.F09_List_001.SelectedItem = "亜酸化窒素" : s.F09_Button_001.PerformClick()
+                           戻し = 件数(鍵) & "|"
+                           Answers.Enqueue(DialogResult.OK) : s.F09_Button_004.PerformClick()
+                           戻し &= s.F09_List_002.Items.Count & "|" & pg.F03_Grid_材料分類名称.Cols.Count & "|" & s.F09_List_001.Items.Contains("亜酸化窒素") & "|" & 件数(鍵)
+                           s.F09_Combo_Category.SelectedItem = "原単位"
                            s.F09_List_001.SelectedIndex = 0 : s.F09_Button_001.PerformClick()
                            s.F09_List_001.SelectedIndex = 1 : s.F09_List_002.SelectedIndex = 0 : s.F09_Button_Irekae1.PerformClick()
                            s.F09_Button_006.PerformClick()
                            s.F09_List_004.SelectedItem = "切削" : s.F09_Button_017.PerformClick() : s.F09_Button_013.PerformClick()
                        End Sub)
             pg.F03_Button_MenuSel_製品.PerformClick()
+            Assert.Equal("1|0|1|True|0", 戻し)
             Assert.Equal("T-2|Copper", pg.F03_Grid_材料分類名称.GetData(2, 1) & "|" & pg.F03_Grid_材料分類名称.GetData(3, 1))
             Assert.Equal("切削|プレス", pg.F03_Grid_加工形態合計.GetData(0, 0) & "|" & pg.F03_Grid_加工形態合計.GetData(0, 1))
             Assert.True(入力(pg.F03_Grid_構成部品情報, 1, 4, "加工部品") AndAlso 入力(pg.F03_Grid_構成部品情報, 1, 7, "切削"))

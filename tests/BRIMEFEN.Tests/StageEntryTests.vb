@@ -127,7 +127,7 @@ Public Class StageEntryTests
     End Sub
 
     <Fact>
-    Public Sub J21_名称単位の新規入力がインベントリと表の行に入る()
+    Public Sub J21_名称単位の新規入力と特性化係数の選択がインベントリと表の行に入る()
         準備()
         Try
             製品入力()
@@ -148,6 +148,16 @@ Public Class StageEntryTests
             Assert.Equal("0002-0001-0001-0002", 鍵)
             Assert.Equal("水(L)|2|" & 鍵, g.GetData(2, 5) & "|" & g.GetData(2, 8) & "|" & g.GetData(2, 9))
             Assert.True(ページ(f).F05_Kousin_Flg_Get())
+            ' A characterization factor chosen instead (GWP100, メタン) becomes an inventory item and lands in the row.
+            開いたら(Sub(d)
+                     Dim k As F14_名称単位選択入力 = d
+                     k.F14_Combo_Cate.SelectedItem = "特性化係数"
+                     k.F14_Combo_SKind_0.SelectedItem = "GWP100"
+                     k.F14_List_EntryData_0.SelectedItem = "メタン"
+                     k.F14_Button_OK.PerformClick()
+                 End Sub)
+            f.f14_名称単位選択入力("ステージ用", g)
+            Assert.Equal("メタン|2|0002-0001-0001-2|メタン", g.GetData(2, 5) & "|" & g.GetData(2, 8) & "|" & g.GetData(2, 9) & "|" & 値("SELECT インベントリ名称日本語 FROM TM_インベントリ WHERE インベントリキー = '0002-0001-0001-2' AND 区分 = 2"))
             f.Dispose()
         Finally
             後始末()

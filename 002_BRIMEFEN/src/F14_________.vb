@@ -146,7 +146,7 @@ Public Class F14_名称単位選択入力
             '特性化係数カテゴリーなら、Inventoryへ保存に行き、無ければインサート。
             If F14_Combo_Cate.Text = "特性化係数" Then
                 ' The stored code for a characterisation factor is 縦軸キー-シーケンスNO. The first 14
-                ' characters identify the factor and the part after the last - gives its sequence
+                ' characters identify the factor and the part after the last "-" gives its sequence
                 ' number. The code must be at least 14 characters long or Substring throws.
                 W_Peid = WBeid(2).Substring(0, 14)
                 CateBack = WBeid(2).Substring(WBeid(2).LastIndexOf("-") + 1)

@@ -705,13 +705,15 @@ Public Class C16_データ保守_インポート
             cnt = 0
             Dim My_deta_s As C16_インポート_変更Date
             For Each My_deta_s In Name_A
-                ' The first file is kept once, and only if its type code is 0.
+                ' The first two files are kept once, and only if the first has type code 0.
                 If (TextNoList(0) = 0) And cnt = 0 Then
                     cnt = 1
                     Ind_FileList_s.Add(Ind_FileList(0))
                     TextNoList_s.Add(TextNoList(0))
+                    Ind_FileList_s.Add(Ind_FileList(1))
+                    TextNoList_s.Add(TextNoList(1))
                 End If
-                ' Filtering starts at index 2, so the entry at index 1 is never kept by this loop.
+                ' Filtering starts at index 2, after the two type-0 files kept above.
                 For i = 2 To TextNoList.Count - 1
                     ' Files belonging to a sheet whose rename was declined are not kept.
                     If My_deta_s.Flg = False Then
@@ -728,7 +730,7 @@ Public Class C16_データ保守_インポート
                     End If
                 Next i
             Next My_deta_s
-            If Ind_FileList_s.Count = 1 Then
+            If Ind_FileList_s.Count = 2 Then
                 Return False
             End If
             Ind_FileList.Clear()
@@ -769,6 +771,8 @@ Public Class C16_データ保守_インポート
                     cnt = 1
                     Ind_FileList_s.Add(Ind_FileList(0))
                     TextNoList_s.Add(TextNoList(0))
+                    Ind_FileList_s.Add(Ind_FileList(1))
+                    TextNoList_s.Add(TextNoList(1))
                 End If
                 ' For an assembly source the file name is the third path segment. The two type-0
                 ' files come first, so the loop starts at 2.
@@ -785,7 +789,7 @@ Public Class C16_データ保守_インポート
                     End If
                 Next i
             Next My_deta_s
-            If Ind_FileList_s.Count = 1 Then
+            If Ind_FileList_s.Count = 2 Then
                 Return False
             End If
             Ind_FileList.Clear()

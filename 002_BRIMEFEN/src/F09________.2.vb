@@ -328,10 +328,10 @@ Partial Public Class F09_製品用項目選択
             If (F09_Combo_Category.Text = "特性化係数") Then
                 DM_Na = CStr(F09_List_dm1.Items(F09_List_001.SelectedIndex))
                 ' The stored ID must be at least 14 characters long. Its first 14 characters are
-                ' the key and its last 4 characters are the coefficient.
+                ' the key and the text after its last "-" is the coefficient.
                 name1 = DM_Na.Substring(0, 14)
                 DM_Na = CStr(F09_List_dm1.Items(F09_List_001.SelectedIndex))
-                Keisuu = DM_Na.Substring(DM_Na.Length - 4, 4)
+                Keisuu = DM_Na.Substring(DM_Na.LastIndexOf("-") + 1)
 
                 DS_RecordSet = CLS_03_製品用項目選択.TM_特性化係数選択を取得(name1, Keisuu)
 

@@ -263,12 +263,12 @@ Partial Public Class F09_製品用項目選択
 				Hurui = CStr(F09_List_dm1.Items.Item(F09_List_001.SelectedIndex))
 
 				' The dm1 entry was built as field1 & "-" & field2, so the first 14 characters are
-				' the coefficient key and the last 4 are the ID.
+				' the coefficient key and the text after the last "-" is the ID.
 				Keisu = Hurui.Substring(0, 14)
 
 				Hurui = CStr(F09_List_dm1.Items.Item(F09_List_001.SelectedIndex))
 
-				MstshisouID = Hurui.Substring(Hurui.Length - 4, 4)
+				MstshisouID = Hurui.Substring(Hurui.LastIndexOf("-") + 1)
 
 
 				Rs = CLS_03_製品用項目選択.TM_特性化係数選択を取得(Keisu, MstshisouID)

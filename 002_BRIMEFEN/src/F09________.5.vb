@@ -45,10 +45,10 @@ Partial Public Class F09_製品用項目選択
             'インベントリーリストの選択データより、分類キー2と分類キー3を求める
             Category23 = F09_List_dm2.Items(F09_List_002.SelectedIndex)
             ' Each F09_List_dm2 entry carries category key 2 in its first 14 characters and
-            ' category key 3 in its last 4. A shorter entry makes Substring throw.
+            ' category key 3 after its last "-". A shorter entry makes Substring throw.
             Dim Category2 As String = Category23.Substring(0, 14)
             Category23 = F09_List_dm2.Items(F09_List_002.SelectedIndex)
-            Dim Category3 As String = Category23.Substring(Category23.Length - 4, 4)
+            Dim Category3 As String = Category23.Substring(Category23.LastIndexOf("-") + 1)
             S_TM_Inv_Select1 = CLS_03_製品用項目選択.TM_特性化係数選択2(Category2, Category3)
 
             ' With no selection row, Kbn1 stays empty and no stored data is deleted. The list

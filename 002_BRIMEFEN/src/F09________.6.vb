@@ -306,7 +306,7 @@ Partial Public Class F09_製品用項目選択
         Hyouji = CF03_製品用.F03_Grid_材料分類名称.Cols.Count - 1
         ' Rows of the name grid: 0 name, 1 category index, 2 key, 3 English name.
         CF03_製品用.F03_Grid_材料分類名称.SetData(0, Hyouji, l_buf) '名称の設定
-        CF03_製品用.F03_Grid_材料分類名称.SetData(3, Hyouji, F09_List_001_ENGLISH.Items(Cnt))
+        CF03_製品用.F03_Grid_材料分類名称.SetData(3, Hyouji, If(F09_Combo_Category.SelectedIndex = 0, F09_List_001_ENGLISH.Items(Cnt), ""))
         CF03_製品用.F03_Grid_材料分類質量.SetData(0, Hyouji, s_buf)
         'F03_製品用　用に 2002.4.30
         If F09_Combo_Category.SelectedIndex = 3 Then

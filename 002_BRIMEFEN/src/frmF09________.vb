@@ -46,13 +46,13 @@ Partial Public Class F09_製品用項目選択
 		F09_Button_016.Enabled = False
 		F09_Button_015.Enabled = False
 		
-		' Each entry is expected to hold the item key in its first 14 characters and a 4-character
-		' sequence number at its end. A shorter entry makes Substring throw.
+		' Each entry is expected to hold the item key in its first 14 characters and the sequence
+		' number after its last "-". A shorter entry makes Substring throw.
 		For ii = 0 To F09_List_dm2.Items.Count - 1
 			Item_Name = F09_List_dm2.Items.Item(ii)
 			項目キー = Item_Name.Substring(0, 14)
 			Item_Name = F09_List_dm2.Items.Item(ii)
-			Item_Name2 = Item_Name.Substring(Item_Name.Length - 4, 4)
+			Item_Name2 = Item_Name.Substring(Item_Name.LastIndexOf("-") + 1)
 			
 			'材料検索 DM
 			record1 = CLS_03_製品用項目選択.TM_特性化係数選択2(項目キー, Item_Name2)
@@ -212,6 +212,7 @@ Partial Public Class F09_製品用項目選択
 				End If
 			End If
 		Next 
+		F09_List_dm2.Items.Clear()
 		' The saved rows are discarded once the loop ends, so each click starts from empty arrays.
 		TM_Inv_Data_Cnt = -1
 		Erase TM_Inv_Data

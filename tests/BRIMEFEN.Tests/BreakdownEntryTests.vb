@@ -331,25 +331,37 @@ Public Class BreakdownEntryTests
         Dim f As F03_内訳データ入力 = Nothing
         Try
             f = 起動()
-            For Each v As String In {"'T-1', 0, 1, '金属', '鉄', 'Iron'", "'T-2', 0, 2, '金属', '銅', 'Copper'", "'K-A', 9, 1, '加工', 'プレス', 'Press'", "'K-B', 9, 2, '加工', '切削', 'Cut'"}
+            ' Material keys in the master's 14-character form, which < reads.
+            For Each v As String In {"'0001-0001-0001', 0, 1, '金属', '鉄', 'Iron'", "'0001-0001-0002', 0, 2, '金属', '銅', 'Copper'", "'K-A', 9, 1, '加工', 'プレス', 'Press'", "'K-B', 9, 2, '加工', '切削', 'Cut'"}
                 EcoMDB.Conect.Execute("INSERT INTO TM_原単位選択 (原単位キー, コード1, シーケンスNO, 小分類1, 原単位名称日本語, 小分類英語, 製品用フラグ) VALUES (" & v & ", 1)")
             Next
-            ' A factor whose sequence number has four digits (F09 reads it from the key's last four characters).
-            EcoMDB.Conect.Execute("INSERT INTO TM_特性化係数選択 (特性化係数キー, コード1, コード2, コード3, シーケンスNO, 特性化係数名称日本語, 特性化係数名称英語, 縦軸キー, 値, 選択区分) VALUES ('0001-0001-0001-01001', 1, 1, 1, 1001, '亜酸化窒素', 'N2O', '0002-0001-0001', 298, 0)")
-            Const 鍵 As String = "TM_インベントリ WHERE インベントリキー = '0002-0001-0001-1001'"
+            ' Beside メタン (sequence 2 in the JEMAI test workbook), one more factor of its category, numbered as the workbook numbers them.
+            EcoMDB.Conect.Execute("INSERT INTO TM_特性化係数選択 (特性化係数キー, コード1, コード2, コード3, シーケンスNO, 特性化係数名称日本語, 特性化係数名称英語, 縦軸キー, 値, 選択区分) VALUES ('0001-0001-0001-00005', 1, 1, 1, 5, '亜酸化窒素', 'N2O', '0002-0001-0001', 298, 0)")
+            Const 鍵 As String = "TM_インベントリ WHERE インベントリキー = '0002-0001-0001-5'"
             部組とシート(f, "製品用", "S1")
             Dim pg As F03_製品用 = 製品用(f)
-            ' First the factor 亜酸化窒素 to the sheet and all back (<<): used by no other sheet, its inventory row goes
-            ' and it returns to the list. Then 鉄 to the sheet, 銅 in its place (項目入替); プレス and 切削 as processing
-            ' forms, 切削 moved up (↑).
+            ' The factors: 亜酸化窒素 to the sheet (>) and back (<), all (>>) with no English name and all back (<<): used
+            ' by no other sheet, its inventory row goes and they return to the list. 亜酸化窒素 and 鉄 to the sheet, 鉄 back
+            ' (亜酸化窒素 keeps its row), 亜酸化窒素 back; メタン to the sheet, 亜酸化窒素 in its place (項目入替) and back.
+            ' Then 鉄 again, 銅 in its place; プレス and 切削 as processing forms, 切削 moved up (↑).
             Dim 戻し As String = ""
+            Dim 状態 As Func(Of F09_製品用項目選択, String) = Function(s) String.Join(",", Enumerable.Range(1, pg.F03_Grid_材料分類名称.Cols.Count - 1).Select(Function(c) pg.F03_Grid_材料分類名称.GetData(2, c) & " " & pg.F03_Grid_材料分類名称.GetData(3, c))) &
+                                                               "/" & 件数(鍵) & "/" & String.Join(",", s.F09_List_001.Items.Cast(Of String)) & "|"
             操作.Enqueue(Sub(d)
                            Dim s As F09_製品用項目選択 = CType(d, F09_製品用項目選択)
                            s.F09_Combo_Category.SelectedItem = "特性化係数"
+                           s.F09_List_001.SelectedItem = "亜酸化窒素" : s.F09_Button_001.PerformClick() : 戻し = 状態(s)
+                           s.F09_List_002.SelectedIndex = 0 : s.F09_Button_003.PerformClick() : 戻し &= 状態(s)
+                           s.F09_Button_002.PerformClick() : 戻し &= 状態(s)
+                           Answers.Enqueue(DialogResult.OK) : s.F09_Button_004.PerformClick() : 戻し &= s.F09_List_002.Items.Count & 状態(s)
                            s.F09_List_001.SelectedItem = "亜酸化窒素" : s.F09_Button_001.PerformClick()
-                           戻し = 件数(鍵) & "|"
-                           Answers.Enqueue(DialogResult.OK) : s.F09_Button_004.PerformClick()
-                           戻し &= s.F09_List_002.Items.Count & "|" & pg.F03_Grid_材料分類名称.Cols.Count & "|" & s.F09_List_001.Items.Contains("亜酸化窒素") & "|" & 件数(鍵)
+                           s.F09_Combo_Category.SelectedItem = "原単位"
+                           s.F09_List_001.SelectedIndex = 0 : s.F09_Button_001.PerformClick() : s.F09_List_002.SelectedIndex = 1 : s.F09_Button_003.PerformClick()
+                           s.F09_Combo_Category.SelectedItem = "特性化係数" : 戻し &= 状態(s)
+                           s.F09_List_002.SelectedIndex = 0 : s.F09_Button_003.PerformClick()
+                           s.F09_List_001.SelectedItem = "メタン" : s.F09_Button_001.PerformClick()
+                           s.F09_List_001.SelectedItem = "亜酸化窒素" : s.F09_List_002.SelectedIndex = 0 : s.F09_Button_Irekae1.PerformClick() : 戻し &= 状態(s)
+                           s.F09_List_002.SelectedIndex = 0 : s.F09_Button_003.PerformClick()
                            s.F09_Combo_Category.SelectedItem = "原単位"
                            s.F09_List_001.SelectedIndex = 0 : s.F09_Button_001.PerformClick()
                            s.F09_List_001.SelectedIndex = 1 : s.F09_List_002.SelectedIndex = 0 : s.F09_Button_Irekae1.PerformClick()
@@ -357,8 +369,8 @@ Public Class BreakdownEntryTests
                            s.F09_List_004.SelectedItem = "切削" : s.F09_Button_017.PerformClick() : s.F09_Button_013.PerformClick()
                        End Sub)
             pg.F03_Button_MenuSel_製品.PerformClick()
-            Assert.Equal("1|0|1|True|0", 戻し)
-            Assert.Equal("T-2|Copper", pg.F03_Grid_材料分類名称.GetData(2, 1) & "|" & pg.F03_Grid_材料分類名称.GetData(3, 1))
+            Assert.Equal("0002-0001-0001-5 /1/メタン|/0/メタン,亜酸化窒素|0002-0001-0001-2 ,0002-0001-0001-5 /0/メタン,亜酸化窒素|0/0/メタン,亜酸化窒素|0002-0001-0001-5 /1/メタン|0002-0001-0001-5 /1/|", 戻し)
+            Assert.Equal("0001-0001-0002|Copper", pg.F03_Grid_材料分類名称.GetData(2, 1) & "|" & pg.F03_Grid_材料分類名称.GetData(3, 1))
             Assert.Equal("切削|プレス", pg.F03_Grid_加工形態合計.GetData(0, 0) & "|" & pg.F03_Grid_加工形態合計.GetData(0, 1))
             Assert.True(入力(pg.F03_Grid_構成部品情報, 1, 4, "加工部品") AndAlso 入力(pg.F03_Grid_構成部品情報, 1, 7, "切削"))
             Assert.Equal("K-B", pg.F03_Grid_構成部品情報.GetData(1, 10))

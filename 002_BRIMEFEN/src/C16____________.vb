@@ -1385,10 +1385,11 @@ Public Class C16_データ保守_インポート
                     Import_Data_w_str = Split(CStr(DataList(i)), "\")
                     Import_Data_w_str = Split(Import_Data_w_str(1), "_")
                     ' The second "_" field of the second path segment, minus its last two
-                    ' characters, must equal the assembly name. For example, "x_AssyA01" gives
-                    ' "AssyA". A field shorter than two characters throws an exception.
+                    ' characters, must equal the assembly name as _HZ writes it in the export.
+                    ' For example, "x_AssyA01" gives "AssyA". A field shorter than two
+                    ' characters throws an exception.
                     tmp = Import_Data_w_str(1).Substring(0, Import_Data_w_str(1).Length - 2)
-                    If tmp = Import_w_str(1) Then
+                    If tmp = _HZ(Import_w_str(1)) Then
                         Ind_FileList.Add(DataList(i))
                         TextNoList.Add(NoDataList(i))
                     End If
@@ -1409,7 +1410,7 @@ Public Class C16_データ保守_インポート
                     Import_Data_w_str = Split(CStr(DataList(i)), "\")
                     Import_Data_w_str = Split(Import_Data_w_str(1), "_")
                     tmp = Import_Data_w_str(1).Substring(0, Import_Data_w_str(1).Length - 2)
-                    If tmp = Import_w_str(1) Then
+                    If tmp = _HZ(Import_w_str(1)) Then
                         Import_Data_w_str = Split(CStr(DataList(i)), "\")
                         Import_Data_w_str = Split(Import_Data_w_str(2), "_")
                         ' The category is the third "_" field of the third path segment.

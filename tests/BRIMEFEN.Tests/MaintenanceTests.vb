@@ -171,6 +171,11 @@ Public Class MaintenanceTests
             Assert.Equal(2, CInt(値("SELECT Count(*) FROM TT_物流シート")))
             Assert.Equal(1, CInt(値("SELECT Count(*) FROM TT_物流シート s, TT_製品概要 p WHERE s.製品分類NO = p.製品分類NO AND p.製品形式日本語 = 'P1B'")))
             Assert.True(File.Exists(Path.Combine(User_Path("P1B"), "内訳シート.xls")))
+            ' A category out of the product export, whose 部組 folder name _HZ wrote in full width: P1's 物流 sheet into P1B's Main, renamed L2.
+            入力.Enqueue("L2")
+            Assert.True(New C16_データ保守_インポート With {.Import_Directryname = 元, .Import先_Path = "JEMAIデ－タ\P1B\Main\"}.新Import設定(New ArrayList({"P1\Main\ステージ-物流"}), f), String.Join("|", Messages))
+            Assert.Equal(3, CInt(値("SELECT Count(*) FROM TT_物流シート")))
+            Assert.Equal(1, CInt(値("SELECT Count(*) FROM TT_物流シート s, TT_製品概要 p WHERE s.製品分類NO = p.製品分類NO AND p.製品形式日本語 = 'P1B' AND s.物流シート名称 = 'L2'")))
             ' 部組 level: P2's Main, with sheets in 製品用 and ステージ-物流, exported, deleted and imported back; then its 製品用 alone into P1's Main.
             製品作成("P2")
             Dim p As New 製品概要画面情報
@@ -183,7 +188,7 @@ Public Class MaintenanceTests
             Assert.Equal(1, 数("TT_物流シート", "P2")) : Assert.Equal(1, 数("TT_製品用シート", "P2"))
             Assert.True(New C16_データ保守_インポート With {.Import_Directryname = 元, .Import先_Path = "JEMAIデ－タ\P1\Main\"}.新Import設定(New ArrayList({"Main\製品用"}), f), String.Join("|", Messages))
             Assert.Equal(1, 数("TT_製品用シート", "P1"))
-            Assert.Equal(3, Messages.Where(Function(m) m = "１件のインポート処理に成功しました。").Count())
+            Assert.Equal(4, Messages.Where(Function(m) m = "１件のインポート処理に成功しました。").Count())
         Finally
             f.Dispose()
             後始末()

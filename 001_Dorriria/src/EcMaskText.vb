@@ -317,6 +317,7 @@ Public Class EcMaskText
 
     'キーが押されたとき
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
+        MyBase.OnKeyDown(e)
         ' Swallowing Delete keeps the base control from removing characters and shortening the
         ' text. Clearing is done only through Backspace in OnKeyPress.
         If e.KeyCode = Windows.Forms.Keys.Delete Then
@@ -332,6 +333,8 @@ Public Class EcMaskText
         Dim wbuf As String
         Dim i As Integer
         Dim isInsertChar As Boolean
+
+        MyBase.OnKeyPress(e)
 
         'キーの設定
         KeyChar = e.KeyChar
@@ -425,9 +428,14 @@ Public Class EcMaskText
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Const WM_LBUTTONDOWN As Integer = &H201 '左ボタン押された
         Const WM_LBUTTONUP As Integer = &H202 '左ボタン離された
-        ' Records only whether the left button is down. The message is always passed on to the
-        ' base.
+        Const WM_CUT As Integer = &H300
+        Const WM_PASTE As Integer = &H302
+        Const WM_CLEAR As Integer = &H303
+        ' Records whether the left button is down. Cut, paste and clear are not passed on, as
+        ' they would change the text length; every other message goes to the base.
         Select Case m.Msg
+            Case WM_CUT, WM_PASTE, WM_CLEAR
+                Return
             Case WM_LBUTTONDOWN
                 wSelectionStart = Me.SelectionStart
                 wSelectionLength = Me.SelectionLength

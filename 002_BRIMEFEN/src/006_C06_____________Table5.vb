@@ -939,7 +939,7 @@ Partial Friend Class C06_ラベル作成用データ計算_Table5
                 Sql = Sql & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 Sql = Sql & ")))" & vbCrLf
 
-                Sql = Sql & " ORDER BY TM_インベントリ.インベントリキー"
+                Sql = Sql & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
                 rs_sub = New ADODB.Recordset
                 rs_sub.Open(Sql, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdText)
                 ' x is the horizontal position in the inventory list. It advances on every row,
@@ -1027,7 +1027,7 @@ Partial Friend Class C06_ラベル作成用データ計算_Table5
 
                 Else
                     ' For 区分 2, x is the key's position in the same filtered inventory list as at
-                    ' 880, but ordered by codes instead of by key.
+                    ' 880, in the same code order.
                     Sql = "SELECT インベントリキー FROM TM_インベントリ " & vbCrLf
                     Sql = Sql & " WHERE TM_インベントリ.リサイクルリユースフラグ <> 1 " & vbCrLf
                     Sql = Sql & " AND (TM_インベントリ.区分=0 OR (TM_インベントリ.区分>0 " & vbCrLf

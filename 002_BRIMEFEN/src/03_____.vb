@@ -349,9 +349,9 @@ Partial Public Class F03_製品用
             Ans = 0
             For Min_v = 1 To F03_Grid_材料分類質量.Rows.Count - 1       '行数分
                 ' Row = -1 never matches here because the loop starts at 1, so a full
-                ' recalculation reads every value from the grid. Data is used here whatever FLG
-                ' is.
-                If Min_v = Row Then
+                ' recalculation reads every value from the grid. Data is used here only when FLG
+                ' is 0 and the column is Col.
+                If FLG = 0 And Min_v = Row And Min_i = Col Then
                     If Data <> "" Then
                         Ans = Ans + CDbl(Data)
                     End If
@@ -382,8 +382,7 @@ Partial Public Class F03_製品用
     '列幅を返す
     Public Function Col_Width_Get(ByVal Cange_Grid As C1.Win.C1FlexGrid.C1FlexGrid, _
                                   ByVal Col As Integer) As Integer
-        Cange_Grid.Col = Col
-        Return Cange_Grid.Cols(0).Width
+        Return Cange_Grid.Cols(Col).Width
     End Function
 
     Private Sub F03_Grid_材料分類質量_MouseMoveEvent(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles F03_Grid_材料分類質量.MouseMove

@@ -195,7 +195,7 @@ Partial Public Class F03_製造サイト用
                 Call F04_Grid_Select_Release(0)
 
                 F04_Grid_配分一覧.Rows(Sentaku_Row).Selected = True
-                F04_Grid_製品一覧.Rows(Sentaku_Row).Selected = True
+                F04_Grid_製品一覧.Rows(Sentaku_Row + 7).Selected = True
                 F04_Grid_製品合計.Rows(Sentaku_Row + 1).Selected = True
                 F04_Grid_配分一覧.Redraw = True
                 F04_Grid_製品一覧.Redraw = True
@@ -410,9 +410,9 @@ Partial Public Class F03_製造サイト用
         Dim OK_Flg As Integer
         Dim ChkSw_Flg As Boolean ''チェック用フラグ 20070511
 
-        ' The control stays disabled until the save completes or the user cancels.
+        ' The control stays disabled until the save completes or ends early.
         Me.Enabled = False
-        If F04_SheetFlg_Rtn() = 0 Then GoTo EventExitSub
+        If F04_SheetFlg_Rtn() = 0 Then Me.Enabled = True : GoTo EventExitSub
         OK_Flg = 1
         If Kisei_Title() = False Then
             OK_Flg = 0

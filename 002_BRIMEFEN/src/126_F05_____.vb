@@ -335,6 +335,7 @@ Partial Public Class F05_製品概要
             RemoveHandler F05_Text_kaisya_E.TextChanged, AddressOf Text_Change
             RemoveHandler F05_Text_bunrui_E.TextChanged, AddressOf Text_Change
             RemoveHandler F05_Text_katashiki_E.TextChanged, AddressOf Text_Change
+            RemoveHandler F05_Text_Touroku_Bango.TextChanged, AddressOf Text_Change
             RemoveHandler F05_PEAD_GRAF_FLG.CheckedChanged, AddressOf Checked_Changed
         End If
 
@@ -402,6 +403,7 @@ Partial Public Class F05_製品概要
             AddHandler F05_Text_kaisya_E.TextChanged, AddressOf Text_Change
             AddHandler F05_Text_bunrui_E.TextChanged, AddressOf Text_Change
             AddHandler F05_Text_katashiki_E.TextChanged, AddressOf Text_Change
+            AddHandler F05_Text_Touroku_Bango.TextChanged, AddressOf Text_Change
             AddHandler F05_PEAD_GRAF_FLG.CheckedChanged, AddressOf Checked_Changed
         End If
     End Function
@@ -951,12 +953,12 @@ Partial Public Class F05_製品概要
             Case "F05_CMB_PSCNo"
             Case "F05_Text_seihinkg"
             If F05_Text_seihinkg.UnformatedText() <> "" Then
-                If Not IsNumeric(Double.Parse(F05_Text_seihinkg.Text)) Then
+                If Not IsNumeric(F05_Text_seihinkg.UnformatedText()) Then
                     EMsg.Eco_MsgBox_Cri("数値入力項目の値が不正です。")
                     F05_Text_seihinkg.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
                     F05_Text_seihinkg.Focus()
                 Else
-                    If ((Double.Parse(F05_Text_seihinkg.Text) < -4.94065645841247E-324) Or (Double.Parse(F05_Text_seihinkg.Text) > 1.79769313486231E+308)) Then
+                    If ((CDbl(F05_Text_seihinkg.UnformatedText()) < -4.94065645841247E-324) Or (CDbl(F05_Text_seihinkg.UnformatedText()) > 1.79769313486231E+308)) Then
                         EMsg.Eco_MsgBox_Cri("数値入力項目の値が不正です。")
                         F05_Text_seihinkg.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
                         F05_Text_seihinkg.Focus()
@@ -965,12 +967,12 @@ Partial Public Class F05_製品概要
             End If
             Case "F05_Text_housou"
             If F05_Text_housou.UnformatedText() <> "" Then
-                If Not IsNumeric(Double.Parse(F05_Text_housou.Text)) Then
+                If Not IsNumeric(F05_Text_housou.UnformatedText()) Then
                     EMsg.Eco_MsgBox_Cri("数値入力項目の値が不正です。")
                     F05_Text_housou.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
                     F05_Text_housou.Focus()
                 Else
-                    If ((Double.Parse(F05_Text_housou.Text) < -4.94065645841247E-324) Or (Double.Parse(F05_Text_housou.Text) > 1.79769313486231E+308)) Then
+                    If ((CDbl(F05_Text_housou.UnformatedText()) < -4.94065645841247E-324) Or (CDbl(F05_Text_housou.UnformatedText()) > 1.79769313486231E+308)) Then
                         EMsg.Eco_MsgBox_Cri("数値入力項目の値が不正です。")
                         F05_Text_housou.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
                         F05_Text_housou.Focus()
@@ -979,12 +981,12 @@ Partial Public Class F05_製品概要
             End If
             Case "F05_Text_zentai"
             If F05_Text_zentai.UnformatedText() <> "" Then
-                If Not IsNumeric(Double.Parse(F05_Text_zentai.Text)) Then
+                If Not IsNumeric(F05_Text_zentai.UnformatedText()) Then
                     EMsg.Eco_MsgBox_Cri("数値入力項目の値が不正です。")
                     F05_Text_zentai.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
                     F05_Text_zentai.Focus()
                 Else
-                    If ((Double.Parse(F05_Text_zentai.Text) < -4.94065645841247E-324) Or (Double.Parse(F05_Text_zentai.Text) > 1.79769313486231E+308)) Then
+                    If ((CDbl(F05_Text_zentai.UnformatedText()) < -4.94065645841247E-324) Or (CDbl(F05_Text_zentai.UnformatedText()) > 1.79769313486231E+308)) Then
                         EMsg.Eco_MsgBox_Cri("数値入力項目の値が不正です。")
                         F05_Text_zentai.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
                         F05_Text_zentai.Focus()

@@ -88,8 +88,10 @@ Public Class 制限文字
         rs.Open(sSQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 
         ' Moving to the end and back lets RecordCount report every row before the array is sized.
-        rs.MoveLast()
-        rs.MoveFirst()
+        If Not (rs.EOF) Then
+            rs.MoveLast()
+            rs.MoveFirst()
+        End If
         ' ReDim(n) gives indexes 0 to n. Codes are stored from index 1, so 3 rows give an array of
         ' 0 to 3 and NG_Str_Cnt 3.
         ReDim NG_Str_Code(rs.RecordCount)

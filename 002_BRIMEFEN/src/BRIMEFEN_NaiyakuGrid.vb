@@ -15,7 +15,7 @@ Public Class 内訳グリッド共通処理
 	
 	Sub Col_Width_Change(ByRef Cange_Grid As C1.Win.C1FlexGrid.C1FlexGrid, ByRef Col As Integer, ByVal Width_Size As Integer)
 		Cange_Grid.Col = Col
-		Cange_Grid.Cols(0).Width = Width_Size
+		Cange_Grid.Cols(Col).Width = Width_Size
 	End Sub
 	
 	''' <summary>

@@ -75,7 +75,7 @@ Partial Public Class BrimefenMain
 			'起動中の重複をチェック
 			If (Not mu.WaitOne(0, False)) Then
 				EMsg.Eco_MsgBox_Cri("既にシステムが起動されています。")
-				Exit While
+				Exit Sub
 			End If
 
 			'========================================================================

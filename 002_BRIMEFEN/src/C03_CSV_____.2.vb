@@ -100,6 +100,7 @@ Public Class C03_CSVインポート
         End_Address = Work_Cell.Address(False, False, Excel.XlReferenceStyle.xlA1)
         MRComObject(Work_Cell)
 
+        MRComObject(Cells_Range)
         Cells_Range = mysheet.Range(Start_Address & ":" & End_Address)
 
         Return Cells_Range

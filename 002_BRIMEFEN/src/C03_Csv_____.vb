@@ -1613,6 +1613,8 @@ Partial Public Class C03_Csvデータ取込
             y = y + 1
         Next
 
+        Sql_DS.Close()
+
         '物流関連・・・MenuStrip1_ItemClickedで処理していない。
         Select Case Grid_No
             Case 1
@@ -1803,6 +1805,8 @@ Partial Public Class C03_Csvデータ取込
                     kakushi_kubun = "2"
                     Sql_DS.Close()
                     Hit_Flg = True
+                Else
+                    Sql_DS.Close()
                 End If
             Else
                 kakushi_mesyo_code = Sql_DS.Fields(0).Value

@@ -275,6 +275,7 @@ Public Class C03_製品用
         Try
             RecordSet.Open(str, EcoMDB.Conect, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             製品DS項目データを取得_RecordCount = RecordSet.Fields("数").Value
+            RecordSet.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -699,7 +700,9 @@ Public Class C03_製品用
                 ' Each total goes to the column whose row-2 key matches. A key with no matching
                 ' column is dropped.
                 If Null_Check(Rec.Fields(1)) = 製品用画面.F03_Grid_加工形態合計.GetData(2, i) Then
-                    製品用画面.F03_Grid_加工形態合計.SetData(1, i, Format_Number(CStr(Rec.Fields(0).Value)))
+                    If Not IsDBNull(Rec.Fields(0).Value) Then
+                        製品用画面.F03_Grid_加工形態合計.SetData(1, i, Format_Number(CStr(Rec.Fields(0).Value)))
+                    End If
                     Exit Do
                 End If
                 i = i + 1
@@ -723,7 +726,9 @@ Public Class C03_製品用
             Do While i <= 製品用画面.F03_Grid_組立形態合計.Cols.Count - 1
                 ' As with processing, an assembly key with no matching column is dropped.
                 If Null_Check(Rec.Fields(1)) = 製品用画面.F03_Grid_組立形態合計.GetData(2, i) Then
-                    製品用画面.F03_Grid_組立形態合計.SetData(1, i, Format_Number(CStr(Rec.Fields(0).Value)))
+                    If Not IsDBNull(Rec.Fields(0).Value) Then
+                        製品用画面.F03_Grid_組立形態合計.SetData(1, i, Format_Number(CStr(Rec.Fields(0).Value)))
+                    End If
                     Exit Do
                 End If
                 i = i + 1

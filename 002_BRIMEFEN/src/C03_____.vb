@@ -14,7 +14,7 @@ Public Class C03_画面共通
         Dim conv_str As String
 
         Bn = ""
-        If IsDBNull(w_str) Then
+        If w_str Is Nothing OrElse IsDBNull(w_str) Then
             Exit Function
         End If
 
@@ -27,6 +27,9 @@ Public Class C03_画面共通
             w_byte = sjis.GetBytes(w_str)                   '変換したい文字列を変換前のByte配列型へ変換
             '↓文字列を取得するとき、指定された文字コードの第何バイト目から取得するか、取得するバイト数を指定
             conv_str = sjis.GetString(w_byte, 0, N)    'sjis(ShiftJIS)からUnicodeへと変換。'
+            If conv_str.Length > 0 AndAlso conv_str.Length <= w_str.Length AndAlso sjis.GetByteCount(w_str.Substring(0, conv_str.Length)) > N Then
+                conv_str = conv_str.Substring(0, conv_str.Length - 1)
+            End If
             w_byte = Enc.GetBytes(conv_str)
 
             Return Enc.GetString(w_byte)

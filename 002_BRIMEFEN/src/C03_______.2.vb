@@ -450,7 +450,6 @@ Public Class C03_製造サイト用
 				rs.Fields(0).Value = p.Product_Data.Gai_No '製品分類NO
 				rs.Fields(1).Value = p.F04_Combo_meisyou_NO.Items.Item(p.F03_Combo_シート名称.SelectedIndex) 'サイト用シート名称NO
 				rs.Fields(2).Value = time '行番号
-				rs.Fields(3).Value = p.F04_Grid_配分一覧.GetData(i, 3) '配分項目NO
 				If IsNumeric(p.F04_Grid_配分一覧.GetData(i, 3)) = True Then
 					rs.Fields(3).Value = p.F04_Grid_配分一覧.GetData(i, 3) '項目NO
 				End If
@@ -583,6 +582,7 @@ Public Class C03_製造サイト用
 		strSQL = strSQL & "FROM TT_サイト用シート_サイト" & strTable(SW)
 		rs = New ADODB.Recordset
 		rs.Open(strSQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+		Try
 		For Rows = 1 To GridObj.Rows.Count - 1
 			If Len(GridObj.GetData(Rows, 0)) > 0 Then
 				rs.AddNew()
@@ -650,7 +650,7 @@ Public Class C03_製造サイト用
 						Y = Y & " WHERE インベントリキー Like '" & Replace(InvKey, "'", "''") & "%'"
 						st_rs = New ADODB.Recordset
 						st_rs.Open(Y, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-						If st_rs.RecordCount <> 0 Then
+						If Not IsDBNull(st_rs.Fields(0).Value) Then
 							' The new inventory entry takes one past the highest シーケンスNO under the
 							' same prefix. For example, a highest value of 7 gives 8.
 							Max_Seq = st_rs.Fields(0).Value + 1
@@ -722,11 +722,14 @@ Public Class C03_製造サイト用
 						Y = Y & " UPDATE TM_特性化係数選択 SET TM_特性化係数選択.選択区分 = 1"
 						Y = Y & " WHERE 特性化係数キー = '" & Replace(CStr(GridObj.GetData(Rows, 12)), "'", "''") & "'"
 						EcoMDB.Conect.Execute(Y)
+						rs.Fields(4).Value = "2" '区分
+						rs.Fields(5).Value = NewInvKey
+						GridObj.SetData(Rows, 11, "2")
+						GridObj.SetData(Rows, 12, NewInvKey)
+					Else
+						rs.Fields(4).Value = GridObj.GetData(Rows, 11) '区分
+						rs.Fields(5).Value = GridObj.GetData(Rows, 12)
 					End If
-					rs.Fields(4).Value = "2" '区分
-					rs.Fields(5).Value = NewInvKey
-					GridObj.SetData(Rows, 11, "2")
-					GridObj.SetData(Rows, 12, NewInvKey)
 				Else
 					If Not GridObj.GetData(Rows, 11) = "" And IsNumeric(GridObj.GetData(Rows, 11)) = True Then
 						rs.Fields(4).Value = GridObj.GetData(Rows, 11) '区分
@@ -753,12 +756,12 @@ Public Class C03_製造サイト用
 				If Len(GridObj.GetData(Rows, 13)) = 0 Then
 					rs.Fields(10).Value = System.DBNull.Value '補足説明
 				Else
-					rs.Fields(10).Value = _Q(GridObj.GetData(Rows, 13)) '補足説明
+					rs.Fields(10).Value = GridObj.GetData(Rows, 13) '補足説明
 				End If
 				If Len(GridObj.GetData(Rows, 9)) = 0 Then
 					rs.Fields(11).Value = System.DBNull.Value '配分方法
 				Else
-					rs.Fields(11).Value = _Q(GridObj.GetData(Rows, 9)) '配分方法
+					rs.Fields(11).Value = GridObj.GetData(Rows, 9) '配分方法
 				End If
 				If Len(GridObj.GetData(Rows, 10)) = 0 Then
 					rs.Fields(12).Value = System.DBNull.Value '配分選択NO
@@ -770,7 +773,12 @@ Public Class C03_製造サイト用
 			End If
 		Next 
 		
-		rs.Close()
+		Finally
+			If rs.EditMode = ADODB.EditModeEnum.adEditAdd Then
+				rs.CancelUpdate()
+			End If
+			rs.Close()
+		End Try
 	End Function
 	
 	''' <summary>

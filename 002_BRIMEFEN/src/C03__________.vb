@@ -348,7 +348,7 @@ Public Class C03_内訳データ入力共通
 
         ' Only the first column of the first row is used. When no row matches, "" is returned.
         If AdoR.EOF <> True Then
-            SEL = AdoR.Fields(0).Value
+            SEL = Null_Check(AdoR.Fields(0))
         Else
             SEL = ""
         End If

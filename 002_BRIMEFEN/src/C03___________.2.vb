@@ -136,6 +136,15 @@ Partial Public Class C03_サイト用配分項目選択
 		'********** 登録処理 **********
 		Buf = CStr(Fn.F03_List_EntryList_サイト用.Items.Item(Fn.F03_List_EntryList_サイト用.SelectedIndex))
 
+		For I = 0 To F04_Grid_配分一覧.Rows.Count - 1
+			If Fn.F03_Text_EntryText_サイト用.Text <> Buf AndAlso F04_Grid_配分一覧.GetData(I, 2) = Fn.F03_Text_EntryText_サイト用.Text Then
+				EMsg.Eco_MsgBox_Cri("入力されたデータは既に存在します。")
+				Fn.F03_Text_EntryText_サイト用.Focus()
+				Fn.F03_Text_EntryText_サイト用.BackColor = System.Drawing.ColorTranslator.FromOle(&HFF)
+				Exit Sub
+			End If
+		Next 
+
 		'項目One Tow Grid対応
 		For I = 0 To F04_Grid_配分一覧.Rows.Count - 1
 			' Every grid row holding the old name is renamed, not just the first.

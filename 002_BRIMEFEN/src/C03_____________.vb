@@ -365,6 +365,7 @@ Public Class C03_内訳データ入力_部組操作
         Else
             Get_シートNo = -1
         End If
+        rs_rs.Close()
 
     End Function
 End Class

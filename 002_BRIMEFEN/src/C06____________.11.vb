@@ -268,7 +268,7 @@ Partial Public Class C06_ラベル作成用データ計算
             ' category names used in the other sections.
             If w_record_count <> 1 Then
                 sql = " INSERT INTO TW730_製品ﾃﾞｰﾀｼｰﾄ_物流 ( " & CsvDataBuff & " )"
-                sql = sql & " SELECT " & Product_Data.Gai_No & ",'" & Replace(区分, "'", "''") & "','" & Replace(キー, "'", "''") & "','" & Replace(項目, "'", "''") & "','" & Replace(strWK, "'", "''") & "'," & Null_Check(kmRs1.Fields(4)) & ",'',"
+                sql = sql & " SELECT " & Product_Data.Gai_No & ",'" & Replace(区分, "'", "''") & "','" & Replace(キー, "'", "''") & "','" & Replace(項目, "'", "''") & "','" & Replace(strWK, "'", "''") & "'," & IIf(Null_Check(kmRs1.Fields(4)) = "", "0", Null_Check(kmRs1.Fields(4))) & ",'',"
                 sql = sql & Null_Check(kmRs1.Fields(2)) & ",'" & Replace(Null_Check(kmRs1.Fields(3)), "'", "''") & "',"
                 sql = sql & T730_Seq_NO
                 EcoMDB.Conect.Execute(sql)

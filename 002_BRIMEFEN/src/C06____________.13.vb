@@ -158,7 +158,7 @@ Partial Public Class C06_ラベル作成用データ計算
                 W_SQL = " INSERT INTO TW750_製品ﾃﾞｰﾀｼｰﾄ_廃棄 ( " & W_Comm & " )"
 
                 W_SQL = W_SQL & " SELECT " & Gai_No & ",'" & Replace(区分, "'", "''") & "','" & Replace(W_Id, "'", "''") & "','" & Replace(内訳項目日本語, "'", "''") & "','" & Replace(内訳項目英語, "'", "''") & "'," & Null_Check(W_Data_Set1.Fields(4)) _
-                    & ",''," & Null_Check(W_Data_Set1.Fields(2)) & ",'" & Replace(Null_Check(W_Data_Set1.Fields(3)), "'", "''") & "'," & T730_Seq_NO
+                    & ",''," & Null_Check(W_Data_Set1.Fields(2)) & ",'" & Replace(Null_Check(W_Data_Set1.Fields(3)), "'", "''") & "'," & Seq_No1
 
                 EcoMDB.Conect.Execute(W_SQL)
 
@@ -170,10 +170,10 @@ Partial Public Class C06_ラベル作成用データ計算
             End If
 
             W_Data_Set1.MoveNext()
-            ' T730_Seq_NO advances for skipped rows too, so staged rows are five apart. Starting
-            ' at 100, the fifth row is staged with 104 and the tenth with 109. This counter
-            ' continues from its current value and is separate from Seq_No1.
-            T730_Seq_NO = T730_Seq_NO + 1
+            ' Seq_No1 advances for skipped rows too, so staged rows are five apart. Starting
+            ' at 100, the fifth row is staged with 104 and the tenth with 109. The numbering
+            ' continues from the blocks before and into the blocks after.
+            Seq_No1 = Seq_No1 + 1
         Loop
         W_Data_Set1.Close()
 

@@ -349,7 +349,7 @@ Class C06_Table計算
 
     ''' <summary>
     ''' Rebuilds T900 and T910 from scratch and exports both as T900.TXT and T910.TXT. If either
-    ''' delete fails, it exits before inserting or exporting anything, so the old table contents and
+    ''' delete fails, it raises an error before inserting or exporting anything, so the old table contents and
     ''' the old files are left as they were.
     ''' </summary>
     Public Sub T9XX_Table_Add()
@@ -369,10 +369,10 @@ Class C06_Table計算
 
         '
         If Not Me.Table_Data_Delete("T900_更新履歴管理表情報") Then
-            Exit Sub
+            Throw New ApplicationException("T900_更新履歴管理表情報 のデータを削除できませんでした。")
         End If
         If Not Me.Table_Data_Delete("T910_更新履歴管理表データ") Then
-            Exit Sub
+            Throw New ApplicationException("T910_更新履歴管理表データ のデータを削除できませんでした。")
         End If
 
         ' S_NO runs on without a break across the six sheet tables, in the order product, site,

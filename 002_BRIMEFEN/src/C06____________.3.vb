@@ -183,7 +183,11 @@ Partial Public Class C06_リサイクル用データ計算
             SQL = " INSERT INTO TW720_製品ﾃﾞｰﾀｼｰﾄ_ｻｲﾄ_消費 ( " & DS_FIELD & " )"
 
             ' Here the category name columns come from TM_サイト消耗品分類, not from TM_データ区分.
-            SQL = SQL & " SELECT " & Product_Data.Gai_No & ",'" & Replace(Null_Check(rs1.Fields(0)), "'", "''") & "','" & Replace(Null_Check(rs1.Fields(1)), "'", "''") & "','" & Replace(施設消耗品_日本語区分, "'", "''") & "','" & Replace(施設消耗品_日本語項目, "'", "''") & "'," & Null_Check(rs1.Fields(4)) & ",''," & Null_Check(rs1.Fields(2)) & ",'" & Replace(Null_Check(rs1.Fields(3)), "'", "''") & "'," & Sequence
+            If Null_Check(rs1.Fields(4)) = "" Then
+                SQL = SQL & " SELECT " & Product_Data.Gai_No & ",'" & Replace(Null_Check(rs1.Fields(0)), "'", "''") & "','" & Replace(Null_Check(rs1.Fields(1)), "'", "''") & "','" & Replace(施設消耗品_日本語区分, "'", "''") & "','" & Replace(施設消耗品_日本語項目, "'", "''") & "',0,''," & Null_Check(rs1.Fields(2)) & ",'" & Replace(Null_Check(rs1.Fields(3)), "'", "''") & "'," & Sequence
+            Else
+                SQL = SQL & " SELECT " & Product_Data.Gai_No & ",'" & Replace(Null_Check(rs1.Fields(0)), "'", "''") & "','" & Replace(Null_Check(rs1.Fields(1)), "'", "''") & "','" & Replace(施設消耗品_日本語区分, "'", "''") & "','" & Replace(施設消耗品_日本語項目, "'", "''") & "'," & Null_Check(rs1.Fields(4)) & ",''," & Null_Check(rs1.Fields(2)) & ",'" & Replace(Null_Check(rs1.Fields(3)), "'", "''") & "'," & Sequence
+            End If
 
             EcoMDB.Conect.Execute(SQL)
 

@@ -290,9 +290,9 @@ Partial Public Class C06_リサイクル用データ計算
 				SQL = SQL & ",''" '説明
 				SQL = SQL & "," & Null_Check(WK_Rec.Fields(2)) '区分
 				SQL = SQL & ",'" & Replace(Null_Check(WK_Rec.Fields(3)), "'", "''") & "'," 'キー
-				' These rows take their sequence from T730_Seq_NO, not Group_SEQ, so their place
-				' in the final order depends on that field's value on entry.
-				SQL = SQL & CStr(T730_Seq_NO) 'シーケンスNO
+				' These rows take their sequence from Group_SEQ, so they keep their place in the
+				' final order after the earlier passes.
+				SQL = SQL & CStr(Group_SEQ) 'シーケンスNO
 				
 				EcoMDB.Conect.Execute(SQL)
 			End If
@@ -303,9 +303,9 @@ Partial Public Class C06_リサイクル用データ計算
 				Grp_Cnt = Grp_Cnt + 1
 			End If
 			WK_Rec.MoveNext()
-			' T730_Seq_NO is a class field, not reset here, and rises on every row, written or
-			' not. If it starts at 100, rows 5 and 10 get 104 and 109, and it ends at 112.
-			T730_Seq_NO = T730_Seq_NO + 1
+			' Group_SEQ rises on every row, written or not, so the written rows keep their
+			' relative order.
+			Group_SEQ = Group_SEQ + 1
 		End While
 		WK_Rec.Close()
 		

@@ -42,8 +42,8 @@ Public Class C06_ラベル作成用データ表示
         Try
             ' Each copy overwrites (True) the workbook of the same name in the model folder, so
             ' anything filled into it earlier is lost. All copies share one Try and run in this
-            ' order. The first failure stops the later copies, keeps the earlier ones, and is not
-            ' reported. If the model folder does not exist, every copy fails silently.
+            ' order. The first failure stops the later copies, keeps the earlier ones, and is
+            ' reported in a message. If the model folder does not exist, the first copy fails.
             System.IO.File.Copy(Get_Path() & "\..\excel\sample\ＰＥＡＤ日本語.xls", _
                                 User_Path(katashikiName) & "\ＰＥＡＤ日本語.xls", True)
 
@@ -77,7 +77,8 @@ Public Class C06_ラベル作成用データ表示
 
         Catch ex As Exception
 
-            ''エラーの場合は何もしない
+            ''エラーの場合はメッセージを表示する
+            EMsg.Eco_MsgBox_Cri("ファイルの更新に失敗しました。" & vbCrLf & ex.Message)
 
         End Try
 
@@ -129,7 +130,8 @@ Public Class C06_ラベル作成用データ表示
     Public Function ＰＥＡＤシート_L170_複写(ByVal Sheet_Name As String, ByVal 形式_Name As String, ByVal Grf_flg As Boolean, Optional ByRef prog As WaitDialog = Nothing) As Boolean
 
         ' With On Error Resume Next, no statement below raises to the caller. Failures are seen
-        ' only through Err.Number after the rename, the BRIMEFEN_Dir results and getIsDisposedErr.
+        ' only through Err.Number after the rename and the macro run, the BRIMEFEN_Dir results and
+        ' getIsDisposedErr.
         ' The result stays False unless the last check passes.
         On Error Resume Next
 
@@ -198,6 +200,7 @@ Public Class C06_ラベル作成用データ表示
         SaveSetting("BRIMEFEN", "PROG", "CALLKIND", "ラベル作成")
 
         Dim excelope As Excel_Operation
+        Err.Clear()
         excelope = New Excel_Operation(prg_Path)
 
         With excelope.Pr_xlApp
@@ -207,9 +210,8 @@ Public Class C06_ラベル作成用データ表示
             ' Dispose.
             .Visible = False
             .DisplayAlerts = False
-            ' Under On Error Resume Next a failure inside Run is skipped. The result below
-            ' therefore depends only on getIsDisposedErr, not on whether the macro finished its
-            ' work.
+            ' Under On Error Resume Next a failure inside Run is skipped but leaves Err.Number
+            ' set, and the result below is False in that case.
             .Run("Auto_Open1")
 
             .DisplayAlerts = True
@@ -222,7 +224,7 @@ Public Class C06_ラベル作成用データ表示
         ' under load and asked to run the calculation again, and the function returns False.
         If excelope.getIsDisposedErr = False Then
 
-            ＰＥＡＤシート_L170_複写 = True
+            ＰＥＡＤシート_L170_複写 = (Err.Number = 0)
 
         Else
 

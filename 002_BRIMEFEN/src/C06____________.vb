@@ -79,6 +79,7 @@ Public Class C06_リサイクル用データ表示
         ' values between runs. Methods that skip GRAPH and CALLKIND therefore leave the values
         ' from the previous call in the registry.
         SaveSetting("BRIMEFEN", "PROG", "CALLKIND", "ラベル作成")
+        Err.Clear()
         xls = New Excel_Operation(Prog_Name)
         ' The instance stays hidden, and alerts are turned off for the run, so no prompt waits for
         ' an answer in a window nobody can see.
@@ -88,13 +89,14 @@ Public Class C06_リサイクル用データ表示
         ' Alerts are turned back on before the instance is disposed.
         xls.Pr_xlApp.DisplayAlerts = True
         xls.Dispose()
-        ' Errors from Run are swallowed by On Error Resume Next. The result depends only on
-        ' whether Dispose reported an error.
-        If xls.getIsDisposedErr = False Then
+        ' Errors from starting Excel or from Run are kept in Err.Number by On Error Resume Next.
+        ' The result depends on that and on whether Dispose reported an error.
+        If Err.Number = 0 AndAlso xls.getIsDisposedErr = False Then
             ＰＥＡＤシート_R170_複写 = True
             Exit Function
         End If
-        ' Reached only when disposal reported an error.
+        ' Reached when Excel or the macro failed, or disposal reported an error.
+        Err.Clear()
         Call Publication.EMsg.Eco_MsgBox_Cri(prog, "PCに負荷がかかっている為、処理を一時的に終了いたしました。" & vbCrLf & "再度、計算処理を行ってください。" & vbCrLf & "ファイル名：ＰＥＡＤ日本語.xls")
     End Function
 

@@ -220,7 +220,7 @@ Friend Class C06_ラベル作成用データ計算_Table0
 				' kg.
 				If RS1.EOF = False Then
 					Hyoji_Type = 0
-					Genni_Type = RS1.Fields(0).Value
+					If Not IsDBNull(RS1.Fields(0).Value) Then Genni_Type = RS1.Fields(0).Value
 				End If
 				RS1.Close()
 				

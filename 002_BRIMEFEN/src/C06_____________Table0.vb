@@ -251,7 +251,7 @@ SQL = SQL & ")))" & vbCrLf
 			End If
 
 			If Rs2.EOF = False Then
-				Atai_U = Rs2.Fields(0).Value
+				If Not IsDBNull(Rs2.Fields(0).Value) Then Atai_U = Rs2.Fields(0).Value
 			End If
 
 			Rs2.Close()

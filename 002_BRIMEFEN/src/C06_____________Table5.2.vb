@@ -929,6 +929,8 @@ Partial Friend Class C06_リサイクル用データ計算_Table5
                     Record2(5) = Value
                     Record2(6) = "直接"
                     Call 計算Table_LCI.T5XX_Table_Insert(2, "T531_LCI_値1", Record2)
+                Else
+                    RSWTM2.Close()
                 End If
 
                 SQL_Sentence = "SELECT Sum(値),COUNT(*) From TW531_LCI_値1 WHERE 区分 = " & RSWTM.Fields(1).Value & " AND キー = '" & Replace(Genn_Key, "'", "''") & "' AND 影響種別='間接'"
@@ -942,10 +944,15 @@ Partial Friend Class C06_リサイクル用データ計算_Table5
                     End If
                     RSWTM3.Close()
 
+                    Record2(1) = Product_Data.Gai_No
+                    Record2(2) = RSWTM.Fields(1).Value
+                    Record2(3) = T5_Seq_No
                     Record2(4) = iPage
                     Record2(5) = Value1
                     Record2(6) = "間接"
                     Call 計算Table_LCI.T5XX_Table_Insert(2, "T531_LCI_値1", Record2)
+                Else
+                    RSWTM3.Close()
                 End If
             End If
 

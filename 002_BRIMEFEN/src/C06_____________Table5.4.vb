@@ -601,7 +601,7 @@ Partial Class C06_リサイクル用データ計算_Table5
                 SQL = "INSERT INTO TW533_LCI_値3 (製品分類NO,区分,キー,値,影響種別)"
                 SQL = SQL & " VALUES("
                 SQL = SQL & Product_Data.Gai_No & ", "
-                SQL = SQL & Buturyu_Open.Fields(1).Value & ", "
+                SQL = SQL & Gentani_Key & ", "
                 SQL = SQL & "'" & Sql_Text(Buturyu_Open.Fields(2).Value) & "', "
                 If Null_Check(Siyou_Open.Fields(0)) = "" Then
                     SQL = SQL & "0"
@@ -1223,6 +1223,12 @@ Partial Class C06_リサイクル用データ計算_Table5
                     x = 計算Table_LCI.InventorySeqGet(Gentani_Key, Product_Data.Gai_No)
                 End If
 
+                Temp533(1) = CStr(Product_Data.Gai_No)
+                Temp533(2) = Gentanitable_Open.Fields(1).Value
+                ' For 区分 1 and 2 the vertical sequence is x and the horizontal one is the
+                ' shared R_1.
+                Temp533(3) = CStr(x)
+                Temp533(4) = CStr(R_1)
                 ' COUNT(*) tells a key with no direct rows apart from one whose rows sum to zero.
                 ' Nothing is written in the first case, and a null sum is written as 0.
                 SQL = "SELECT Sum(値),COUNT(*) From TW533_LCI_値3 WHERE 区分 = " & Gentanitable_Open.Fields(1).Value & " AND キー = '" & Sql_Text(Gentani_Key) & "' AND 影響種別='直接'"
@@ -1234,18 +1240,12 @@ Partial Class C06_リサイクル用データ計算_Table5
                     Else
                         Seikeika = 0
                     End If
-                    Kansetu_Open.Close()
 
-                    Temp533(1) = CStr(Product_Data.Gai_No)
-                    Temp533(2) = Gentanitable_Open.Fields(1).Value
-                    ' For 区分 1 and 2 the vertical sequence is x and the horizontal one is the
-                    ' shared R_1.
-                    Temp533(3) = CStr(x)
-                    Temp533(4) = CStr(R_1)
                     Temp533(5) = CStr(Seikeika)
                     Temp533(6) = CStr("直接")
                     計算Table_LCI.T5XX_Table_Insert(2, "T533_LCI_値3", Temp533)
                 End If
+                Kansetu_Open.Close()
                 SQL = "SELECT Sum(値),COUNT(*) From TW533_LCI_値3 WHERE 区分 = " & Gentanitable_Open.Fields(1).Value & " AND キー = '" & Sql_Text(Gentani_Key) & "' AND 影響種別='間接'"
                 Kansetu_Open = New ADODB.Recordset
                 Kansetu_Open.Open(SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, 1)
@@ -1255,11 +1255,11 @@ Partial Class C06_リサイクル用データ計算_Table5
                     Else
                         Kansetu = 0
                     End If
-                    Kansetu_Open.Close()
                     Temp533(5) = CStr(Kansetu)
                     Temp533(6) = CStr("間接")
                     計算Table_LCI.T5XX_Table_Insert(2, "T533_LCI_値3", Temp533)
                 End If
+                Kansetu_Open.Close()
             End If
             ' R_1 is the horizontal sequence. It advances only after a 区分 0 key, so every 区分 1 and
             ' 2 value shares the column after the last unit key. In the example above, c1 and c2

@@ -1273,6 +1273,8 @@ Partial Class C06_リサイクル用データ計算_Table5
 
                     計算Table_LCI.T5XX_Table_Insert(2, "T534_LCI_値4", Kon_Sichu)
 
+                Else
+                    RecT4_2.Close()
                 End If
 
                 SQL = "SELECT Sum(値),COUNT(*) From TW534_LCI_値4 WHERE 区分 = " & RecT4.Fields(1).Value & " AND " & "キー = '" & Temp_HANI & "' AND 影響種別='間接'"
@@ -1287,13 +1289,19 @@ Partial Class C06_リサイクル用データ計算_Table5
                     End If
                     RecT4_2.Close()
 
-                    ' Kon_Sichu 1 to 4 are set only in the direct branch above, and this insert
-                    ' reuses whatever they currently hold.
+                    ' Kon_Sichu 1 to 4 are set here as well, so this insert does not depend on
+                    ' the direct branch above.
+                    Kon_Sichu(1) = Product_Data.Gai_No
+                    Kon_Sichu(2) = RecT4.Fields(1).Value
+                    Kon_Sichu(3) = Seq
+                    Kon_Sichu(4) = Count
                     Kon_Sichu(5) = Temp4
                     Kon_Sichu(6) = "間接"
 
                     計算Table_LCI.T5XX_Table_Insert(2, "T534_LCI_値4", Kon_Sichu)
 
+                Else
+                    RecT4_2.Close()
                 End If
             End If
 

@@ -810,7 +810,7 @@ Partial Class C06_リサイクル用データ計算_Table5
 
                 wSQL = "INSERT INTO TW535_LCI_値5 (製品分類NO,区分,キー,値,影響種別)"
                 wSQL = wSQL & " VALUES(" & Gai_No & ", "
-                wSQL = wSQL & wRecordset.Fields(1).Value & ", "
+                wSQL = wSQL & wKaisou & ", "
                 wSQL = wSQL & "'" & wRecordset.Fields(2).Value & "', "
                 If Null_Check(wRecordset2.Fields(0)) = "" Then
                     wSQL = wSQL & "0"
@@ -1073,7 +1073,7 @@ Partial Class C06_リサイクル用データ計算_Table5
                 wSQL = wSQL & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 wSQL = wSQL & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 wSQL = wSQL & ")))" & vbCrLf
-                wSQL = wSQL & " ORDER BY TM_インベントリ.インベントリキー"
+                wSQL = wSQL & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
 
                 wRecordset2 = New ADODB.Recordset
                 wRecordset2.Open(wSQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdText)
@@ -1223,7 +1223,6 @@ Partial Class C06_リサイクル用データ計算_Table5
                     Else
                         wRyou = 0
                     End If
-                    wRecordset2.Close()
 
                     wHensuu2(1) = Gai_No
                     wHensuu2(2) = wRecordset.Fields(1).Value
@@ -1234,6 +1233,7 @@ Partial Class C06_リサイクル用データ計算_Table5
 
                     Call 計算Table_LCI.T5XX_Table_Insert(2, "T535_LCI_値5", wHensuu2)
                 End If
+                wRecordset2.Close()
 
 
                 wSQL = "SELECT Sum(値),COUNT(*) From TW535_LCI_値5 WHERE 区分 = " & wRecordset.Fields(1).Value & " AND キー = '" & wGenKey & "' AND 影響種別='間接'"
@@ -1246,13 +1246,17 @@ Partial Class C06_リサイクル用データ計算_Table5
                     Else
                         wSeikei = 0
                     End If
-                    wRecordset2.Close()
 
+                    wHensuu2(1) = Gai_No
+                    wHensuu2(2) = wRecordset.Fields(1).Value
+                    wHensuu2(3) = CStr(wGyo)
+                    wHensuu2(4) = CStr(wGyo2)
                     wHensuu2(5) = CStr(wSeikei)
                     wHensuu2(6) = "間接"
 
                     Call 計算Table_LCI.T5XX_Table_Insert(2, "T535_LCI_値5", wHensuu2)
                 End If
+                wRecordset2.Close()
 
             End If
             ' wGyo2 advances only after a 区分 0 row, so every 区分 1 and 2 key shares the column

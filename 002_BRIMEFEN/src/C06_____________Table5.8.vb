@@ -727,7 +727,7 @@ Friend Partial Class C06_ラベル作成用データ計算_Table5
                 Sql_Text = CStr((Sql_Text & " From TM_原単位") & " WHERE 原単位キー = '" & Code_Key & "'")
                 EcoMDB.Conect.Execute(Sql_Text)
                 Sql_Text = " SELECT TW521_531_LCI_縦軸シーケンスNO1.値"
-                ' The left join keeps every inventory row in key order. Inventories the current
+                ' The left join keeps every inventory row in code order. Inventories the current
                 ' factor does not cover come back with a Null 値; they are skipped below but still
                 ' take a position.
                 Sql_Text = Sql_Text & " FROM TM_インベントリ LEFT JOIN TW521_531_LCI_縦軸シーケンスNO1 ON TM_インベントリ.インベントリキー = TW521_531_LCI_縦軸シーケンスNO1.インベントリキー"
@@ -745,7 +745,7 @@ Friend Partial Class C06_ラベル作成用データ計算_Table5
                 Sql_Text = (Sql_Text & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf)
                 Sql_Text = (Sql_Text & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf)
                 Sql_Text = Sql_Text & ")))" & vbCrLf
-                Sql_Text = CStr(Sql_Text & " ORDER BY TM_インベントリ.インベントリキー")
+                Sql_Text = CStr(Sql_Text & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO")
                 R = New ADODB.Recordset
                 R.Open(Sql_Text, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, 1)
                 Tate = 1

@@ -1039,7 +1039,7 @@ Partial Friend Class C06_ラベル作成用データ計算_Table5
 				S1 = S1 & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
 				S1 = S1 & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
 				S1 = S1 & ")))" & vbCrLf
-				S1 = S1 & " ORDER BY TM_インベントリ.インベントリキー"
+				S1 = S1 & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
 				rs2 = New ADODB.Recordset
 				rs2.Open(S1, EcoMDB.Conect, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly, CommandTypeEnum.adCmdText)
 				j = 1

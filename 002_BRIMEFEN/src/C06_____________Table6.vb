@@ -34,15 +34,15 @@ Friend Class C06_ラベル作成用データ計算_Table6
 		
 		Dim Fields As String
 		Dim SQL As String
-        ' Each count is held in a Short, so a value above 32767 overflows on assignment.
-        Dim T021_Cnt As Short
-        Dim T032_Cnt As Short
-        Dim T031_Cnt As Short
-        Dim T621_Cnt As Short
-        Dim T622_Cnt As Short
-        Dim T623_Cnt As Short
-        Dim T624_Cnt As Short
-        Dim T625_Cnt As Short
+        ' Each count is held in a Long.
+        Dim T021_Cnt As Long
+        Dim T032_Cnt As Long
+        Dim T031_Cnt As Long
+        Dim T621_Cnt As Long
+        Dim T622_Cnt As Long
+        Dim T623_Cnt As Long
+        Dim T624_Cnt As Long
+        Dim T625_Cnt As Long
 		
 		'T610_LCIA_レコード情報の既存データを削除
         Table計算.Table_Data_Delete("T610_LCIA_レコード情報")

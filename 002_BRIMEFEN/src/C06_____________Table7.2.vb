@@ -249,15 +249,20 @@ Friend Class C06_ラベル作成用データ計算_Table7
 
             If SQL <> "" Then
                 RecordSet = New ADODB.Recordset
-                ' No RecordCount check is made here. A key missing from the master table is
-                ' therefore not turned into empty names, as it is in T7XX_Kakou_Kumi_Table_Create.
+                ' A key missing from the master table is turned into empty names, as it is in
+                ' T7XX_Kakou_Kumi_Table_Create.
                 RecordSet.Open(SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdText)
 
                 ' Field 0 of each lookup is the Japanese name, yet it is held in Naiwake_ENM. The
                 ' INSERT then writes Naiwake_ENM to 内訳項目日本語 and Naiwake_NM to 内訳項目英語, so each name
                 ' lands in the matching column even though the variable names are swapped.
-                Naiwake_ENM = Null_Check(RecordSet.Fields(0))
-                Naiwake_NM = Null_Check(RecordSet.Fields(1))
+                If RecordSet.RecordCount <> 0 Then
+                    Naiwake_ENM = Null_Check(RecordSet.Fields(0))
+                    Naiwake_NM = Null_Check(RecordSet.Fields(1))
+                Else
+                    Naiwake_ENM = ""
+                    Naiwake_NM = ""
+                End If
 
                 RecordSet.Close()
             Else
@@ -390,8 +395,13 @@ Friend Class C06_ラベル作成用データ計算_Table7
                 RecordSet = New ADODB.Recordset
                 RecordSet.Open(SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdText)
 
-                Naiwake_ENM = Null_Check(RecordSet.Fields(0))
-                Naiwake_NM = Null_Check(RecordSet.Fields(1))
+                If RecordSet.RecordCount <> 0 Then
+                    Naiwake_ENM = Null_Check(RecordSet.Fields(0))
+                    Naiwake_NM = Null_Check(RecordSet.Fields(1))
+                Else
+                    Naiwake_ENM = ""
+                    Naiwake_NM = ""
+                End If
 
                 RecordSet.Close()
             Else
@@ -407,7 +417,7 @@ Friend Class C06_ラベル作成用データ計算_Table7
             SQL = ""
             SQL = SQL & " INSERT INTO TW750_製品ﾃﾞｰﾀｼｰﾄ_廃棄 ( " & Field_Name & " )"
 
-            SQL = SQL & " SELECT " & Product_Data.Gai_No & ",'" & Sql_Escape(Hinmoku_Cd) & "','" & Sql_Escape(KubunNM) & "','" & Sql_Escape(Naiwake_ENM) & "','" & Sql_Escape(Naiwake_NM) & "'," & Null_Check(All_RecordSet.Fields(4)) & ",''," & Null_Check(All_RecordSet.Fields(2)) & ",'" & Sql_Escape(Null_Check(All_RecordSet.Fields(3))) & "'," & j
+            SQL = SQL & " SELECT " & Product_Data.Gai_No & ",'" & Sql_Escape(Hinmoku_Cd) & "','" & Sql_Escape(KubunNM) & "','" & Sql_Escape(Naiwake_ENM) & "','" & Sql_Escape(Naiwake_NM) & "'," & If(Null_Check(All_RecordSet.Fields(4)) = "", "0", Null_Check(All_RecordSet.Fields(4))) & ",''," & Null_Check(All_RecordSet.Fields(2)) & ",'" & Sql_Escape(Null_Check(All_RecordSet.Fields(3))) & "'," & j
             EcoMDB.Conect.Execute(SQL)
 
             All_RecordSet.MoveNext()

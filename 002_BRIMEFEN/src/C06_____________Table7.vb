@@ -273,8 +273,13 @@ Friend Class C06_リサイクル用データ計算_Table7
             If SQL_Value <> "" Then
                 NM_table_data = New ADODB.Recordset
                 NM_table_data.Open(SQL_Value, EcoMDB.Conect, 1, 3, 1)
-                Key_nm_J = Null_Check(NM_table_data.Fields(0))
-                Key_nm_E = Null_Check(NM_table_data.Fields(1))
+                If NM_table_data.RecordCount <> 0 Then
+                    Key_nm_J = Null_Check(NM_table_data.Fields(0))
+                    Key_nm_E = Null_Check(NM_table_data.Fields(1))
+                Else
+                    Key_nm_J = ""
+                    Key_nm_E = ""
+                End If
                 NM_table_data.Close()
             Else
                 Key_nm_J = ""
@@ -400,8 +405,13 @@ Friend Class C06_リサイクル用データ計算_Table7
             If SQL_Value <> "" Then
                 NM_table_data = New ADODB.Recordset
                 NM_table_data.Open(SQL_Value, EcoMDB.Conect, 1, 3, 1)
-                Key_nm_J = Null_Check(NM_table_data.Fields(0))
-                Key_nm_E = Null_Check(NM_table_data.Fields(1))
+                If NM_table_data.RecordCount <> 0 Then
+                    Key_nm_J = Null_Check(NM_table_data.Fields(0))
+                    Key_nm_E = Null_Check(NM_table_data.Fields(1))
+                Else
+                    Key_nm_J = ""
+                    Key_nm_E = ""
+                End If
                 NM_table_data.Close()
             Else
                 Key_nm_J = ""
@@ -415,7 +425,7 @@ Friend Class C06_リサイクル用データ計算_Table7
             SQL_Value = ""
             SQL_Value = SQL_Value & " INSERT INTO TW750_製品ﾃﾞｰﾀｼｰﾄ_廃棄 ( " & Koumoku & " )"
             ' The summed amount goes in unquoted as a number, next to an empty 説明.
-            SQL_Value = SQL_Value & " SELECT " & Product_Data.Gai_No & ",'" & Sql_Text(KubunNM_J) & "','" & Sql_Text(KubunNM_E) & "','" & Sql_Text(Key_nm_J) & "','" & Sql_Text(Key_nm_E) & "'," & Null_Check(KariNM_table_data.Fields(4)) & ",'',"
+            SQL_Value = SQL_Value & " SELECT " & Product_Data.Gai_No & ",'" & Sql_Text(KubunNM_J) & "','" & Sql_Text(KubunNM_E) & "','" & Sql_Text(Key_nm_J) & "','" & Sql_Text(Key_nm_E) & "'," & If(Null_Check(KariNM_table_data.Fields(4)) = "", "0", Null_Check(KariNM_table_data.Fields(4))) & ",'',"
             SQL_Value = SQL_Value & Null_Check(KariNM_table_data.Fields(2)) & ",'"
             SQL_Value = SQL_Value & Sql_Text(Null_Check(KariNM_table_data.Fields(3))) & "'," & Seq_NO_start
             EcoMDB.Conect.Execute(SQL_Value)

@@ -289,7 +289,7 @@ Friend Class C06_リサイクル用データ計算_Table8
         S_SQL = S_SQL & " T021_インベントリ項目.シーケンスNO"
 
         S_SQL = S_SQL & " From "
-        S_SQL = S_SQL & " TW810_PEIDSシート_素材, "
+        S_SQL = S_SQL & " TW810_PEIDSｼｰﾄ_素材, "
         S_SQL = S_SQL & " T032_特性化係数, "
         S_SQL = S_SQL & " T021_インベントリ項目"
 
@@ -297,7 +297,7 @@ Friend Class C06_リサイクル用データ計算_Table8
         ' These are inner joins. A working row with no factor, or a factor whose key matches no
         ' inventory item of 区分 2, adds nothing. An item with no matches gets no row rather than a
         ' zero.
-        S_SQL = S_SQL & " TW810_PEIDSシート_素材.シーケンスNO = T032_特性化係数.縦軸シーケンスNO And "
+        S_SQL = S_SQL & " TW810_PEIDSｼｰﾄ_素材.シーケンスNO = T032_特性化係数.縦軸シーケンスNO And "
         S_SQL = S_SQL & " T032_特性化係数.特性化係数キー = T021_インベントリ項目.インベントリキー And "
         S_SQL = S_SQL & " T021_インベントリ項目.区分 = 2"
 

@@ -45,9 +45,9 @@ Public Class C07_解析データ表示
 #Region " 初期設定    Private Overloads Sub Pattern_File_Refresh()"
     ''' <summary>
     ''' Overwrites each report template in the model folder with the blank sample of the same name.
-    ''' The first exception ends the sequence silently. Files copied before it are already replaced,
-    ''' the rest keep their old contents, and the caller gets no signal, so the copy order decides
-    ''' what a partial failure resets.
+    ''' The first exception ends the sequence with an error message. Files copied before it are
+    ''' already replaced and the rest keep their old contents, so the copy order decides what a
+    ''' partial failure resets.
     ''' </summary>
     Public Sub Pattern_File_Refresh(ByVal katashikiName As String)
 
@@ -84,7 +84,7 @@ Public Class C07_解析データ表示
             '－－－－－－－　共通エラー処理 　－－－－－－－－－－－
             '　　　　　　　　　呼び出し元で処理する。
 
-            Return
+            EMsg.Eco_MsgBox_Cri("ファイルの更新に失敗しました。" & vbCrLf & ex.Message)
 
         End Try
 
@@ -1773,6 +1773,7 @@ ReportFileUsingCheck_Exit:
                                       & "ファイル名：更新履歴管理表.xls")
                     Return (Ans)
                 End If
+                Ans = True
             Else
                 EMsg.Eco_MsgBox_Cri("PCに負荷がかかっている為、処理を一時的に終了いたしました。" & ControlChars.CrLf & _
                                   "再度、計算処理を行ってください。" & ControlChars.CrLf & "ファイル名：更新履歴管理表.xls")
@@ -1916,6 +1917,7 @@ ReportFileUsingCheck_Exit:
 
         'テキストファイルを読み込む。
         src = New System.IO.StreamReader(FName, System.Text.Encoding.Default)
+        Try
 
         'テキストファイルを一行ずつ読む。
         Do While src.Peek() <> -1
@@ -1924,9 +1926,8 @@ ReportFileUsingCheck_Exit:
             ' array with the CRLF still attached.
             rcd = src.ReadLine().ToString() & vbCrLf
             FList = rcd.Split(vbTab)
-            ' Or and And evaluate both sides, so every line whose first field is not 1 or 2 must
-            ' have at least eight tab-separated fields. This includes blank lines. A shorter line
-            ' raises IndexOutOfRangeException here and aborts the whole read.
+            ' AndAlso stops at the first false test, so column 7 is read only from type 3 lines
+            ' that have at least eight tab-separated fields. Other lines are skipped.
             If FList(0) = "1" Or FList(0) = "2" Then
                 '[Micro TAB]1 [OD TAB]0 [BD TAB]バーチャルプロセス名称 [VD TAB]省略名称１ [PD TAB]単位名称１ [MD TAB]単位数量１ [H TAB]単位名称２ [I TAB]単位数量２ [BR TAB]単位名称３ [BS TAB]単位数量３ [TAB]機能名称 [TAB]省略名称 [CRLF]
                 '[Micro TAB]2 [OD TAB]0 [BD TAB]単位プロセス名称 [VD TAB]省略名称 [CRLF]
@@ -1936,7 +1937,7 @@ ReportFileUsingCheck_Exit:
                 ' The whole record is kept, trailing CRLF included, and split again when the list
                 ' items are built.
                 InvenArray.Add(New String(rcd))
-            ElseIf FList(0) = "3" And FList(7) = "環境排出負荷" Then    'インパクト単位の関連づけテーブル
+            ElseIf FList(0) = "3" AndAlso FList.Length > 7 AndAlso FList(7) = "環境排出負荷" Then    'インパクト単位の関連づけテーブル
                 'データマネージャーによるインパクト項目のみ表示用パターンファイル
                 'に含まれるので、それ以外の情報は読み飛ばす。
                 '[Micro TAB]3 [OD TAB]0 [BD TAB]インパクト 種別	[TAB] バーチャルプロセス単位名称 (インベントリ種別)[VD TAB]間隔 単位名称	[PD TAB] バーチャルプロセス単位数量（インベントリ数量） [MD TAB] 間隔 単位数量	 [ H TAB] (環境排出負荷)	[I TAB]  表示用パターン名称
@@ -1946,10 +1947,18 @@ ReportFileUsingCheck_Exit:
                 ImpacArray.Add(New String(rcd))
             End If
         Loop
+        Finally
+            src.Close()
+        End Try
         ' InvenArray is created only when a type 1 or 2 record is read, and ImpacArray only for a
-        ' matching type 3 record. A pattern file lacking either kind leaves that list Nothing, and
-        ' the ReDim below for it raises NullReferenceException.
-        src.Close()
+        ' matching type 3 record. A list still Nothing here is replaced by an empty one, so the
+        ' ReDim below gives an empty array.
+        If IsNothing(InvenArray) Then
+            InvenArray = New ArrayList
+        End If
+        If IsNothing(ImpacArray) Then
+            ImpacArray = New ArrayList
+        End If
         src = Nothing
 
         'インベントリー用コンボボックスデータ設定

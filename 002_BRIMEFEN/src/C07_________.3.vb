@@ -294,7 +294,7 @@ Partial Public Class C07_解析用データ計算
                 All_Dt = SQL & " SELECT " & Product_Data.Prod_No & ",'" & SQL引用符変換(製品分類NO) & "','" & SQL引用符変換(内訳項目_名) & "','" & SQL引用符変換(内訳英語) & "','" & SQL引用符変換(内訳名) & "'," & Null_Check(DB_Rec.Fields(4))
                 All_Dt = All_Dt & ",''," & Null_Check(DB_Rec.Fields(2))
                 'UPGRADE_WARNING: オブジェクト All_Dt の既定プロパティを解決できませんでした。 詳細は、'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'をクリックしてください。
-                All_Dt = All_Dt & ",'" & SQL引用符変換(Null_Check(DB_Rec.Fields(3))) & "'," & T730_Seq_NO
+                All_Dt = All_Dt & ",'" & SQL引用符変換(Null_Check(DB_Rec.Fields(3))) & "'," & SEQ_NO
                 SQL = All_Dt
                 EcoMDB.Conect.Execute((SQL))
             End If
@@ -305,9 +305,9 @@ Partial Public Class C07_解析用データ計算
                 CNT = CNT + 1
             End If
 			DB_Rec.MoveNext()
-			' T730_Seq_NO advances on every row, including the four skipped in each cycle. With a
-			' start value of 1, the kept rows 5 and 10 get 5 and 10.
-			T730_Seq_NO = T730_Seq_NO + 1
+			' SEQ_NO advances on every row, including the four skipped in each cycle, so the kept
+			' rows continue the numbering after the site rows, with gaps.
+			SEQ_NO = SEQ_NO + 1
 		Loop 
 		DB_Rec.Close()
 

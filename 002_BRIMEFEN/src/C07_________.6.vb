@@ -47,6 +47,7 @@ Partial Public Class C07_解析用データ計算
 		
 		'Progの起動
 		Prog.Show()
+		Try
 		' Lets the dialog paint before the long synchronous steps start.
 		System.Windows.Forms.Application.DoEvents()
 		
@@ -133,8 +134,10 @@ Partial Public Class C07_解析用データ計算
 		' dialog is hidden and closed.
 		Prog.ProgressValue = 100
 		System.Windows.Forms.Application.DoEvents()
+		Finally
 		Prog.Hide()
 		Prog.Close()
+		End Try
 
         ' Reached only when every step returns without an exception. CInt throws if Prod_No is not
         ' numeric text; "12" stores 12.

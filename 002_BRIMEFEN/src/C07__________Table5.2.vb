@@ -847,7 +847,7 @@ Partial Friend Class C07_解析用データ計算_Table5
                 Key_Word = Key_Word & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & ControlChars.NewLine
                 Key_Word = Key_Word & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & ControlChars.NewLine
                 Key_Word = Key_Word & ")))" & ControlChars.NewLine
-                Key_Word = Key_Word & " ORDER BY TM_インベントリ.インベントリキー"
+                Key_Word = Key_Word & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
 
                 DataS2 = New ADODB.Recordset
                 DataS2.Open(Key_Word, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
@@ -974,6 +974,9 @@ Partial Friend Class C07_解析用データ計算_Table5
                     Else
                         Reserve_Single4 = 0
                     End If
+                    T531_Record(1) = Product_Data.Prod_No
+                    T531_Record(2) = DataS.Fields(1).Value
+                    T531_Record(3) = Inventory_Count
                     T531_Record(4) = Develop_No
                     T531_Record(5) = Reserve_Single4
                     T531_Record(6) = "間接"

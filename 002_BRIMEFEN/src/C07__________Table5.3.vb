@@ -518,7 +518,7 @@ Partial Friend Class C07_解析用データ計算_Table5
                 SQL = "INSERT INTO TW532_LCI_値2(製品分類NO,区分,キー,値,影響種別,部組NO)"
                 SQL += " VALUES("
                 SQL += Product_Data.Prod_No & ", "
-                SQL = SQL & (R1.Fields(1).Value & ", ")
+                SQL += FS & ", "
                 SQL = SQL & ("'" & SqlText(R1.Fields(2).Value) & "', ")
                 If Null_Check(R2.Fields(0)) = "" Then
                     SQL += ("0")
@@ -656,7 +656,7 @@ Partial Friend Class C07_解析用データ計算_Table5
                 SQL = "INSERT INTO TW532_LCI_値2(製品分類NO,区分,キー,値,影響種別,部組NO)"
                 SQL += " VALUES("
                 SQL += Product_Data.Prod_No & ", "
-                SQL = SQL & (R1.Fields(1).Value & ", ")
+                SQL += FS & ", "
                 SQL = SQL & ("'" & SqlText(R1.Fields(2).Value) & "', ")
                 If Null_Check(R2.Fields(0)) = "" Then
                     SQL += ("0")
@@ -990,7 +990,7 @@ Partial Friend Class C07_解析用データ計算_Table5
                 SQL += "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL += "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL += ")))" & vbCrLf
-                SQL += " ORDER BY TM_インベントリ.インベントリキー"
+                SQL += " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
                 R2 = New Recordset
                 R2.Open(SQL, EcoMDB.Conect, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly, CommandTypeEnum.adCmdText)
 

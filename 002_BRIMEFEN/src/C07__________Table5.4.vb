@@ -511,7 +511,7 @@ Partial Friend Class C07_解析用データ計算_Table5
                 SQL = "INSERT INTO TW533_LCI_値3 (製品分類NO,区分,キー,値,影響種別,部組NO)"
                 SQL = SQL & " VALUES("
                 SQL = SQL & Product_Data.Prod_No & ", "
-                SQL = SQL & Inventory_Check_Rec1.Fields(1).Value & ", "
+                SQL = SQL & Inventory_Code & ", "
                 SQL = SQL & "'" & Sql_Quote(Inventory_Check_Rec1.Fields(2).Value) & "', "
                 If Null_Check(Inventory_Check_Rec2.Fields(0)) = "" Then
                     SQL = SQL & "0"
@@ -999,7 +999,7 @@ Partial Friend Class C07_解析用データ計算_Table5
                 SQL = SQL & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL = SQL & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL = SQL & ")))" & vbCrLf
-                SQL = SQL & " ORDER BY TM_インベントリ.インベントリキー"
+                SQL = SQL & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
 
                 Inventory_Check_Rec2 = New ADODB.Recordset
                 Call Inventory_Check_Rec2.Open(SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdText)
@@ -1144,6 +1144,10 @@ Partial Friend Class C07_解析用データ計算_Table5
                         Inventory_Result = 0
                     End If
 
+                    Details_Data_Direct(1) = Product_Data.Prod_No
+                    Details_Data_Direct(2) = Inventory_Check_Rec1.Fields(1).Value
+                    Details_Data_Direct(3) = Inventory_Name_SeqNo
+                    Details_Data_Direct(4) = Keijou_Stage
                     Details_Data_Direct(5) = CStr(Inventory_Result)
                     Details_Data_Direct(6) = "間接"
                     Call 計算Table_LCI.T5XX_Table_Insert(2, "T533_LCI_値3", Details_Data_Direct)

@@ -856,7 +856,7 @@ Partial Friend Class C07_解析用データ計算_Table5
 				SqlStr = "INSERT INTO TW535_LCI_値5 (製品分類NO,区分,キー,値,影響種別,部組NO)"
 				SqlStr = SqlStr & " VALUES("
 				SqlStr = SqlStr & Product_Data.Prod_No & ", "
-				SqlStr = SqlStr & ResultTable.Fields(1).Value & ", "
+				SqlStr = SqlStr & tmp52 & ", "
 				SqlStr = SqlStr & "'" & ResultTable.Fields(2).Value & "', "
 				If Null_Check(ResultTable2.Fields(0)) = "" Then
 					SqlStr = SqlStr & "0"
@@ -1164,7 +1164,7 @@ Partial Friend Class C07_解析用データ計算_Table5
 				SqlStr = SqlStr & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbNewLine
 				SqlStr = SqlStr & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbNewLine
 				SqlStr = SqlStr & ")))" & vbNewLine
-				SqlStr = SqlStr & " ORDER BY TM_インベントリ.インベントリキー"
+				SqlStr = SqlStr & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
 
 				ResultTable2 = New ADODB.Recordset
 				ResultTable2.Open(SqlStr, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly, 1)
@@ -1297,6 +1297,7 @@ Partial Friend Class C07_解析用データ計算_Table5
 				End If
 
 				' Vals配列に格納すべき値を取得
+				Vals(7) = Null_Check(ResultTable.Fields("部組NO"))
 
 				SqlStr = "SELECT Sum(値),COUNT(*) From TW535_LCI_値5 WHERE 区分 = " & ResultTable.Fields(1).Value & " AND キー = '" & Ktikey & "' AND 影響種別='直接' AND 部組NO=" & Null_Check(ResultTable.Fields("部組NO"))
 				ResultTable3 = New ADODB.Recordset
@@ -1332,6 +1333,10 @@ Partial Friend Class C07_解析用データ計算_Table5
 						KtikeyInv = 0
 					End If
 
+					Vals(1) = Product_Data.Prod_No
+					Vals(2) = ResultTable.Fields(1).Value
+					Vals(3) = MAXVtcSeqNo
+					Vals(4) = ComSumadekiti
 					Vals(5) = KtikeyInv
 					Vals(6) = "間接"
 

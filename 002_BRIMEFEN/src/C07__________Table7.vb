@@ -301,8 +301,13 @@ Friend Class C07_解析用データ計算_Table7
                 rs_Name = New ADODB.Recordset
                 rs_Name.Open(SQL_Name, Publication.EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdText)
 
-                Name_J_str = Null_Check(rs_Name.Fields(0))
-                Name_E_str = Null_Check(rs_Name.Fields(1))
+                If rs_Name.RecordCount <> 0 Then
+                    Name_J_str = Null_Check(rs_Name.Fields(0))
+                    Name_E_str = Null_Check(rs_Name.Fields(1))
+                Else
+                    Name_J_str = ""
+                    Name_E_str = ""
+                End If
                 rs_Name.Close()
             Else
                 Name_J_str = ""
@@ -433,8 +438,13 @@ Friend Class C07_解析用データ計算_Table7
 
                 '名称項目キーから出力名称を取得()
 
-                Name_J_str = Null_Check(rs_Name.Fields(0))
-                Name_E_str = Null_Check(rs_Name.Fields(1))
+                If rs_Name.RecordCount <> 0 Then
+                    Name_J_str = Null_Check(rs_Name.Fields(0))
+                    Name_E_str = Null_Check(rs_Name.Fields(1))
+                Else
+                    Name_J_str = ""
+                    Name_E_str = ""
+                End If
                 rs_Name.Close()
             Else
                 Name_J_str = ""
@@ -450,7 +460,7 @@ Friend Class C07_解析用データ計算_Table7
             INSERT_Str = ""
             INSERT_Str = INSERT_Str & " INSERT INTO TW750_製品ﾃﾞｰﾀｼｰﾄ_廃棄 ( " & Koumoku & " )"
             INSERT_Str = INSERT_Str & " SELECT " & Product_Data.Prod_No & ",'" & Replace(Nayo_Data_J, "'", "''") & "','" & Replace(Nayo_Data_E, "'", "''") _
-                                             & "','" & Replace(Name_J_str, "'", "''") & "','" & Replace(Name_E_str, "'", "''") & "'," & Null_Check(rs.Fields(4)) _
+                                             & "','" & Replace(Name_J_str, "'", "''") & "','" & Replace(Name_E_str, "'", "''") & "'," & CStr(IIf(Null_Check(rs.Fields(4)) = "", "0", Null_Check(rs.Fields(4)))) _
                                              & ",''," & Null_Check(rs.Fields(2)) & ",'" & Replace(Null_Check(rs.Fields(3)), "'", "''") & "'," & CStr(Seq_Count2)
 
             EcoMDB.Conect.Execute(INSERT_Str)

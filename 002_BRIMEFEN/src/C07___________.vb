@@ -92,9 +92,9 @@ Public Class C07_計算マスタデータ管理
                 ReDim w_Items(w_Cnt)
 
                 For i As Integer = 0 To w_Cnt
-                    ' Values are cast straight to String here, unlike the GetItems methods below,
-                    ' which pass each field through Null_Check.
-                    w_Items(i) = CType(原単位_RST.Fields(ItemNames(i)).Value, String)
+                    ' As in the GetItems methods below,
+                    ' each field passes through Null_Check.
+                    w_Items(i) = Null_Check(原単位_RST.Fields(ItemNames(i)))
                 Next
             End If
 
@@ -107,7 +107,7 @@ Public Class C07_計算マスタデータ管理
                 ReDim w_Items(w_Cnt)
 
                 For i As Integer = 0 To w_Cnt
-                    w_Items(i) = CType(特性化_RST.Fields(ItemNames(i)).Value, String)
+                    w_Items(i) = Null_Check(特性化_RST.Fields(ItemNames(i)))
                 Next
             End If
 
@@ -119,7 +119,7 @@ Public Class C07_計算マスタデータ管理
                 ReDim w_Items(w_Cnt)
 
                 For i As Integer = 0 To w_Cnt
-                    w_Items(i) = CType(インベ_RST.Fields(ItemNames(i)).Value, String)
+                    w_Items(i) = Null_Check(インベ_RST.Fields(ItemNames(i)))
                 Next
             End If
 
@@ -223,8 +223,8 @@ Public Class C07_計算マスタデータ管理
                 '指定のキーのところに移動
                 原単位_RST.Move(CType(原単位_Key(Key) - 1, Integer), ADODB.BookmarkEnum.adBookmarkFirst)
                 ReDim w_Items(1)
-                w_Items(0) = CType(原単位_RST.Fields("原単位名称日本語").Value, String)
-                w_Items(1) = CType(原単位_RST.Fields("原単位名称英語").Value, String)
+                w_Items(0) = Null_Check(原単位_RST.Fields("原単位名称日本語"))
+                w_Items(1) = Null_Check(原単位_RST.Fields("原単位名称英語"))
             End If
 
 
@@ -233,8 +233,8 @@ Public Class C07_計算マスタデータ管理
                 '指定のキーのところに移動
                 特性化_RST.Move(CType(特性化_Key(Key) - 1, Integer), ADODB.BookmarkEnum.adBookmarkFirst)
                 ReDim w_Items(1)
-                w_Items(0) = CType(特性化_RST.Fields("特性化係数名称日本語").Value, String)
-                w_Items(1) = CType(特性化_RST.Fields("特性化係数名称英語").Value, String)
+                w_Items(0) = Null_Check(特性化_RST.Fields("特性化係数名称日本語"))
+                w_Items(1) = Null_Check(特性化_RST.Fields("特性化係数名称英語"))
             End If
 
         ElseIf 区分 = 2 Then
@@ -242,8 +242,8 @@ Public Class C07_計算マスタデータ管理
                 '指定のキーのところに移動
                 インベ_RST.Move(CType(インベ_Key(Key) - 1, Integer), ADODB.BookmarkEnum.adBookmarkFirst)
                 ReDim w_Items(1)
-                w_Items(0) = CType(インベ_RST.Fields("インベントリ名称日本語").Value, String)
-                w_Items(1) = CType(インベ_RST.Fields("インベントリ名称英語").Value, String)
+                w_Items(0) = Null_Check(インベ_RST.Fields("インベントリ名称日本語"))
+                w_Items(1) = Null_Check(インベ_RST.Fields("インベントリ名称英語"))
             End If
 
         End If

@@ -45,7 +45,7 @@ Public Class C16_Csvデータ取込_簡略
         Cell_Rows = CInt(v_str(1).Split(":")(1).Replace("""", "").Trim) + 3
 
         ' 実データ行数
-        intEndRows = str.Length - 1
+        intEndRows = str.Length
         ' The grid is sized to the physical line count when that is larger than the declared
         ' count.
         If Cell_Rows < intEndRows Then
@@ -177,14 +177,14 @@ Public Class C16_Csvデータ取込_簡略
             s2 = 1
             v = 1
             inpLen = Inp.Length
-            Do While v < inpLen
+            Do While v <= inpLen
                 s4 = InStr(v, Inp, Ret)
                 If s4 > 0 Then
                     Word2 = Mid(Inp, v, s4 - v)
                     v = s4 + Wlen
                 Else
                     Word2 = Mid(Inp, v)
-                    v = inpLen
+                    v = inpLen + 1
                 End If
                 sCount = Word2.Length
                 s3 = colMin - 1
@@ -210,6 +210,10 @@ Public Class C16_Csvデータ取込_簡略
                                 End If
                             Else
                                 'が見つからない場合
+                                If v > inpLen Then
+                                    Word3 = Word3 & Mid(Word2, s2)
+                                    Exit Do
+                                End If
                                 Word3 = Word3 & Mid(Word2, s2) & Ret
                                 s4 = InStr(v, Inp, Ret)
 
@@ -218,7 +222,7 @@ Public Class C16_Csvデータ取込_簡略
                                     v = s4 + Wlen
                                 Else
                                     Word2 = Mid(Inp, v)
-                                    v = inpLen
+                                    v = inpLen + 1
                                     ' On the last record, text without Dev is taken whole.
                                     If InStr(Word2, Dev) = 0 Then
                                         Word3 = Word3 & Word2

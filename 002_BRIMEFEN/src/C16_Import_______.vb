@@ -458,14 +458,14 @@ Public Class C16_Import_項目チェック
                             datas(0) = gyo_D
                             datas(1) = retu_D
 
-                            H_Table.Add(datas, True)
+                            H_Table.Add(String.Join(",", datas), True)
                             Return True
 
                         Else
-                            If IsNothing(H_Table.Item(datas)) Then
+                            If IsNothing(H_Table.Item(gyo_D & "," & retu_D)) Then
                                 datas(0) = gyo_D
                                 datas(1) = retu_D
-                                H_Table.Add(datas, True)
+                                H_Table.Add(String.Join(",", datas), True)
                                 Return True
                             End If
                         End If
@@ -491,19 +491,19 @@ Public Class C16_Import_項目チェック
 
         If cd1 <> "" Then
 
-            If NO1OR2OR3チェック(cd1) Then
+            If IsNumeric(cd1) AndAlso NO1OR2OR3チェック(cd1) Then
 
                 If IsNumeric(cd1) Then
 
                     If cd1 <> "" Then
 
-                        If NO1OR2OR3チェック(cd2) Then
+                        If IsNumeric(cd2) AndAlso NO1OR2OR3チェック(cd2) Then
 
                             If IsNumeric(cd2) Then
 
                                 If cd1 <> "" Then
 
-                                    If NO1OR2OR3チェック(cd3) Then
+                                    If IsNumeric(cd3) AndAlso NO1OR2OR3チェック(cd3) Then
 
                                         If IsNumeric(cd3) Then
 
@@ -519,17 +519,17 @@ Public Class C16_Import_項目チェック
                                                         datas(1) = cd2
                                                         datas(2) = cd3
                                                         datas(3) = sno
-                                                        H_Table.Add(datas, True)
+                                                        H_Table.Add(String.Join(",", datas), True)
                                                         Return True
 
                                                     Else
 
-                                                        If IsNothing(H_Table.Item(datas)) Then
+                                                        If IsNothing(H_Table.Item(cd1 & "," & cd2 & "," & cd3 & "," & sno)) Then
                                                             datas(0) = cd1
                                                             datas(1) = cd2
                                                             datas(2) = cd3
                                                             datas(3) = sno
-                                                            H_Table.Add(datas, True)
+                                                            H_Table.Add(String.Join(",", datas), True)
                                                             Return True
 
                                                         End If

@@ -24,6 +24,7 @@ Public Class C16_データ保守_削除
         Rs = New ADODB.Recordset
         Rs.Open(SQL, EcoMDB.Conect, 1, 3)
         Cnt = Rs.Fields(0).Value()
+        Rs.Close()
         If Cnt = 0 Then
             ProductDateChk = False
         Else
@@ -553,8 +554,10 @@ Public Class C16_データ保守_削除
                 Rs.MoveNext()
 
             Next
+            Rs.Close()
             Return Name_NO
         End If
+        Rs.Close()
 
     End Function
 

@@ -363,7 +363,7 @@ Public Class C16_データ保守_リストア
         End If
 
         ''ファイルになっているかの確認
-        If tmpFileName.EndsWith("\") = False Then tmpFileName = "\" & tmpFileName
+        If tmpFileName.EndsWith("\") = False AndAlso Path.IsPathRooted(tmpFileName) = False Then tmpFileName = "\" & tmpFileName
 
         '起動しているディレクトリを取得する
         CurPath = CurDir()
@@ -437,7 +437,7 @@ Public Class C16_データ保守_リストア
                 ReDim Preserve 稼働日(0 To UBound(稼働日) + 1)
 
                 稼働日(稼働日indx) = Null_Check(ExcelData.Fields(0))
-                稼働日indx = UBound(稼働日)
+                稼働日indx = 稼働日indx + 1
 
                 ExcelData.MoveNext()
             Loop
@@ -459,7 +459,7 @@ Public Class C16_データ保守_リストア
         strSQL = strSQL & " SELECT バックアップフォルダ From TM_バックアップフォルダ "
 
         SrcData = New ADODB.Recordset
-        SrcData.Open(strSQL, EcoMDB.Conect, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdText)
+        SrcData.Open(strSQL, MyConn, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdText)
 
         If SrcData.RecordCount = 0 Then
         Else

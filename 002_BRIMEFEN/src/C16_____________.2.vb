@@ -261,13 +261,15 @@ Public Class C16_データ保守_エクスポート
             Next
 
             ' For a single-sheet export with count 0, the lines of an existing FileDataPath.txt
-            ' are kept by adding them after this item's entries. They do not go through the
-            ' duplicate check above.
+            ' are kept by adding them after this item's entries. Lines already listed are
+            ' skipped.
             If MAXCount = 4 And count = 0 AndAlso File.Exists(チェック_Path) Then
                 Dim sr As StreamReader = New StreamReader(チェック_Path, System.Text.Encoding.Default)
                 While sr.Peek() > -1
                     Dim read = sr.ReadLine()
-                    書き込みList.Add(read)
+                    If 書き込みList.Contains(read) = False Then
+                        書き込みList.Add(read)
+                    End If
                 End While
 
                 sr.Close()
@@ -648,6 +650,7 @@ Public Class C16_データ保守_エクスポート
             read(13) = ","
 
             Detail_Sen = Join(read, "")
+            SW.WriteLine(Detail_Sen)
 
         Else
 
@@ -738,6 +741,7 @@ Public Class C16_データ保守_エクスポート
             read(13) = ","
 
             Detail_Sen = Join(read, "")
+            SW.WriteLine(Detail_Sen)
 
         Else
 
@@ -823,6 +827,7 @@ Public Class C16_データ保守_エクスポート
             read(13) = ","
 
             Detail_Sen = Join(read, "")
+            SW.WriteLine(Detail_Sen)
 
         Else
 

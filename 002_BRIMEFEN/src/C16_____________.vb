@@ -111,14 +111,15 @@ FileSysError_Renamed:
                     'mm       分を表示
                     'ss         秒を表示
                     Max = 1
+                    Dim p_Base As String = BackUp_Directryname
                     Do
-                        If Not BackUp_Directryname.EndsWith("\") Then
-                            BackUp_Directryname = BackUp_Directryname & "\"
+                        If Not p_Base.EndsWith("\") Then
+                            p_Base = p_Base & "\"
                         End If
                         ' The name follows "bak_yyyyMMdd HHmmss_1", with the counter as the last
                         ' part. The invariant culture keeps the digits and the space the same on
                         ' any locale.
-                        BackUp_Directryname = BackUp_Directryname & "bak_" & Now.ToString("yyyyMMdd HHmmss", System.Globalization.DateTimeFormatInfo.InvariantInfo) & "_" & CStr(Max)
+                        BackUp_Directryname = p_Base & "bak_" & Now.ToString("yyyyMMdd HHmmss", System.Globalization.DateTimeFormatInfo.InvariantInfo) & "_" & CStr(Max)
                         ' An empty result means the name is free. Otherwise the counter goes up by
                         ' one and another name is tried.
                         If Publication.BRIMEFEN_Dir(BackUp_Directryname, 16) = "" Then

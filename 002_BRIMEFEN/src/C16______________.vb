@@ -97,8 +97,8 @@ Public Class C16_データ保守_インポート共通
                     Dim Ind_Name As String = FilePath & FileDate
                     If System.IO.File.Exists(Ind_Name) Then
                         Data = CsvData取込.Csvデータ取込_Main(Ind_Name)
+                        Data処理.TM_サイト配分項目_Import(Data, CsvData取込.Cell_Rows, 他Data_H)
                     End If
-                    Data処理.TM_サイト配分項目_Import(Data, CsvData取込.Cell_Rows, 他Data_H)
                 Else
                     If 製品_Import処理(FilePath, FileDate, 製品_NewName, Name_A) = False Then
                         Return False

@@ -148,11 +148,11 @@ Partial Public Class C16_データ保守_インポート_処理
                     ' per row.
                     If Name_Chg.Flg = False Then
                         Name_i = Name_i + 1
-                        Name_Chg = Name_A.Item(Name_i)
+                        If Name_i <= Name_ii Then Name_Chg = Name_A.Item(Name_i)
                     End If
                     ' On a match the cursor advances. On a miss it stays, so the same entry is
                     ' tried again on the next row.
-                    If Name_Chg.OldName = csvdata(i, 10) Then
+                    If Name_i <= Name_ii AndAlso Name_Chg.OldName = csvdata(i, 10) Then
                         シート_NewName = Name_Chg.NewName  '用紙サイズ名
                         Name_i = Name_i + 1
                     Else
@@ -225,9 +225,9 @@ Partial Public Class C16_データ保守_インポート_処理
                     Name_Chg = Name_A.Item(Name_i)
                     If Name_Chg.Flg = False Then
                         Name_i = Name_i + 1
-                        Name_Chg = Name_A.Item(Name_i)
+                        If Name_i <= Name_ii Then Name_Chg = Name_A.Item(Name_i)
                     End If
-                    If Name_Chg.OldName = csvdata(i, 2) Then
+                    If Name_i <= Name_ii AndAlso Name_Chg.OldName = csvdata(i, 2) Then
                         シート_NewName = Name_Chg.NewName  '用紙サイズ名
                         Name_i = Name_i + 1
                     Else

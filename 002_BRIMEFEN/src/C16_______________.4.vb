@@ -34,7 +34,7 @@ Partial Public Class C16_データ保守_インポート_処理
                 strVAL = ""
 
                 If csvData(i, 1) <> "" Then
-                    strVAL = strVAL & csvData(i, 1)
+                    strVAL = strVAL & CStr(CLng(csvData(i, 1)))
                 Else
                     strVAL = strVAL & " NULL"
                 End If
@@ -82,7 +82,7 @@ Partial Public Class C16_データ保守_インポート_処理
             If 4 <= i Then
                 strVAL = ""
                 If csvData(i, 1) <> "" Then
-                    strVAL = strVAL & csvData(i, 1)
+                    strVAL = strVAL & CStr(CLng(csvData(i, 1)))
                 Else
                     strVAL = strVAL & " NULL"
                 End If
@@ -135,7 +135,7 @@ Partial Public Class C16_データ保守_インポート_処理
             If 4 <= i Then
                 strVAL = ""
                 If csvData(i, 1) <> "" Then
-                    strVAL = strVAL & csvData(i, 1)
+                    strVAL = strVAL & CStr(CLng(csvData(i, 1)))
                 Else
                     strVAL = strVAL & " NULL"
                 End If

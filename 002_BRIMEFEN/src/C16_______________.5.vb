@@ -28,7 +28,7 @@ Partial Public Class C16_データ保守_インポート_処理
             If カテゴリ名 = "物流" Then
                 Value_Str = ""
                 If csvData(e, 1) <> "" Then
-                    Value_Str = Value_Str & csvData(e, 1)
+                    Value_Str = Value_Str & Str(CDec(csvData(e, 1)))
                 Else
                     Value_Str = Value_Str & " NULL"
                 End If
@@ -48,7 +48,7 @@ Partial Public Class C16_データ保守_インポート_処理
             ElseIf カテゴリ名 = "使用" Then
                 Value_Str = ""
                 If csvData(e, 1) <> "" Then
-                    Value_Str = Value_Str & csvData(e, 1)
+                    Value_Str = Value_Str & Str(CDec(csvData(e, 1)))
                 Else
                     Value_Str = Value_Str & " NULL"
                 End If
@@ -68,7 +68,7 @@ Partial Public Class C16_データ保守_インポート_処理
             ElseIf カテゴリ名 = "廃棄" Then
                 Value_Str = ""
                 If csvData(e, 1) <> "" Then
-                    Value_Str = Value_Str & csvData(e, 1)
+                    Value_Str = Value_Str & Str(CDec(csvData(e, 1)))
                 Else
                     Value_Str = Value_Str & " NULL"
                 End If
@@ -87,7 +87,7 @@ Partial Public Class C16_データ保守_インポート_処理
             ElseIf カテゴリ名 = "リサイクル" Then
                 Value_Str = ""
                 If csvData(e, 1) <> "" Then
-                    Value_Str = Value_Str & csvData(e, 1)
+                    Value_Str = Value_Str & Str(CDec(csvData(e, 1)))
                 Else
                     Value_Str = Value_Str & " NULL"
                 End If

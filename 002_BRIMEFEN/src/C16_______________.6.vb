@@ -341,9 +341,7 @@ Partial Public Class C16_データ保守_インポート_処理
 					Sql = Sql & " 部品名称,"
 					' Optional columns are added to the column list under the same conditions as
 					' their values are added below, so that the two lists stay aligned.
-					If str_Buhin_Katati <> "" Then
-						Sql = Sql & " 部品形態NO,"
-					End If
+					Sql = Sql & " 部品形態NO,"
 					Sql = Sql & " 材質,"
 					If str_Situryou <> "" Then
 						Sql = Sql & " 質量,"
@@ -1330,11 +1328,23 @@ Partial Public Class C16_データ保守_インポート_処理
 						Sql = Sql & " SELECT "
 						Sql = Sql & CStr(Device_No) & ", "
 						Sql = Sql & "'" & Replace(Temp2(2), "'", "''") & "', "
-						Sql = Sql & "'" & Replace(Temp2(3), "'", "''") & "', "
+						If Temp2(3) = "NULL" Then
+							Sql = Sql & Temp2(3) & ", "
+						Else
+							Sql = Sql & "'" & Replace(Temp2(3), "'", "''") & "', "
+						End If
 						Sql = Sql & "'" & Replace(Temp2(4), "'", "''") & "', "
 						Sql = Sql & "'" & Replace(Temp2(5), "'", "''") & "', "
-						Sql = Sql & "'" & Replace(Temp2(6), "'", "''") & "', "
-						Sql = Sql & "'" & Replace(Temp2(7), "'", "''") & "', "
+						If Temp2(6) = "NULL" Then
+							Sql = Sql & Temp2(6) & ", "
+						Else
+							Sql = Sql & "'" & Replace(Temp2(6), "'", "''") & "', "
+						End If
+						If Temp2(7) = "NULL" Then
+							Sql = Sql & Temp2(7) & ", "
+						Else
+							Sql = Sql & "'" & Replace(Temp2(7), "'", "''") & "', "
+						End If
 						Sql = Sql & "1 "
 						SQL_Date(0) = Sql
 						recset2.Close()
@@ -1494,6 +1504,7 @@ Partial Public Class C16_データ保守_インポート_処理
 ErrorHandler:
 		FileClose(1)
 ErrorHandler2:
+		If file IsNot Nothing Then file.Close()
 		' Deletes the sheet's header and detail rows by sheet NO, but only once that NO has been
 		' read back from the database.
 		If Jyou_No <> "-1" And Jyou_No <> "" Then

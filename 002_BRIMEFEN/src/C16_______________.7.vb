@@ -31,7 +31,7 @@ Partial Public Class C16_データ保守_インポート_処理
 	'~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~~
 	Function LeftB(ByRef w_str As String, ByVal N As Integer) As String
 		Dim enc() As Byte
-		If Not IsDBNull(w_str) Then
+		If w_str IsNot Nothing Then
 			Dim eSjis As System.Text.Encoding
 			Dim eUTF16 As System.Text.Encoding
 			eSjis = System.Text.Encoding.Default

@@ -216,6 +216,7 @@ Partial Public Class C16_データ保守_インポート_処理
 		Next 
 		sql = sql & ")"
 		sql = sql & "VALUES ("
+		Dim sqlHead As String = sql
 		
 		csv_C = 0
 		sec_f = 0
@@ -223,6 +224,7 @@ Partial Public Class C16_データ保守_インポート_処理
 		For g = 0 To MaxRows
 			' Rows 0 to 3 are never inserted. Data starts at row 4.
 			If g >= 4 Then
+				sql = sqlHead
 				If csvData(g, 1) <> "" Then
 					sql = sql & 数値リテラル(CStr(csvData(g, 1)))
 				Else
@@ -357,12 +359,15 @@ Partial Public Class C16_データ保守_インポート_処理
 					sql = sql & ")"
 					EcoMDB.Conect.Execute(sql)
 					
+					If Not SkRs Is Nothing Then
+						SkRs.Close()
+					End If
 					SkRs = New ADODB.Recordset
 					' The new number is not known until after the INSERT, so the row is read back
 					' by name to get it.
 					SkRs = Data検索.TM_サイト配分項目検索(CsvData(g, 3))
 					項目.Key = SkRs.Fields(0).Value
-					項目.Name = データNULL(CsvData(g, 3))
+					項目.Name = CsvData(g, 3)
 					項目.New_Flg = True
 					Hash項目.Item(CsvData(g, 2)) = 項目
 				End If
@@ -414,9 +419,11 @@ Partial Public Class C16_データ保守_インポート_処理
 		Next 
 		sql = sql & ")"
 		sql = sql & "VALUES ("
+		Dim sqlHead As String = sql
 		
 		For g = 0 To MaxRows
 			If g >= 4 Then
+				sql = sqlHead
 				' 製品_No is an Integer and is written without quotes.
 				sql = sql & 製品_No
 				

@@ -89,7 +89,7 @@ Public Class C16_データ保守_インポート_チェック
             If Errstring <> "" Then
                 Return Errstring
             End If
-        ElseIf FileNames2(0) = "TT_ステージ用内訳概要" AndAlso No第4階層 = 3 Then
+        ElseIf FileNames2(0) = "TT_ステージ用内訳概要" Then
             Errstring = Check2.TT_ステージ用内訳概要_Import(WData, CsvData取込.Cell_Rows)
             If Errstring <> "" Then
                 Return Errstring

@@ -57,8 +57,10 @@ Public Class C16_データ保守_インポート_チェック2
                 Data_Array(x) = Rec.Fields(0).Value
                 Rec.MoveNext()
             Next
+            Rec.Close()
             Return Data_Array
         End If
+        Rec.Close()
 
     End Function
 
@@ -87,7 +89,9 @@ Public Class C16_データ保守_インポート_チェック2
         items = items & カテゴリ名 & "シート名称 = '" & _Q(シート名称) & "'"
         Dim Rec As New ADODB.Recordset
         Rec.Open(items, EcoMDB.Conect, 1, 3, 1)
-        Return Rec.Fields(0).Value
+        Dim Result As Integer = Rec.Fields(0).Value
+        Rec.Close()
+        Return Result
     End Function
 
     ''' <summary>
@@ -110,7 +114,9 @@ Public Class C16_データ保守_インポート_チェック2
         items = items & "部組名称 = '" & _Q(部組_Name) & "'"
         Dim Rec As New ADODB.Recordset
         Rec.Open(items, EcoMDB.Conect, 1, 3, 1)
-        Return Rec.Fields(0).Value
+        Dim Result As Integer = Rec.Fields(0).Value
+        Rec.Close()
+        Return Result
     End Function
 
     ''' <summary>
@@ -131,7 +137,9 @@ Public Class C16_データ保守_インポート_チェック2
         items = items & "製品形式日本語 = '" & _Q(製品_Name) & "'"
         Dim Rec As New ADODB.Recordset
         Rec.Open(items, EcoMDB.Conect, 1, 3, 1)
-        Return Rec.Fields(0).Value
+        Dim Result As Integer = Rec.Fields(0).Value
+        Rec.Close()
+        Return Result
     End Function
 #End Region
 #Region "Name_Check"
@@ -1191,8 +1199,8 @@ Public Class C16_データ保守_インポート_チェック2
             ReDim Preserve i_tbl1(ctr)
             i_tbl1(ctr) = s_rytn
             ' Line feeds are removed from every field, including quoted ones.
-            i_tbl1(ctr) = Replace(i_tbl1(ctr), vbLf, "")
             i_tbl1(ctr) = Replace(i_tbl1(ctr), Chr(13) + Chr(10), "")
+            i_tbl1(ctr) = Replace(i_tbl1(ctr), vbLf, "")
             s_rytn = GetStrItem(TextLine, True, Delimiter)
         Loop
 
@@ -1258,7 +1266,7 @@ Public Class C16_データ保守_インポート_チェック2
                     If Mid(rec, h_read, 1) = """" Then
                         ' Mid past the end of rec returns an empty string, so a quote as the last
                         ' character does not match the delimiter here.
-                        If Mid(rec, h_read + 1, 1) = Delimiter Then
+                        If Mid(rec, h_read + 1, 1) = Delimiter OrElse h_read = MxReadStr Then
                             Exit For
                         End If
                         h_read = h_read + 1

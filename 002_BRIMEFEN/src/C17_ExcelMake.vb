@@ -53,6 +53,13 @@ Public Class C17_ExcelMake
             oBook(0) = oBooks.Open(BookName, , , , Passwd)
             OpenFlg = True
         Catch ex As Exception
+            If Not IsNothing(oBooks) Then
+                MRComObject(oBooks)
+            End If
+            If Not IsNothing(oApp) Then
+                oApp.Quit()
+                MRComObject(oApp)
+            End If
             ExClose()
             Return False
         End Try
@@ -109,7 +116,13 @@ Public Class C17_ExcelMake
         Dim oRange As Excel.Range
         oSheet = oBook(0).Sheets(w_Name)
         oRange = oSheet.UsedRange
-        mAry = CType(oRange.Value, Object(,))
+        Dim mVal As Object = oRange.Value
+        If TypeOf mVal Is Object(,) Then
+            mAry = CType(mVal, Object(,))
+        Else
+            mAry = CType(Array.CreateInstance(GetType(Object), New Integer() {1, 1}, New Integer() {1, 1}), Object(,))
+            mAry(1, 1) = mVal
+        End If
         MRComObject(oRange)
         MRComObject(oSheet)
         Return mAry

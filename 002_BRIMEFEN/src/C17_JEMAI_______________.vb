@@ -86,6 +86,7 @@ Partial Public Class C17_JEMAI提供データ取込_特性化係数取込
         ' and sources. Every row from 21 down is one entry. Each pass either moves one row down
         ' or, at the end of a block, goes back to row 21 of the next block. The loop stops when
         ' row 1 of the next block is blank.
+        Try
         Do While (True)
 
             Prog.ProgressValue += 1
@@ -132,8 +133,8 @@ Partial Public Class C17_JEMAI提供データ取込_特性化係数取込
                 UW_Keys = StrConv(Excel._E(ExcelBuf(1, 3 + Num_Cl)), vbNarrow)
 
                 ' The key must hold at least two hyphens. With fewer, indexing Split_Data(1) or
-                ' (2) throws. This method has no handler, so the exception reaches the caller
-                ' before the dialog is hidden or the workbook closed.
+                ' (2) throws. The exception still reaches the caller, after the dialog is hidden
+                ' and the workbook closed.
                 Split_Data = (UW_Keys.Split("-"))
                 ' Each part is padded to four digits and the sequence to five, for example
                 ' "1-23-456" with sequence "7" becomes "0001-0023-0456-00007". PadLeft never
@@ -286,6 +287,12 @@ Partial Public Class C17_JEMAI提供データ取込_特性化係数取込
             End If
 
         Loop
+        Catch
+            Me.Prog.Hide()
+            Me.Prog.Close()
+            Call Excel.ExClose()
+            Throw
+        End Try
 
 
         ' The second sheet's A9 is checked for "バージョン" before import, and A10 below it carries the
@@ -916,6 +923,7 @@ ErrTrap:
                 InsertSQL = InsertSQL & "特性化係数バージョンNO = " & "'" & SqlText(Data_Table5(1, 1)) & "'"
                 EcoMDB.Conect.Execute(InsertSQL)
             End If
+            rs_TM_特性化係数.Close()
 
         End If
 

@@ -71,7 +71,7 @@ Public Class C17_JEMAI提供データ取込_データシート取込
             mFrm.Dispose()
             System.Windows.Forms.Application.DoEvents()
             Call EMsg.Eco_MsgBox_Cri(ErrMsg)
-            Return True
+            Return False
         End If
         ' The open check runs before the sheet check, because the sheet check opens every workbook
         ' in Excel.
@@ -123,7 +123,13 @@ Public Class C17_JEMAI提供データ取込_データシート取込
         End If
         mFrm.表示.Text = "取込みファイル内のデータシートを取込み中．．．"
         System.Windows.Forms.Application.DoEvents()
-        Call Me.ProgCopy(mDirp)
+        If Not CBool(Me.ProgCopy(mDirp)) Then
+            mFrm.Hide()
+            mFrm.Dispose()
+            System.Windows.Forms.Application.DoEvents()
+            Call EMsg.Eco_MsgBox_Cri("データシートのコピーに失敗しました。" & vbLf & "処理を中止します。")
+            Return False
+        End If
         Call Me.SampleCopy(mDirs)
         mFrm.Hide()
         mFrm.Dispose()
@@ -240,9 +246,14 @@ On Error Resume Next
             mFileName = DirectryName & rs1.Fields("FileName").Value
             mProgetFile = Get_Path() & "..\excel\prog\" & rs1.Fields("FileName").Value
             System.IO.File.Copy(mFileName, mProgetFile, True)
+            If Err.Number <> 0 Then
+                rs1.Close()
+                Return False
+            End If
             rs1.MoveNext()
         Loop
         rs1.Close()
+        Return True
     End Function
 
     '   サンプルフォルダコピー

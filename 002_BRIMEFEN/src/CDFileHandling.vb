@@ -35,7 +35,7 @@ Public Class CDFileHandling
         '変更先のパス
         <MarshalAs(UnmanagedType.LPStr)> Dim pTo As String
         '動作を制御するオプション
-        Dim fFlags As Integer
+        Dim fFlags As Short
         '中止したかどうかを返す(基本的にはFalseを渡す)
         Dim fAnyOperationsAborted As Boolean
         'ファイル操作に影響を与えない(基本的にはIntPtr.Zeroを渡す)

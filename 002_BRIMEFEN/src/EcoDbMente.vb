@@ -24,6 +24,7 @@ Public Class EcoDbMente
         stt = "ALTER TABLE T900_更新履歴管理表情報 ALTER COLUMN 製品形式 TEXT(128)"
         Publication.EcoMDB.Conect.Execute(stt)
 
+        Return ans
     End Function
 
 End Class

@@ -126,15 +126,21 @@ Public Class Eco_CompactDatabase
                 End If
 
                 ' The original is moved aside first because the compacted copy is written to
-                ' its old path. If CompactDatabase throws, the backup stays and the original
-                ' path is left empty.
+                ' its old path. If CompactDatabase throws, the backup is moved back to the
+                ' original path.
                 RENAME(bk_db, BK_Stt)
                 '* 接続Bztをset
                 src_cnct_str = "Data Source=" & BK_Stt & ";Jet OLEDB:Database Password=" & MDB_PASSWORD
                 dst_cnct_str = "Data Source=" & bk_db & ";Jet OLEDB:Database Password=" & MDB_PASSWORD
 
                 '* バックアップデータベースcreate成功
-                Engine.CompactDatabase(src_cnct_str, dst_cnct_str)
+                Try
+                    Engine.CompactDatabase(src_cnct_str, dst_cnct_str)
+                Catch
+                    If File.Exists(bk_db) Then File.Delete(bk_db)
+                    RENAME(BK_Stt, bk_db)
+                    Throw
+                End Try
 
                 ' The backup is deleted only after compaction returns, so it exists for the
                 ' whole compaction.

@@ -14,8 +14,12 @@ Public Class Eco_MdbTools
         '* dbフェイル名作成
         Dim mdb_wextname = mdb_name & ".mdb"
 
-        ' A name without a backslash makes LastIndexOf return -1, and Substring then throws.
-        Dim dirname = mdb_name.Substring(0, mdb_name.LastIndexOf("\"c))
+        ' A name without a backslash makes LastIndexOf return -1, which is reported as -1.
+        Dim sepPos = mdb_name.LastIndexOf("\"c)
+        If sepPos < 0 Then
+            Return -1
+        End If
+        Dim dirname = mdb_name.Substring(0, sepPos)
         If IO.Directory.Exists(dirname) = False Then
             Return -1
         End If
@@ -42,8 +46,13 @@ Public Class Eco_MdbTools
             Publication.MRComObject(cat)
         Catch e As Exception
             MsgBox("エラー")
-            cnct = cat.ActiveConnection
-            cnct.Close()
+            Try
+                cnct = cat.ActiveConnection
+                If Not IsNothing(cnct) Then
+                    cnct.Close()
+                End If
+            Catch ex As Exception
+            End Try
             Publication.MRComObject(cat)
             Return -3
         End Try
@@ -91,6 +100,7 @@ Public Class Eco_MdbTools
 
         Dim Flds As Field
         Dim TbName As String
+        Try
         For Each TbName In TableName
             stt = "DELETE * FROM " + TbName
             ' All existing rows in dst are removed before copying.
@@ -111,6 +121,16 @@ Public Class Eco_MdbTools
             srs.Close()
             drs.Close()
         Next
+        Finally
+            If srs.State <> ObjectStateEnum.adStateClosed Then
+                srs.Close()
+            End If
+            If drs.State <> ObjectStateEnum.adStateClosed Then
+                drs.Close()
+            End If
+            Publication.MRComObject(srs)
+            Publication.MRComObject(drs)
+        End Try
         Return 0
     End Function
 

@@ -265,6 +265,7 @@ Public Class F02_解説入力
         End If
         w_rs = New Recordset
         w_rs.Open(w_SQL, EcoMDB.Conect, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic, CommandTypeEnum.adCmdText)
+        Try
         '更新項目は無条件！
         If Me.F02_Text_kaisetsu.Text.Length > 0 Then
             w_rs.Fields(0).Value = Me.F02_Text_kaisetsu.Text
@@ -290,7 +291,10 @@ Public Class F02_解説入力
         End If
         ' Update writes only the current row, i.e. the first row returned for this 製品分類NO.
         w_rs.Update()
-        w_rs.Close()
+        Finally
+            If w_rs.EditMode <> EditModeEnum.adEditNone Then w_rs.CancelUpdate()
+            w_rs.Close()
+        End Try
     End Sub
 
 End Class

@@ -295,8 +295,8 @@ Public Class F02_製品解説
 
     End Sub
     ''' <summary>
-    ''' Checks only the texts currently on screen, in box order, and stops at the first failure; the
-    ''' other language's cached texts are not checked. For the read-only boxes, focus goes to the
+    ''' Checks the texts currently on screen, in box order, and stops at the first failure; the
+    ''' other language's cached texts are then checked, with no focus move. For the read-only boxes, focus goes to the
     ''' item's option button. For the two editable boxes, focus goes to the box itself. Returns True
     ''' only when every box passes.
     ''' </summary>
@@ -393,8 +393,30 @@ Public Class F02_製品解説
             Exit Function
         End If
 
+        If Not Hidden_Str_Check() Then
+            Exit Function
+        End If
+
         F12_Err_Check_Func = True
 
+    End Function
+
+    Private Function Hidden_Str_Check() As Boolean
+        Dim Hidden() As String
+        Dim ChkStr As String
+        If Me.F02_Button_JorE.Text = "英語版" & vbCrLf & "入力" Then
+            Hidden = New String() {Kaisetsu1_E, Kaisetsu2_E, Kaisetsu3_E, Kaisetsu41_E, Kaisetsu42_E, Kaisetsu5_E, Kaisetsu6_E, Kaisetsu_PEIDS_E}
+        Else
+            Hidden = New String() {Kaisetsu1_J, Kaisetsu2_J, Kaisetsu3_J, Kaisetsu41_J, Kaisetsu42_J, Kaisetsu5_J, Kaisetsu6_J, Kaisetsu_PEIDS_J}
+        End If
+        For Each s As String In Hidden
+            ChkStr = s
+            If EcoChrLimit.NG_Str_Check(ChkStr) = False Then
+                Call Publication.EMsg.Eco_MsgBox_Cri("禁止文字が入力されています。")
+                Return False
+            End If
+        Next
+        Return True
     End Function
 
     ''' <summary>

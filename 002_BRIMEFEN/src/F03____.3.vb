@@ -98,12 +98,13 @@ Partial Public Class F03_製品用
         If F03_Combo_影響種別.SelectedIndex <> F03_Combo_影響_old_SelectedIndex Then
             Call F03_update_flgon()
         End If
+        F03_Combo_影響_old_SelectedIndex = F03_Combo_影響種別.SelectedIndex
     End Sub
 
     '前の影響種別のコンボボックス値を記憶(SelectedIndexChangedで値が変わっているかどうかを判断)
     Private Sub F03_Combo_影響種別_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles F03_Combo_影響種別.MouseDown
-        ' The previous index is recorded only on a mouse press. A keyboard change is compared with
-        ' the last value recorded by the mouse.
+        ' The previous index is recorded on a mouse press and after each change. A keyboard change
+        ' is compared with the last recorded value.
         F03_Combo_影響_old_SelectedIndex = F03_Combo_影響種別.SelectedIndex
     End Sub
 
@@ -428,7 +429,7 @@ Partial Public Class F03_製品用
                             F03_Grid_構成部品情報.SetData(eventArgs.Row, 10, "")    '加工部品体積
                             F03_Grid_構成部品情報.SetData(eventArgs.Row, 11, "")    '組付部品体積
                         Else
-                            If F03_Grid_構成部品情報.Cols(eventArgs.Col).Index = 2 Then
+                            If index = 2 Then
                                 F03_Grid_構成部品情報.SetData(eventArgs.Row, 8, "")    '組付形態
                                 F03_Grid_構成部品情報.SetData(eventArgs.Row, 11, "")    '組付部品体積
                             End If

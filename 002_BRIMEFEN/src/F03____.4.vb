@@ -401,7 +401,7 @@ Partial Public Class F03_製品用
             F03_Grid_材料分類名称.Col = eventArgs.Col
 
             'その列の内容にあわせた幅を取得
-            FNWid = F03_Grid_材料分類名称.Cols(0).Width
+            FNWid = F03_Grid_材料分類名称.Cols(eventArgs.Col).Width
 
             GetWid = 0
 

@@ -165,7 +165,7 @@ Partial Public Class F03_製品用
 			For iRowID = eMinCol To eMaxCol
 				' Nothing is cleared when the grid has no data columns or no current row, as after
 				' Leave sets Row to -1.
-				If F03_Grid_材料分類名称.Cols.Count > 1 And F03_Grid_材料分類名称.Row > 0 Then
+				If F03_Grid_材料分類名称.Cols.Count > 1 And F03_Grid_材料分類名称.Row >= 0 And F03_Grid_材料分類名称.Row <> 1 Then
 					F03_Grid_材料分類名称.SetData(F03_Grid_材料分類名称.Row, iRowID, "")
 				End If
 				F03_Grid_SeihinDS_chek(iRowID)
@@ -238,7 +238,7 @@ Partial Public Class F03_製品用
 	
 	Private Sub F03_Grid_製品総質量_BeforeEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles F03_Grid_製品総質量.BeforeEdit
 		'コントロールのImeModeをセット
-		F03_Grid_構成部品情報.ImeMode = System.Windows.Forms.ImeMode.Off
+		F03_Grid_製品総質量.ImeMode = System.Windows.Forms.ImeMode.Off
 		
 		' Every edit is cancelled, so this grid stays read-only.
 		eventArgs.Cancel = True

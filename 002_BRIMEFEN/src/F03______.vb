@@ -80,7 +80,7 @@ Partial Public Class F03_ステージ用_リサイクル
                     If F08_Grid_list.Editor.Text <> "(その他)" Then
                         ' "(その他)" writes no codes to columns 8 and 9 and does not mark the data as
                         ' changed.
-                        If F08_Grid_list.Cols(eventArgs.Col).Index() = -1 Then Exit Sub 'Upd 2011/10/13 valeリスト内に入力値が存在しない場合動作する(-1が入る）
+                        If Combo_Index <= 0 Then Exit Sub 'Upd 2011/10/13 valeリスト内に入力値が存在しない場合動作する(0が入る）
                         '未入力行の場合
                         If eventArgs.Row = F08_Grid_list.Rows.Count - 1 Then
                             F08_Grid_list.AddItem("", eventArgs.Row)

@@ -288,7 +288,7 @@ Partial Public Class F03_製造サイト用
 
     Private Function F04_Sheet_Before_Set()
         WSheet(0) = F03_Combo_シート名称.SelectedIndex
-        WSheetNm = F03_Combo_シート名称.SelectedText
+        WSheetNm = F03_Combo_シート名称.Text
     End Function
 
     ''' <summary>

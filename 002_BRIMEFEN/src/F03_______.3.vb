@@ -122,11 +122,11 @@ Partial Public Class F03_製造サイト用
 			F04_Grid_Sehin_N_S_6.Redraw = False
 			Dim L_Long_1 As Integer
 			Dim L_Long_2 As Integer
-			L_Long_1 = F04_Grid_製品一覧.Cols(eventArgs.Col).Width = 0
+			L_Long_1 = F04_Grid_製品一覧.Cols(eventArgs.Col).Width
 			
 			F04_Grid_Sehin_N_S_6.AutoSizeCols(eventArgs.Col, eventArgs.Col, 0)
 			
-			L_Long_2 = F04_Grid_Sehin_N_S_6.Cols(eventArgs.Col).Width = 0
+			L_Long_2 = F04_Grid_Sehin_N_S_6.Cols(eventArgs.Col).Width
 			Dim L_Long_3 As Integer
 			L_Long_3 = 0
 			

@@ -41,7 +41,7 @@ Partial Public Class F03_製造サイト用
 		End If
 		' Insert and delete only make sense when the selection was made in the fixed row-header
 		' columns.
-		If G_Select_Col > F04_Grid_配分一覧.Cols.Fixed Then
+		If G_Select_Col >= F04_Grid_配分一覧.Cols.Fixed Then
 			F03_Button_LineIns_製造サイト.Enabled = False
 			F03_Button_LineDel_製造サイト.Enabled = False
 			Exit Sub

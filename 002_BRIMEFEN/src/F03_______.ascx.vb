@@ -150,10 +150,9 @@ Partial Public Class F03_製造サイト用
                     F03_Button_LineDel_製造サイト.Enabled = False
                     F04_Text_Flg = ""
                 End If
-                ' Clearing the anchor sends a later MouseUp with no new MouseDown into the reset
-                ' branch.
+                ' Clearing the column sends a later MouseUp with no new MouseDown into the reset
+                ' branch; the row stays as the anchor for a later Shift-click.
                 G_Select_Col = -1
-                G_Shift_Start_Row = -1
             End If '行見出し
         End If '左クリックイベント
 
@@ -241,6 +240,7 @@ Partial Public Class F03_製造サイト用
                     ' grid, and is cleared when the category is blank.
                     If Trim(Grid_Name.Editor.Text) = "" Then
                         Grid_Name.SetData(Row, 11, "")
+                        cellUpdateFlg = False
                     Else
                         If G_Flg = 2 Then
                             Grid_Name.SetData(Row, 11, "0")

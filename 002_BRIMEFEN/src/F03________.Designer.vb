@@ -6,7 +6,6 @@ Partial Class F03_内訳データ入力
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
-            Me.Finalize()
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If

@@ -986,9 +986,9 @@ Public Class F03_内訳データ入力
         If bBackButtonPushed = False Then
             'アルト＋Ｆ４では閉じる処理をしない
             e.Cancel = True
+            Return
         End If
-        ' Page controls are disposed on every Closing event, whether or not the close was
-        ' cancelled above.
+        ' Page controls are disposed only when the close goes ahead.
         If Not (IsNothing(F03_UCステージ用_リサイクル)) Then
             F03_UCステージ用_リサイクル.Dispose()
             F03_UCステージ用_リサイクル.Parent = Nothing

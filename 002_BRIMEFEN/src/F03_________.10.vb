@@ -174,6 +174,7 @@ Partial Public Class F03_ステージ用_廃棄
 
             If EMsg.Eco_MsgBox_Que(Me, "データが削除されます。よろしいですか？") = DialogResult.Yes Then
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+                Dim Del_Sheet_Name As String = F03_Combo_シート名称.Text
                 Call F07_Sheet_Del_Func()
                 F07_Kousin_Flg_Set(False)
                 F03_Button_UpDate_廃棄.Enabled = False
@@ -186,7 +187,7 @@ Partial Public Class F03_ステージ用_廃棄
                 If EcoSysInfo.G_Keisan_Seihin_NO = CShort(Product_Data.Gai_No) Then
                     EcoSysInfo.G_Keisan_Seihin_NO = -1
                 End If
-                RaiseEvent SheetDelete(F03_Combo_シート名称.Text)
+                RaiseEvent SheetDelete(Del_Sheet_Name)
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             End If
         End If
@@ -503,9 +504,10 @@ Partial Public Class F03_ステージ用_廃棄
         If F07_Kousin_Flg_Get() = True Then
             If EMsg.Eco_MsgBox_Que(Me, "更新します。よろしいですか？") = DialogResult.Yes Then
 
-                ' ScreenLock(False) and ScreenLock(True) bracket the save; an exception from the
-                ' update skips the second event.
+                ' ScreenLock(False) and ScreenLock(True) bracket the save; the second event is
+                ' raised even when the update throws.
                 RaiseEvent ScreenLock(False)
+                Try
 
 
                 Call F07_Update_Func(CShort(F07_Combo_sheetnameNO.Items(F03_Combo_シート名称.SelectedIndex)), F03_Combo_シート名称.Text)
@@ -514,7 +516,9 @@ Partial Public Class F03_ステージ用_廃棄
                     fnAutoRowHeight(F07_Grid_list, row, 26)
                 Next
 
+                Finally
                 RaiseEvent ScreenLock(True)
+                End Try
 
                 EMsg.Eco_MsgBox_Inf(Me, "更新しました。")
             End If
@@ -536,11 +540,12 @@ Partial Public Class F03_ステージ用_廃棄
     Private Sub F03_Combo_影響_廃棄_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Combo_影響種別.SelectedIndexChanged
 
 
-        ' The old index is taken on MouseDown, so a change made without a mouse press is compared
-        ' against whatever was stored at the last click.
+        ' The old index is taken on MouseDown and after each change, so a change made without a
+        ' mouse press is compared against the value shown before it.
         If F03_Combo_影響種別.SelectedIndex = F03_Combo_影響_old_SelectedIndex Then
             Exit Sub
         End If
+        F03_Combo_影響_old_SelectedIndex = F03_Combo_影響種別.SelectedIndex
 
 
         F07_Kousin_Flg_Set(True)

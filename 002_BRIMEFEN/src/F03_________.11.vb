@@ -155,6 +155,7 @@ Partial Public Class F03_ステージ用_廃棄
                         Else
                             F03_Combo_影響種別.Text = Null_Check(CLS_03_ステージ用_廃棄_Rs.Fields(0))
                         End If
+                        CLS_03_ステージ用_廃棄_Rs.Close()
 
                         '報告者Text
                         F03_Text_実施者.BackColor = System.Drawing.SystemColors.Window

@@ -316,10 +316,11 @@ Partial Public Class F03_ステージ用_廃棄
         If System.Drawing.ColorTranslator.ToOle(F03_Text_終了月.BackColor) <> 255 And _
            System.Drawing.ColorTranslator.ToOle(F03_Text_開始月.BackColor) <> 255 Then
 
-            ' This compares the two texts as strings, not as dates. The order is right only when
-            ' both use the same fixed-width format, e.g. "2007/04" < "2007/10". If the end is
-            ' earlier than the start, both fields turn red.
-            If F03_Text_終了月.Text < F03_Text_開始月.Text Then
+            ' This compares the two texts as dates when both can be read as dates, and as strings
+            ' otherwise. If the end is earlier than the start, both fields turn red.
+            If If(IsDate(F03_Text_終了月.Text) AndAlso IsDate(F03_Text_開始月.Text), _
+                  CDate(F03_Text_終了月.Text) < CDate(F03_Text_開始月.Text), _
+                  F03_Text_終了月.Text < F03_Text_開始月.Text) Then
                 F03_Text_終了月.BackColor = System.Drawing.ColorTranslator.FromOle(&HFF)
                 F03_Text_開始月.BackColor = System.Drawing.ColorTranslator.FromOle(&HFF)
                 F07_Title_colos = False

@@ -132,14 +132,15 @@ Partial Public Class F03_ステージ用_物流
 
     Private Sub F03_Combo_影響_物流_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Combo_影響種別.SelectedIndexChanged
         If Me.F03_Combo_影響種別.SelectedIndex = F03_Combo_影響_old_SelectedIndex Then Exit Sub '前回と同じなら表示切り替えをさける。
+        F03_Combo_影響_old_SelectedIndex = Me.F03_Combo_影響種別.SelectedIndex
         Call F05_Kousin_Flg_Set(True)
         '更新ボタンを有効化
         Me.F03_Button_UpDate_物流.Enabled = True
     End Sub
 
     ''' <summary>
-    ''' The previous index is taken only on mouse press, so keyboard changes compare against the
-    ''' value from the last click.
+    ''' The previous index is taken on mouse press and after each change, so keyboard changes
+    ''' compare against the value shown before them.
     ''' </summary>
     Private Sub F03_Combo_影響_物流_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles F03_Combo_影響種別.MouseDown
         F03_Combo_影響_old_SelectedIndex = Me.F03_Combo_影響種別.SelectedIndex

@@ -130,6 +130,7 @@ Partial Public Class F03_ステージ用_物流
                     Else
                         F03_Combo_影響種別.Text = Null_Check(rst.Fields(0))
                     End If
+                    rst.Close()
 
                     ' &H80000005 is the system window background colour.
                     F03_Text_実施者.BackColor = System.Drawing.SystemColors.Window

@@ -90,11 +90,13 @@ Partial Public Class F03_ステージ用_物流
                     F05_Grid_Buturyu.SetData(eventArgs.Row, 3, adoRs.Fields(0).Value)
                     F05_Grid_Buturyu.SetData(eventArgs.Row, 4, adoRs.Fields(1).Value)
                     '2010/10/05 条件データが未入力でも登録等ができるように修正
+                    Dim Tmp_Yusou_Key As Object = ""
                     If UBound(Yusou_Meisyou) = 0 Then
                         F05_Grid_Buturyu.SetData(eventArgs.Row, 5, "")
                         F05_Grid_Buturyu.SetData(eventArgs.Row, 8, "")
                         F05_Grid_Buturyu.SetData(eventArgs.Row, 9, "")
                     Else
+                        Tmp_Yusou_Key = Yusou_Key(1)
                         F05_Grid_Buturyu.SetData(eventArgs.Row, 5, Yusou_Meisyou(1))
                         F05_Grid_Buturyu.SetData(eventArgs.Row, 8, "0")
                         F05_Grid_Buturyu.SetData(eventArgs.Row, 9, Yusou_Key(1))
@@ -104,17 +106,17 @@ Partial Public Class F03_ステージ用_物流
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 1, 4, adoRs.Fields(1).Value)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 1, 5, adoRs.Fields(2).Value)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 1, 8, "0")
-                    F05_Grid_Buturyu.SetData(eventArgs.Row + 1, 9, Yusou_Key(1))
+                    F05_Grid_Buturyu.SetData(eventArgs.Row + 1, 9, Tmp_Yusou_Key)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 1, 10, F05_List_ListKubun.Items(Tmp_Kubun_lbox))
                     adoRs.MoveNext()
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 2, 5, adoRs.Fields(2).Value)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 2, 8, "0")
-                    F05_Grid_Buturyu.SetData(eventArgs.Row + 2, 9, Yusou_Key(1))
+                    F05_Grid_Buturyu.SetData(eventArgs.Row + 2, 9, Tmp_Yusou_Key)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 2, 10, F05_List_ListKubun.Items(Tmp_Kubun_lbox))
                     adoRs.MoveNext()
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 3, 5, adoRs.Fields(2).Value)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 3, 8, "0")
-                    F05_Grid_Buturyu.SetData(eventArgs.Row + 3, 9, Yusou_Key(1))
+                    F05_Grid_Buturyu.SetData(eventArgs.Row + 3, 9, Tmp_Yusou_Key)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 3, 10, F05_List_ListKubun.Items(Tmp_Kubun_lbox))
                     adoRs.MoveNext()
                     ' Row+4 is either the edited row pushed down or a new row, so its category and
@@ -124,7 +126,7 @@ Partial Public Class F03_ステージ用_物流
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 4, 4, adoRs.Fields(1).Value)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 4, 5, adoRs.Fields(2).Value)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 4, 8, "0")
-                    F05_Grid_Buturyu.SetData(eventArgs.Row + 4, 9, Yusou_Key(1))
+                    F05_Grid_Buturyu.SetData(eventArgs.Row + 4, 9, Tmp_Yusou_Key)
                     F05_Grid_Buturyu.SetData(eventArgs.Row + 4, 10, F05_List_ListKubun.Items(Tmp_Kubun_lbox))
                     F05_Kousin_Flg_Set(True)
                     F03_Button_UpDate_物流.Enabled = True

@@ -292,6 +292,8 @@ Partial Public Class F03_ステージ用_物流
                 CLS_03_グリット属性.Grid_属性変更(F05_Grid_Buturyu, Row_No, 5, Row_No, 5, "灰色Center")
                 CLS_03_グリット属性.Grid_属性変更(F05_Grid_Buturyu, Row_No, 6, Row_No, 6, "白色Center")
             End If
+        Next
+        For Row_No = 2 To F05_Grid_Buturyu.Rows.Count - 1
             F05_Grid_Data_Chk_Row(Row_No)
         Next
     End Function

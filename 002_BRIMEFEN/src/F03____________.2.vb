@@ -350,7 +350,7 @@ Partial Public Class F03_ステージ用_リサイクル
 		Dim E_Row As Short
 		Dim i As Integer
 
-		If eventArgs.Button = 1 Then
+		If eventArgs.Button = System.Windows.Forms.MouseButtons.Left AndAlso F08_Grid_list.Row >= F08_Grid_list.Rows.Fixed AndAlso G_Select_Col <= F08_Grid_list.Cols.Fixed Then
 
 			If F08_Grid_list.Row < F08_Grid_list.RowSel Then
 				S_Row = F08_Grid_list.Row

@@ -87,9 +87,9 @@ Partial Public Class F03_ステージ用_リサイクル
 
         ' Both months are compared only when neither was marked red above, so the colours set by
         ' the date checks act as pass or fail markers and those checks must run first. The
-        ' comparison is between the texts as strings, not as dates.
+        ' comparison is between the texts converted to dates.
         If Not (System.Drawing.ColorTranslator.ToOle(F03_Text_終了月.BackColor) = &HFF) And Not (System.Drawing.ColorTranslator.ToOle(F03_Text_開始月.BackColor) = &HFF) Then
-            If F03_Text_終了月.Text < F03_Text_開始月.Text Then
+            If CDate(F03_Text_終了月.Text) < CDate(F03_Text_開始月.Text) Then
                 F03_Text_終了月.BackColor = System.Drawing.ColorTranslator.FromOle(&HFF)
                 F03_Text_開始月.BackColor = System.Drawing.ColorTranslator.FromOle(&HFF)
                 F08_Rtn_Flg = False

@@ -387,7 +387,7 @@ Partial Public Class F06_ラベル作成用データ表示
         Dim ret As Boolean
         Dim Prog As WaitDialog
 
-        If F06_形式_Text.Text = "" Then
+        If F06_R_形式_Text.Text = "" Then
             EMsg.Eco_MsgBox_Cri("製品形式を入力してください。")
             Exit Sub
         End If
@@ -423,7 +423,7 @@ Partial Public Class F06_ラベル作成用データ表示
     Private Sub F06_R_Button_sei_disp_E_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles F06_R_Button_sei_disp_E.Click
         Dim ret As Boolean
 
-        If F06_形式_Text.Text = "" Then
+        If F06_R_形式_Text.Text = "" Then
             EMsg.Eco_MsgBox_Cri("製品形式を入力してください。")
             Exit Sub
         End If
@@ -441,7 +441,7 @@ Partial Public Class F06_ラベル作成用データ表示
     Private Sub F06_R_Button_peids_disp_E_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles F06_R_Button_peids_disp_E.Click
         Dim ret As Boolean
 
-        If F06_形式_Text.Text = "" Then
+        If F06_R_形式_Text.Text = "" Then
             EMsg.Eco_MsgBox_Cri("製品形式を入力してください。")
             Exit Sub
         End If

@@ -158,8 +158,8 @@ Partial Public Class F07_解析データ表示
 
         SaveSetting("BRIMEFEN", "PROG", "WRITE_FILE", "JEMAI提出用英語.xls")
 
-        ' This result is not stored in Ret, so the next steps run whatever it returns.
-        CDisp.ＰＥＡＤシート_K170E_複写("Dummy", 解析情報.Prod_Name, True)
+        ' This result is stored in Ret, so the next steps run only when it returns True.
+        Ret = CDisp.ＰＥＡＤシート_K170E_複写("Dummy", 解析情報.Prod_Name, True)
 
         If Ret = True Then
             Ret = CDisp.PEIDSシート_K176_表示("Dummy", 解析情報.Prod_Name)

@@ -61,12 +61,14 @@ Partial Public Class F09_製品用項目選択
             CF03_製品用.F03_Grid_材料分類合計.Cols.Count = CF03_製品用.F03_Grid_材料分類合計.Cols.Count + 1
             Col_Width_Change(CF03_製品用.F03_Grid_材料分類合計, CF03_製品用.F03_Grid_材料分類合計.Cols.Count - 1, 55)
 
+            CF03_製品用.F03_Grid_材料分類合計.Col = CF03_製品用.F03_Grid_材料分類合計.Cols.Count - 1
             Call CLS_03_グリット属性.Grid_属性変更(CF03_製品用.F03_Grid_材料分類合計, 1, CF03_製品用.F03_Grid_材料分類合計.Col, 1, CF03_製品用.F03_Grid_材料分類合計.Col, "水色Center", Grid_Color.Pr_Keisan_Color)
 
             'データグリットへ項目名をセット
 
             CF03_製品用.F03_Grid_材料分類名称.Cols.Count = CF03_製品用.F03_Grid_材料分類名称.Cols.Count + 1
 
+            CF03_製品用.F03_Grid_材料分類名称.Col = CF03_製品用.F03_Grid_材料分類名称.Cols.Count - 1
             Call CLS_03_グリット属性.Grid_属性変更(CF03_製品用.F03_Grid_材料分類名称, 0, CF03_製品用.F03_Grid_材料分類名称.Col, 0, CF03_製品用.F03_Grid_材料分類名称.Col, "無色Center", 0)
 
             'データのセット

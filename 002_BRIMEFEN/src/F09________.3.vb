@@ -180,9 +180,9 @@ Partial Public Class F09_製品用項目選択
 		index = F09_List_001.SelectedIndex
 		If F09_List_001.SelectedIndex <> -1 Then
 
-			' The check runs before the add, so adding stops only once the list already holds more
-			' than 120 items.
-			If G_F03_colmax < F09_List_002.Items.Count Then
+			' The check runs before the add, so adding stops once the list already holds
+			' G_F03_colmax items.
+			If G_F03_colmax <= F09_List_002.Items.Count Then
 				EMsg.Eco_MsgBox_Cri("項目数がMAXを超えました。")
 				Exit Sub
 			End If

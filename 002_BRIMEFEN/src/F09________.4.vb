@@ -152,7 +152,7 @@ Partial Public Class F09_製品用項目選択
 
         Dim l_info_002 As Short
 
-        If F09_List_002.SelectedIndex = -1 Then
+        If F09_List_002.SelectedIndex <= 0 Then
             Exit Sub
         End If
         ' No + 1 here. With selected index 2, columns 2 and 3 are swapped, so the item in column 3
@@ -224,7 +224,7 @@ Partial Public Class F09_製品用項目選択
 
         Dim l_info_004 As Short
 
-        If F09_List_004.SelectedIndex = -1 Then
+        If F09_List_004.SelectedIndex <= 0 Then
             Exit Sub
         End If
         ' The processing form grid has no column offset: the column equals the list index.
@@ -301,7 +301,7 @@ Partial Public Class F09_製品用項目選択
 
         Dim l_info_006 As Short
 
-        If F09_List_006.SelectedIndex = -1 Then
+        If F09_List_006.SelectedIndex <= 0 Then
             Exit Sub
         End If
         ' The assembly form grid also uses column = list index, like the processing form grid.
@@ -342,7 +342,7 @@ Partial Public Class F09_製品用項目選択
         End If
 
         '   リストに項目がある
-        If F09_List_001.Items.Count < G_F03_colmax - F09_List_002.Items.Count Then
+        If F09_List_001.Items.Count <= G_F03_colmax - F09_List_002.Items.Count Then
             ' Both lists and the grid row are filled for each index.
             For ii = 0 To F09_List_001.Items.Count - 1
                 '追加

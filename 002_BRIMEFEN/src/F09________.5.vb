@@ -80,7 +80,7 @@ Partial Public Class F09_製品用項目選択
                 ' characterization factors are kept.
                 Dim InventoryDeleteFlg As Boolean = False
                 '製品用シート製品DS項目チェック
-                S_TM_Inv_Select1.Open("SELECT Count(*) From TT_製品用シート_製品DS項目 WHERE 製品DS項目キー = '" & Replace(Kbn3_Name, "'", "''") & "' And 製品分類NO <> " & CShort(Product_Data.Gai_No) & " And 製品用シート名称NO <> " & CF03_製品用.F03_Combo_Sheet_no.Items(CF03_製品用.F03_Combo_シート名称.SelectedIndex), Publication.EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+                S_TM_Inv_Select1.Open("SELECT Count(*) From TT_製品用シート_製品DS項目 WHERE 製品DS項目キー = '" & Replace(Kbn3_Name, "'", "''") & "' And NOT (製品分類NO = " & CShort(Product_Data.Gai_No) & " And 製品用シート名称NO = " & CF03_製品用.F03_Combo_Sheet_no.Items(CF03_製品用.F03_Combo_シート名称.SelectedIndex) & ")", Publication.EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
                 ' Count(*) always returns one row, so no EOF check is needed.
                 If S_TM_Inv_Select1.Fields(0).Value > 0 Then
                     InventoryDeleteFlg = True

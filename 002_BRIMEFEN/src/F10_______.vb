@@ -118,12 +118,16 @@ Public Class F10_名称単位入力
 
 
         F10_List_001.Items.Clear()
+        F10_Combo_name.Items.Clear()
+        F10_Combo_Ename.Items.Clear()
+        F10_Combo_name_no.Items.Clear()
+        F10_Combo_name_sno.Items.Clear()
 
         Dim Str_Buf As String
 
         Do While Not T_RecordsetSet.EOF = True
 
-            ' These lists are appended to without being cleared here, unlike F10_List_001.
+            ' These lists are cleared above together with F10_List_001.
             F10_Combo_name.Items.Add(Publication.Null_Check(T_RecordsetSet.Fields(0)))
             F10_Combo_Ename.Items.Add(Publication.Null_Check(T_RecordsetSet.Fields(1)))
             F10_Combo_name_no.Items.Add(Publication.Null_Check(T_RecordsetSet.Fields(2)))
@@ -198,6 +202,7 @@ Public Class F10_名称単位入力
         ent_cded3 = F10_Combo_no3.Items.Item(F10_Combo_B03.SelectedIndex)
         sno = F10_ikey_make(ent_cded1, ent_cded2, ent_cded3)
         F10_Update(ent_cded1, ent_cded2, ent_cded3, sno)
+        データ追加フラグ = 1
 
         CF03_製品用.F03_update_flgon()
 
@@ -254,7 +259,7 @@ Public Class F10_名称単位入力
         '
         For K = 0 To Me.fn09.F09_List_002.Items.Count - 1
             If F10_Combo_name_no.Items.Item(sno) = Me.fn09.F09_List_dm2.Items.Item(K) Then
-                If CF03_製品用.F03_Grid_材料分類名称.GetData(0, K) = "" Then
+                If CF03_製品用.F03_Grid_材料分類名称.GetData(0, K + 1) = "" Then
                     fn09.F09_List_002.Items.Item(K) = F10_Text_J_bks.Text
                 Else
                     fn09.F09_List_002.Items.Item(K) = CF03_製品用.F03_Grid_材料分類名称.GetData(0, K + 1) & "  " & F10_Text_J_bks.Text
@@ -491,6 +496,7 @@ Public Class F10_名称単位入力
         CF03_製品用.F03_Grid_材料分類質量.Update()
 
         CF03_製品用.F03_Grid_材料分類質量.Cols.Item(コード).Width = 60 ' 非選択の品目,数量,単位,比重 追加必須 20200912
+        CF03_製品用.F03_Grid_材料分類質量.Col = コード
 
         '　タイトル色　追加用（数量、単位）
         Call CLS_03_グリット属性.Grid_属性変更(CF03_製品用.F03_Grid_材料分類質量, 0, CF03_製品用.F03_Grid_材料分類質量.Col, 0, CF03_製品用.F03_Grid_材料分類質量.Col, "無色Center", 0)
@@ -587,7 +593,7 @@ Public Class F10_名称単位入力
     
     Sub Col_Width_Change(ByVal Cange_Grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal Col As Integer, ByVal Width_Size As Integer)
         Cange_Grid.Col = Col
-        Cange_Grid.Cols.Item(0).Width = Width_Size
+        Cange_Grid.Cols.Item(Col).Width = Width_Size
     End Sub
 
     Private Sub F10_Checkbox_リサイクル_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles F10_Checkbox_リサイクル.CheckedChanged

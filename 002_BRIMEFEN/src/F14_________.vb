@@ -427,6 +427,7 @@ Public Class F14_名称単位選択入力
                 sf = st.GetFrame(14)
                 If sf.GetMethod.Name = "WmSysCommand" Then
                     Cancel = True
+                    eventArgs.Cancel = Cancel
 
                     Exit Sub
                 End If
@@ -762,7 +763,7 @@ Public Class F14_名称単位選択入力
         Dim iNo As Integer
         ' Only the grids of the calling stage are renamed. For the site grids, both consumables
         ' and emissions are scanned. Rows are compared from 0.
-        If Grid_Name.Name = "F03_サイト消耗Grid" Then
+        If Grid_Name.Name = "F03_サイト消耗Grid" Or Grid_Name.Name = "F03_サイト排出Grid" Then
             With clsF03_製造サイト用
                 For iNo = 0 To .F03_サイト消耗Grid.Rows.Count - 1 '--090911
                     If .F03_サイト消耗Grid.GetData(iNo, HColumnN(0)) = WN Then
@@ -923,7 +924,7 @@ Public Class F14_名称単位選択入力
 
         '名称重複チェック
         For iNo As Integer = 0 To (F14_List_Mente_0.Items.Count - 1)
-            If F14_List_Mente_0.Items(iNo) = F14_Text_IColJ.Text Then
+            If F14_List_Mente_1.Items(iNo) = F14_Text_IColJ.Text Then
                 SEQ_Def = 1
                 Exit For
             End If
@@ -1173,7 +1174,7 @@ Public Class F14_名称単位選択入力
             Return (w_str.PadRight(nLen - (lenInByte - w_str.Length), " "))
         End If
 
-        ' Longer text is cut at nLen bytes. When the decoded result ends in a NUL character, only
+        ' Longer text is cut at nLen bytes. When the cut splits a full-width character, only
         ' nLen - 1 bytes are decoded and one space is added, keeping the length at nLen bytes.
         bytes = encoding.GetBytes(w_str)
         str = encoding.GetString( _
@@ -1183,7 +1184,7 @@ Public Class F14_名称単位選択入力
             )
 
         '全角文字の先頭のバイトが欠けた場合は、半角スペースで補う
-        If (str.EndsWith(vbNullChar) = True) Then
+        If (str.EndsWith(vbNullChar) = True) Or Not encoding.GetString(bytes).StartsWith(str, StringComparison.Ordinal) Then
             str = encoding.GetString(bytes, 0, nLen - 1) + " "
         End If
         Return (str)

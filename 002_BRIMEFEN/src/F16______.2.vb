@@ -549,7 +549,7 @@ Partial Public Class F16_データ保守
                 ' The index is accepted only when the second character of its first line is a
                 ' comma. If it is not, the source tree and the start button keep their previous
                 ' state.
-                If str.Substring(1, 1) = "," Then           'DBIDがレベルを表すので、2バイト目にカンマがあれば、正式なインデックスファイルであると判断可能
+                If str IsNot Nothing AndAlso str.Length >= 2 AndAlso str.Substring(1, 1) = "," Then           'DBIDがレベルを表すので、2バイト目にカンマがあれば、正式なインデックスファイルであると判断可能
                     ' Both source-tree handlers are detached while the tree is rebuilt from the
                     ' index, so loading and expanding nodes does not run the check and change
                     ' handlers. They are attached again afterwards.

@@ -109,7 +109,7 @@ Partial Public Class F16_データ保守
             WaitDialog2.Show()
             ' Lets the wait dialog paint before the export blocks the UI thread.
             Application.DoEvents()
-            ExportData.エクスポート_項目別処理(チェック項目list, ExportData.Export_Directryname, ret)
+            WaitDialog_Flg = ExportData.エクスポート_項目別処理(チェック項目list, ExportData.Export_Directryname, ret)
         ElseIf ret = 1 Then
             If EMsg.Eco_MsgBox_QueOKCan(Me, "同じ名称のデータが１件見つかりました。上書きしますか？") = DialogResult.OK Then
                 WaitDialog2.Text = "エクスポート実行中"
@@ -145,8 +145,8 @@ Partial Public Class F16_データ保守
         Activate()
         Cursor.Current = Cursors.Default
 
-        ' WaitDialog_Flg holds the export result only on the overwrite paths. After a plain export
-        ' (ret = 0) it stays True.
+        ' WaitDialog_Flg holds the export result on every path that runs the export, including a
+        ' plain export (ret = 0).
         If WaitDialog_Flg = True Then
             EMsg.Eco_MsgBox_Inf(Me, "エクスポート処理が正常終了しました。")
         End If
@@ -380,7 +380,7 @@ Partial Public Class F16_データ保守
     End Sub
     ''' <summary>
     ''' Returns sPath if it exists, otherwise the nearest existing prefix with a trailing separator.
-    ''' Example: "C:\a\b\" with b missing splits into 4 parts, the loop starts at n = 2, and the
+    ''' Example: "C:\a\b\" with b missing splits into 4 parts, the loop starts at n = 3, and the
     ''' result is "C:\a\". If no prefix exists, the root of the startup drive is returned.
     ''' </summary>
     Private Function SearchExistsDir(ByVal sPath As String) As String
@@ -394,7 +394,7 @@ Partial Public Class F16_データ保守
 
 
         '初期指定されたパスが存在していない場合
-        For n As Integer = strArr.Length - 2 To 0 Step -1
+        For n As Integer = strArr.Length - 1 To 0 Step -1
 
             Dim strTmp As String = String.Join(strSeparator, strArr, 0, n)
 

@@ -27,6 +27,11 @@ Public Class F16_新規フォルダ作成
             Exit Sub
         End If
 
+        If F16_新規フォルダ_Text.Text.Trim.IndexOfAny("\:/*?<>|""".ToCharArray()) >= 0 Then
+            Call EMsg.Eco_MsgBox_Cri("フォルダ名称に使用できない文字が含まれています。")
+            Exit Sub
+        End If
+
         '存在しないフォルダであること   
         結果フォルダ名称 = now_folder & F16_新規フォルダ_Text.Text.Trim
         If BRIMEFEN_Dir(結果フォルダ名称, 16) = "" Then
@@ -46,7 +51,7 @@ Public Class F16_新規フォルダ作成
     End Sub
 
     Private Sub F16_新規フォルダ_Text_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles F16_新規フォルダ_Text.KeyPress
-        If e.KeyChar = "\" Or e.KeyChar = ":" Or e.KeyChar = "/" Or e.KeyChar = "*" Or e.KeyChar = "?" Or e.KeyChar = "<" Or e.KeyChar = ">" Or e.KeyChar = "|" Then
+        If e.KeyChar = "\" Or e.KeyChar = ":" Or e.KeyChar = "/" Or e.KeyChar = "*" Or e.KeyChar = "?" Or e.KeyChar = "<" Or e.KeyChar = ">" Or e.KeyChar = "|" Or e.KeyChar = """" Then
             e.Handled = True
         End If
     End Sub

@@ -206,6 +206,7 @@ Partial Public Class 製品概要画面情報
             Seihin_No = rs.Fields("製品分類NO").Value
             rtn = 0
         Else
+            rs.Close()
             Return rtn
         End If
         rs.Close()
@@ -374,6 +375,7 @@ Public Class システムバージョン
         Else
             Database_Ver = "0.0"
         End If
+        rs.Close()
 
     End Function
 

@@ -563,9 +563,9 @@ Module Publication
         ' The format is chosen from the text, not the value. "1.5E-3" takes the decimal format and
         ' gives "0.0015", while "1E3" has no point and no negative exponent, so it gives "1,000".
         If (Num_Data.IndexOf("."c) <> -1) Or (InStr(Num_Data, "E-") <> 0) Then '値が小数点、または負の指数であれば
-            Return Format(Val(Num_Data), "#,##0.##############")
+            Return Format(CDbl(Num_Data), "#,##0.##############")
         Else
-            Return Format(Val(Num_Data), "#,##0")
+            Return Format(CDbl(Num_Data), "#,##0")
         End If
 
     End Function
@@ -915,6 +915,7 @@ Module Publication
 
             End Try
         Next dirPath
+        DirectoryInsideFileCopy = True
     End Function
 
     '

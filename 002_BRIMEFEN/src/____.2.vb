@@ -395,7 +395,7 @@ Public Class 製品選択
         ElseIf tmp.Length = 5 Then
             as_r.Clear()
         Else
-            MsgBox(tmp.Length)
+            as_r.Clear()
         End If
         If IsNothing(as_r) = False Then
             For Each s1 As String In as_r
@@ -679,7 +679,7 @@ Public Class 製品選択
         ListSql = ListSql & " FROM TT_製品概要,TT_部組管理"
         ListSql = ListSql & " WHERE TT_製品概要.製品形式日本語='" & _Q(ProductName) & "'"
         ListSql = ListSql & " AND TT_製品概要.製品分類No=TT_部組管理.製品分類No"
-        ListSql = ListSql & " ORDER BY TT_製品概要.製品分類NO"
+        ListSql = ListSql & " ORDER BY TT_部組管理.部組NO"
         ReadTABLE.Open(ListSql, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
         productNumb = ReadTABLE.RecordCount - 1
         ' No rows returns Nothing rather than an empty list. AddDirectoryNodes checks for that,

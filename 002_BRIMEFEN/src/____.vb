@@ -226,7 +226,7 @@ Public Class 部組選択
         mctlTreeView.BeginUpdate()
         mctlTreeView.ExpandAll()
         mctlTreeView.EndUpdate()
-        If IsNothing(mctlTreeView.Nodes) = False Then
+        If mctlTreeView.Nodes.Count > 0 Then
             ' Clearing the selection first makes the reassignment raise the select events and
             ' Change, even when the first node was already selected.
             mctlTreeView.SelectedNode() = Nothing
@@ -371,7 +371,7 @@ Public Class 部組選択
             ' children.
             If strPaths(1) = "製品用" Then
                 ' The product name is put in front so that kaisou(0) in the query function is
-                ' Product_Name. The sheet query filters on that product only.
+                ' Product_Name. The sheet query filters on that product and sub-assembly.
                 _o = シートノード取得_製品用(Product_Name & "\" & strPathName)
             ElseIf strPaths(1) = "製造サイト用" Then
                 _o = シートノード取得_サイト用(Product_Name & "\" & strPathName)
@@ -387,7 +387,7 @@ Public Class 部組選択
         ElseIf strPaths.Length = 4 Then
             _o.Clear()
         Else
-            MsgBox(strPaths.Length)
+            _o.Clear()
         End If
 
         If IsNothing(_o) = False Then
@@ -533,24 +533,27 @@ Public Class 部組選択
         ' A static cursor is used so RecordCount returns the row count. With a forward-only cursor
         ' it reports -1, which this code would read as no rows.
         RS.Open(SqlStr, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = RS.RecordCount - 1
+        Try
+            rc = RS.RecordCount - 1
 
-        ' No rows gives Nothing rather than an empty array, and Create tests for that with
-        ' IsNothing.
-        If rc > -1 Then
-            Dim s(rc) As String
+            ' No rows gives Nothing rather than an empty array, and Create tests for that with
+            ' IsNothing.
             If rc > -1 Then
-                RS.MoveFirst()
-                For i = 0 To rc
-                    s(i) = Null_Check(RS.Fields(0))
-                    RS.MoveNext()
-                Next
+                Dim s(rc) As String
+                If rc > -1 Then
+                    RS.MoveFirst()
+                    For i = 0 To rc
+                        s(i) = Null_Check(RS.Fields(0))
+                        RS.MoveNext()
+                    Next
+                End If
+                製品リスト作成 = s
+            Else
+                製品リスト作成 = Nothing
             End If
+        Finally
             RS.Close()
-            製品リスト作成 = s
-        Else
-            製品リスト作成 = Nothing
-        End If
+        End Try
     End Function
     Private Function 製品リスト作成_個別() As String()
         'マスターより部組番号順で取得
@@ -579,22 +582,25 @@ Public Class 部組選択
 
         RS = New ADODB.Recordset
         RS.Open(SqlStr, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = RS.RecordCount - 1
+        Try
+            rc = RS.RecordCount - 1
 
-        If rc > -1 Then
-            Dim s(rc) As String
             If rc > -1 Then
-                RS.MoveFirst()
-                For i = 0 To rc
-                    s(i) = Null_Check(RS.Fields(0))
-                    RS.MoveNext()
-                Next
+                Dim s(rc) As String
+                If rc > -1 Then
+                    RS.MoveFirst()
+                    For i = 0 To rc
+                        s(i) = Null_Check(RS.Fields(0))
+                        RS.MoveNext()
+                    Next
+                End If
+                製品リスト作成_個別 = s
+            Else
+                製品リスト作成_個別 = Nothing
             End If
+        Finally
             RS.Close()
-            製品リスト作成_個別 = s
-        Else
-            製品リスト作成_個別 = Nothing
-        End If
+        End Try
     End Function
 
     ''' <summary>
@@ -614,25 +620,28 @@ Public Class 部組選択
         _SQL &= " FROM TT_製品概要,TT_部組管理"
         _SQL &= " WHERE TT_製品概要.製品形式日本語=" & "'" & _Q(ProductName) & "'"
         _SQL &= " AND TT_製品概要.製品分類No=TT_部組管理.製品分類No"
-        _SQL &= " ORDER BY TT_製品概要.製品分類NO"
+        _SQL &= " ORDER BY TT_部組管理.部組NO"
         'データカウント数
         _RS = New ADODB.Recordset
         _RS.Open(_SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = _RS.RecordCount - 1
+        Try
+            rc = _RS.RecordCount - 1
 
-        If rc > -1 Then
             If rc > -1 Then
-                _RS.MoveFirst()
-                For i = 0 To rc
-                    _ar.Add(Null_Check(_RS.Fields(0)))
-                    _RS.MoveNext()
-                Next
+                If rc > -1 Then
+                    _RS.MoveFirst()
+                    For i = 0 To rc
+                        _ar.Add(Null_Check(_RS.Fields(0)))
+                        _RS.MoveNext()
+                    Next
+                End If
+                部組リスト作成 = _ar
+            Else
+                部組リスト作成 = Nothing
             End If
+        Finally
             _RS.Close()
-            部組リスト作成 = _ar
-        Else
-            部組リスト作成 = Nothing
-        End If
+        End Try
 
     End Function
 
@@ -652,27 +661,31 @@ Public Class 部組選択
         _SQL = _SQL & " WHERE TT_製品概要.製品分類NO=TT_部組管理.製品分類No"
         _SQL = _SQL & "   AND TT_製品概要.製品形式日本語=" & "'" & _Q(kaisou(0)) & "' "
         _SQL = _SQL & "   AND TT_製品用シート.部組No=TT_部組管理.部組NO"
+        _SQL = _SQL & "   AND TT_部組管理.部組名称=" & "'" & _Q(kaisou(1)) & "' "
         ' Sheet names appear in 製品用シート名称NO order. The other sheet queries order by their own
         ' number column in the same way.
         _SQL = _SQL & " ORDER BY TT_製品用シート.製品用シート名称NO"
         'データカウント数
         _RS = New ADODB.Recordset
         _RS.Open(_SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = _RS.RecordCount - 1
+        Try
+            rc = _RS.RecordCount - 1
 
-        If rc > -1 Then
             If rc > -1 Then
-                _RS.MoveFirst()
-                For i = 0 To rc
-                    _ary.Add(Null_Check(_RS.Fields(0)))
-                    _RS.MoveNext()
-                Next
+                If rc > -1 Then
+                    _RS.MoveFirst()
+                    For i = 0 To rc
+                        _ary.Add(Null_Check(_RS.Fields(0)))
+                        _RS.MoveNext()
+                    Next
+                End If
+                シートノード取得_製品用 = _ary
+            Else
+                シートノード取得_製品用 = Nothing
             End If
+        Finally
             _RS.Close()
-            シートノード取得_製品用 = _ary
-        Else
-            シートノード取得_製品用 = Nothing
-        End If
+        End Try
     End Function
 
     Private Function シートノード取得_サイト用(ByRef sel_path As String) As ArrayList
@@ -689,25 +702,29 @@ Public Class 部組選択
         _SQL = _SQL & " WHERE TT_製品概要.製品分類NO=TT_部組管理.製品分類No"
         _SQL = _SQL & "   AND TT_製品概要.製品形式日本語=" & "'" & _Q(kaisou(0)) & "' "
         _SQL = _SQL & "   AND TT_サイト用シート.部組No=TT_部組管理.部組NO"
+        _SQL = _SQL & "   AND TT_部組管理.部組名称=" & "'" & _Q(kaisou(1)) & "' "
         _SQL = _SQL & " ORDER BY TT_サイト用シート.サイト用シート名称NO"
         'データカウント数
         _RS = New ADODB.Recordset
         _RS.Open(_SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = _RS.RecordCount - 1
+        Try
+            rc = _RS.RecordCount - 1
 
-        If rc > -1 Then
             If rc > -1 Then
-                _RS.MoveFirst()
-                For i = 0 To rc
-                    _ary.Add(Null_Check(_RS.Fields(0)))
-                    _RS.MoveNext()
-                Next
+                If rc > -1 Then
+                    _RS.MoveFirst()
+                    For i = 0 To rc
+                        _ary.Add(Null_Check(_RS.Fields(0)))
+                        _RS.MoveNext()
+                    Next
+                End If
+                シートノード取得_サイト用 = _ary
+            Else
+                シートノード取得_サイト用 = Nothing
             End If
+        Finally
             _RS.Close()
-            シートノード取得_サイト用 = _ary
-        Else
-            シートノード取得_サイト用 = Nothing
-        End If
+        End Try
     End Function
 
     Private Function シートノード取得_物流(ByRef sel_path As String) As ArrayList
@@ -724,25 +741,29 @@ Public Class 部組選択
         _SQL = _SQL & " WHERE TT_製品概要.製品分類NO=TT_部組管理.製品分類No"
         _SQL = _SQL & "   AND TT_製品概要.製品形式日本語=" & "'" & _Q(kaisou(0)) & "' "
         _SQL = _SQL & "   AND TT_物流シート.部組No=TT_部組管理.部組NO"
+        _SQL = _SQL & "   AND TT_部組管理.部組名称=" & "'" & _Q(kaisou(1)) & "' "
         _SQL = _SQL & " ORDER BY TT_物流シート.物流シート名称NO"
         'データカウント数
         _RS = New ADODB.Recordset
         _RS.Open(_SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = _RS.RecordCount - 1
+        Try
+            rc = _RS.RecordCount - 1
 
-        If rc > -1 Then
             If rc > -1 Then
-                _RS.MoveFirst()
-                For i = 0 To rc
-                    _ary.Add(Null_Check(_RS.Fields(0)))
-                    _RS.MoveNext()
-                Next
+                If rc > -1 Then
+                    _RS.MoveFirst()
+                    For i = 0 To rc
+                        _ary.Add(Null_Check(_RS.Fields(0)))
+                        _RS.MoveNext()
+                    Next
+                End If
+                シートノード取得_物流 = _ary
+            Else
+                シートノード取得_物流 = Nothing
             End If
+        Finally
             _RS.Close()
-            シートノード取得_物流 = _ary
-        Else
-            シートノード取得_物流 = Nothing
-        End If
+        End Try
     End Function
 
     Private Function シートノード取得_使用(ByRef sel_path As String) As ArrayList
@@ -759,25 +780,29 @@ Public Class 部組選択
         _SQL = _SQL & " WHERE TT_製品概要.製品分類NO=TT_部組管理.製品分類No"
         _SQL = _SQL & "   AND TT_製品概要.製品形式日本語=" & "'" & _Q(kaisou(0)) & "' "
         _SQL = _SQL & "   AND TT_使用シート.部組No=TT_部組管理.部組NO"
+        _SQL = _SQL & "   AND TT_部組管理.部組名称=" & "'" & _Q(kaisou(1)) & "' "
         _SQL = _SQL & " ORDER BY TT_使用シート.使用シート名称NO"
         'データカウント数
         _RS = New ADODB.Recordset
         _RS.Open(_SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = _RS.RecordCount - 1
+        Try
+            rc = _RS.RecordCount - 1
 
-        If rc > -1 Then
             If rc > -1 Then
-                _RS.MoveFirst()
-                For i = 0 To rc
-                    _ary.Add(Null_Check(_RS.Fields(0)))
-                    _RS.MoveNext()
-                Next
+                If rc > -1 Then
+                    _RS.MoveFirst()
+                    For i = 0 To rc
+                        _ary.Add(Null_Check(_RS.Fields(0)))
+                        _RS.MoveNext()
+                    Next
+                End If
+                シートノード取得_使用 = _ary
+            Else
+                シートノード取得_使用 = Nothing
             End If
+        Finally
             _RS.Close()
-            シートノード取得_使用 = _ary
-        Else
-            シートノード取得_使用 = Nothing
-        End If
+        End Try
     End Function
 
     Private Function シートノード取得_廃棄(ByRef sel_path As String) As ArrayList
@@ -794,25 +819,29 @@ Public Class 部組選択
         _SQL = _SQL & " WHERE TT_製品概要.製品分類NO=TT_部組管理.製品分類No"
         _SQL = _SQL & "   AND TT_製品概要.製品形式日本語=" & "'" & _Q(kaisou(0)) & "' "
         _SQL = _SQL & "   AND TT_廃棄シート.部組No=TT_部組管理.部組NO"
+        _SQL = _SQL & "   AND TT_部組管理.部組名称=" & "'" & _Q(kaisou(1)) & "' "
         _SQL = _SQL & " ORDER BY TT_廃棄シート.廃棄シート名称NO"
         'データカウント数
         _RS = New ADODB.Recordset
         _RS.Open(_SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = _RS.RecordCount - 1
+        Try
+            rc = _RS.RecordCount - 1
 
-        If rc > -1 Then
             If rc > -1 Then
-                _RS.MoveFirst()
-                For i = 0 To rc
-                    _ary.Add(Null_Check(_RS.Fields(0)))
-                    _RS.MoveNext()
-                Next
+                If rc > -1 Then
+                    _RS.MoveFirst()
+                    For i = 0 To rc
+                        _ary.Add(Null_Check(_RS.Fields(0)))
+                        _RS.MoveNext()
+                    Next
+                End If
+                シートノード取得_廃棄 = _ary
+            Else
+                シートノード取得_廃棄 = Nothing
             End If
+        Finally
             _RS.Close()
-            シートノード取得_廃棄 = _ary
-        Else
-            シートノード取得_廃棄 = Nothing
-        End If
+        End Try
     End Function
 
     Private Function シートノード取得_リサイクル(ByRef sel_path As String) As ArrayList
@@ -829,25 +858,29 @@ Public Class 部組選択
         _SQL = _SQL & " WHERE TT_製品概要.製品分類NO=TT_部組管理.製品分類No"
         _SQL = _SQL & "   AND TT_製品概要.製品形式日本語=" & "'" & _Q(kaisou(0)) & "' "
         _SQL = _SQL & "   AND TT_リサイクルシート.部組No=TT_部組管理.部組NO"
+        _SQL = _SQL & "   AND TT_部組管理.部組名称=" & "'" & _Q(kaisou(1)) & "' "
         _SQL = _SQL & " ORDER BY TT_リサイクルシート.リサイクルシート名称NO"
         'データカウント数
         _RS = New ADODB.Recordset
         _RS.Open(_SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        rc = _RS.RecordCount - 1
+        Try
+            rc = _RS.RecordCount - 1
 
-        If rc > -1 Then
             If rc > -1 Then
-                _RS.MoveFirst()
-                For i = 0 To rc
-                    _ary.Add(Null_Check(_RS.Fields(0)))
-                    _RS.MoveNext()
-                Next
+                If rc > -1 Then
+                    _RS.MoveFirst()
+                    For i = 0 To rc
+                        _ary.Add(Null_Check(_RS.Fields(0)))
+                        _RS.MoveNext()
+                    Next
+                End If
+                シートノード取得_リサイクル = _ary
+            Else
+                シートノード取得_リサイクル = Nothing
             End If
+        Finally
             _RS.Close()
-            シートノード取得_リサイクル = _ary
-        Else
-            シートノード取得_リサイクル = Nothing
-        End If
+        End Try
     End Function
 
 End Class

@@ -205,9 +205,9 @@ Public Class 入力項目管理
                 Case "解説5英語"
                     G_Kaisetsu_Len.Kaisetsu5_E = 4096
                 Case "解説6日本語"
-                    G_Kaisetsu_Len.Kaisetsu7_J = 4096
+                    G_Kaisetsu_Len.Kaisetsu6_J = 4096
                 Case "解説6英語"
-                    G_Kaisetsu_Len.Kaisetsu7_E = 4096
+                    G_Kaisetsu_Len.Kaisetsu6_E = 4096
                 Case "解説PEIDS日本語"
                     G_Kaisetsu_Len.KaisetsuPEIDS_J = 4096
                 Case "解説PEIDS英語"

@@ -267,7 +267,7 @@ Public Class フォルダー選択
                 End If
 
                 ' An invalid path shows a message and leaves the current root and tree unchanged.
-                If Not (Directory.Exists(Value)) Then
+                If (Value <> String.Empty) AndAlso Not (Directory.Exists(Value)) Then
                     MsgBox("無効なパスが指定されました。")
                     Exit Property
                 End If
@@ -432,6 +432,8 @@ Public Class フォルダー選択
             ReDim Preserve mstrImageListKeys(mctlImageList.Images.Count - 1)
             mstrImageListKeys(mctlImageList.Images.Count - 1) = strBufImageKey
             lngBufIconIndex = mctlImageList.Images.Count - 1
+        Else
+            DestroyIcon(Udt_FileInfo.hIcon)
         End If
 
         '表示名の取得
@@ -492,6 +494,8 @@ Public Class フォルダー選択
             ReDim Preserve mstrImageListKeys(mctlImageList.Images.Count - 1)
             mstrImageListKeys(mctlImageList.Images.Count - 1) = strImageKey
             intIconIndex = mctlImageList.Images.Count - 1
+        Else
+            DestroyIcon(Udt_FileInfo.hIcon)
         End If
 
         '表示名の取得
@@ -643,6 +647,8 @@ Public Class フォルダー選択
             ReDim Preserve mstrImageListKeys(mctlImageList.Images.Count - 1)
             mstrImageListKeys(mctlImageList.Images.Count - 1) = strImageKey
             intCloseIconIndex = mctlImageList.Images.Count - 1
+        Else
+            DestroyIcon(Udt_FileInfo.hIcon)
         End If
 
         'ファイルイメージの取得 - フォルダが開かれている時のアイコン情報を取得
@@ -668,6 +674,8 @@ Public Class フォルダー選択
             ReDim Preserve mstrImageListKeys(mctlImageList.Images.Count - 1)
             mstrImageListKeys(mctlImageList.Images.Count - 1) = strImageKey2
             lngBufIconIndex = mctlImageList.Images.Count - 1
+        Else
+            DestroyIcon(Udt_FileInfo.hIcon)
         End If
         ' Returned through ByRef together with intCloseIconIndex.
         intOpenIconIndex = lngBufIconIndex
@@ -724,9 +732,12 @@ Public Class フォルダー選択
                 'それがダミーノードなら全てのノードは捨てる
                 objMNode.Nodes.Clear()
 
-                ' GetDirectories on the expanded folder is not inside a Try, so a failure there
-                ' propagates out of this handler.
-                Call AddDirectoryNodes(objMNode, objMNode.Key)
+                ' A failure listing the expanded folder cancels the expansion, as above.
+                Try
+                    Call AddDirectoryNodes(objMNode, objMNode.Key)
+                Catch ex As Exception
+                    e.Cancel = True 'ノードの展開をキャンセル
+                End Try
             End If
         End If
         'リセット

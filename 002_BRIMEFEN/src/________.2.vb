@@ -159,17 +159,17 @@ Partial Public Class 製品概要画面情報
         ' Weights are written unquoted as numbers. CDbl throws on non-numeric text, and the
         ' exception reaches the caller.
         If seihinkg = "" Then
-            Sql = Sql & seihinkg & ","
+            Sql = Sql & "NULL" & ","
         Else
             Sql = Sql & CDbl(seihinkg) & ","
         End If
         If housou = "" Then
-            Sql = Sql & housou & ","
+            Sql = Sql & "NULL" & ","
         Else
             Sql = Sql & CDbl(housou) & ","
         End If
         If zentai = "" Then
-            Sql = Sql & zentai & ","
+            Sql = Sql & "NULL" & ","
         Else
             Sql = Sql & CDbl(zentai) & ","
         End If
@@ -222,17 +222,17 @@ Partial Public Class 製品概要画面情報
         Sql = Sql & " 該当PSCNo = '" & Publication._Q(PSCNo) & "',"
 
         If seihinkg = "" Then
-            Sql = Sql & " 製品kg = " & seihinkg & ","
+            Sql = Sql & " 製品kg = NULL,"
         Else
             Sql = Sql & " 製品kg = " & CDbl(seihinkg) & ","
         End If
         If housou = "" Then
-            Sql = Sql & " 包装他kg = " & housou & ","
+            Sql = Sql & " 包装他kg = NULL,"
         Else
             Sql = Sql & " 包装他kg = " & CDbl(housou) & ","
         End If
         If zentai = "" Then
-            Sql = Sql & " 全体kg = " & zentai & ","
+            Sql = Sql & " 全体kg = NULL,"
         Else
             Sql = Sql & " 全体kg = " & CDbl(zentai) & ","
         End If
@@ -300,6 +300,7 @@ Partial Public Class 製品概要画面情報
         Else
             Bukumi = -1
         End If
+        rs.Close()
 
         Return Bukumi
     End Function
@@ -322,6 +323,7 @@ Partial Public Class 製品概要画面情報
         Else
             Gai_No = -1
         End If
+        rs.Close()
 
         Return Gai_No
     End Function

@@ -24,6 +24,7 @@ Partial Public Class 製品概要画面情報
         ' Sorting by sheet key gives the copies new keys in the same order as the source sheets.
         RecordSet = New ADODB.Recordset()
 		RecordSet.Open(SQL, Publication.EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset,ADODB.LockTypeEnum.adLockOptimistic)
+		Try
 
 		Do Until RecordSet.EOF
 			SQL = "INSERT INTO TT_使用シート (製品分類NO,使用シート名称,部組NO,影響種別,計上ステージNO,ステージ説明,新規シートフラグ,中間保存フラグ,PC名,更新日時)"
@@ -60,7 +61,9 @@ Partial Public Class 製品概要画面情報
 
             RecordSet.MoveNext()
 		Loop
+		Finally
 		RecordSet.Close()
+		End Try
 
 		使用シート_Data_Copy = 0
 	End Function

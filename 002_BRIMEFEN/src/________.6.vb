@@ -31,6 +31,7 @@ Partial Public Class 製品概要画面情報
         DB_Recordset.Open(Sql, Publication.EcoMDB.Conect, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
         ' If the old sub-assembly has no sheets, nothing is written and 0 is still returned.
+        Try
         Do Until DB_Recordset.EOF
             Sql = "INSERT INTO TT_サイト用シート (製品分類NO, サイト用シート名称, 部組NO, 影響種別, 計上ステージNO, 実施者名, 記入完了日, 報告場所名, 調査期間, 開始月, 終了月, 新規シートフラグ, 中間保存フラグ, PC名, 更新日時)"
             Sql = Sql & " VALUES("
@@ -110,7 +111,9 @@ Partial Public Class 製品概要画面情報
 
             DB_Recordset.MoveNext()
         Loop
+        Finally
         DB_Recordset.Close()
+        End Try
         ' Always 0. Errors surface as exceptions from ADODB, not through this value.
         Return 0
 
@@ -132,6 +135,7 @@ Partial Public Class 製品概要画面情報
         DB_Recordset = New ADODB.Recordset
         DB_Recordset.Open(Sql, Publication.EcoMDB.Conect, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
+        Try
         Do Until DB_Recordset.EOF
             Sql = "INSERT INTO TT_物流シート (製品分類NO,物流シート名称,部組NO,影響種別,計上ステージNO,ステージ説明,新規シートフラグ,中間保存フラグ,PC名,更新日時)"
             Sql = Sql & " VALUES("
@@ -163,7 +167,9 @@ Partial Public Class 製品概要画面情報
 
             DB_Recordset.MoveNext()
         Loop
+        Finally
         DB_Recordset.Close()
+        End Try
         Return 0
 
 
@@ -184,6 +190,7 @@ Partial Public Class 製品概要画面情報
         DB_Recordset = New ADODB.Recordset
         DB_Recordset.Open(Sql, Publication.EcoMDB.Conect, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockOptimistic)
 
+        Try
         Do Until DB_Recordset.EOF
             Sql = "INSERT INTO TT_使用シート (製品分類NO,使用シート名称,部組NO,影響種別,計上ステージNO,ステージ説明,新規シートフラグ,中間保存フラグ,PC名,更新日時)"
             Sql = Sql & " VALUES("
@@ -216,7 +223,9 @@ Partial Public Class 製品概要画面情報
 
             DB_Recordset.MoveNext()
         Loop
+        Finally
         DB_Recordset.Close()
+        End Try
         Return 0
 
 

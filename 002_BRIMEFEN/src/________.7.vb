@@ -16,6 +16,7 @@ Partial Public Class 製品概要画面情報
         Rec = New ADODB.Recordset
         Rec.Open(Sql, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         'Recを最後まで繰り返す
+        Try
         Do Until Rec.EOF = True
             Sql = "INSERT INTO TT_廃棄シート (製品分類NO,廃棄シート名称,部組NO,影響種別,計上ステージNO,ステージ説明,新規シートフラグ,中間保存フラグ,PC名,更新日時)"
             Sql = Sql & " VALUES("
@@ -48,7 +49,9 @@ Partial Public Class 製品概要画面情報
             EcoMDB.Conect.Execute(Sql)
             Rec.MoveNext()
         Loop
-        Rec.Close()
+        Finally
+            Rec.Close()
+        End Try
 
         Return 0
     End Function

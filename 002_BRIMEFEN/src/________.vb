@@ -172,7 +172,7 @@ Partial Public Class C07_解析用データ計算
 
             ' The consumables category name and its English form become 手段日本語/手段英語, and the
             ' GetName pair fills the 設定項目 columns.
-            SQL = SQL & " SELECT " & Product_Data.Prod_No & ",'" & Replace(説明, "'", "''") & "','" & Replace(名称単位英語, "'", "''") & "','" & Replace(手段日本語, "'", "''") & "','" & Replace(設定項目日本語, "'", "''") & "'," & Null_Check(RS.Fields(4)) & ",''," & Null_Check(RS.Fields(2)) & ",'" & Replace(Null_Check(RS.Fields(3)), "'", "''") & "'," & T730_Seq_NO
+            SQL = SQL & " SELECT " & Product_Data.Prod_No & ",'" & Replace(説明, "'", "''") & "','" & Replace(名称単位英語, "'", "''") & "','" & Replace(手段日本語, "'", "''") & "','" & Replace(設定項目日本語, "'", "''") & "'," & IIf(Null_Check(RS.Fields(4)) = "", "0", Null_Check(RS.Fields(4))) & ",''," & Null_Check(RS.Fields(2)) & ",'" & Replace(Null_Check(RS.Fields(3)), "'", "''") & "'," & T730_Seq_NO
 
 
             EcoMDB.Conect.Execute(SQL)
@@ -229,7 +229,7 @@ Partial Public Class C07_解析用データ計算
             名称単位英語 = Null_Check(RS.Fields(1))
 
             SQL = " INSERT INTO TW730_製品ﾃﾞｰﾀｼｰﾄ_物流 ( " & FIELD & " )"
-            SQL = SQL & " SELECT " & Product_Data.Prod_No & ",'" & Replace(説明, "'", "''") & "','" & Replace(名称単位英語, "'", "''") & "','" & Replace(手段日本語, "'", "''") & "','" & Replace(設定項目日本語, "'", "''") & "'," & Null_Check(RS.Fields(4)) & ",''," & Null_Check(RS.Fields(2)) & ",'" & Replace(Null_Check(RS.Fields(3)), "'", "''") & "'," & T730_Seq_NO
+            SQL = SQL & " SELECT " & Product_Data.Prod_No & ",'" & Replace(説明, "'", "''") & "','" & Replace(名称単位英語, "'", "''") & "','" & Replace(手段日本語, "'", "''") & "','" & Replace(設定項目日本語, "'", "''") & "'," & IIf(Null_Check(RS.Fields(4)) = "", "0", Null_Check(RS.Fields(4))) & ",''," & Null_Check(RS.Fields(2)) & ",'" & Replace(Null_Check(RS.Fields(3)), "'", "''") & "'," & T730_Seq_NO
             EcoMDB.Conect.Execute(SQL)
 
             RS.MoveNext()

@@ -19,8 +19,8 @@ Friend Class C06_リサイクル用データ計算_Table6
         Effect_type.Add("間接")
 
         Dim sHead, sInsert As String
-        ' Short holds at most 32767, so a larger table count cannot be stored here.
-        Dim s1, s2, s3, s4, s5, s6, s7, s8 As Short
+        ' Long holds any table count, however many rows a table has.
+        Dim s1, s2, s3, s4, s5, s6, s7, s8 As Long
         Dim sEffect_type As String
 
         ' Clearing first stops a rerun from adding a second set of rows for the same product.

@@ -485,7 +485,7 @@ Public Class インポート製品選択
             varBuffer.Clear()
 
         Else
-            MsgBox(Folder.Length())
+            varBuffer.Clear()
         End If
 
         ' The query helpers return Nothing when no rows are found. The placeholder is already gone
@@ -527,7 +527,7 @@ Public Class インポート製品選択
                             End With
 
                             'ダミーノードの追加
-                            AddDummyNode(mNode, strPath)
+                            If Folder.Length() < 5 Then AddDummyNode(mNode, strPath)
                             'ノードに追加
                             treeNode.Nodes.Add(mNode)
                         End If
@@ -748,7 +748,7 @@ Public Class インポート製品選択
         " FROM TT_製品概要,TT_部組管理" & _
              " WHERE TT_製品概要.製品形式日本語='" & _Q(ProductName) & "'" & _
              " AND TT_製品概要.製品分類NO=TT_部組管理.製品分類No" & _
-        " ORDER BY TT_製品概要.製品分類NO"
+        " ORDER BY TT_部組管理.部組NO"
 
 
         rs = New Recordset

@@ -111,7 +111,7 @@ Public Class インポートデータ選択
         mctlTreeView.BeginUpdate()
         mctlTreeView.ExpandAll()
         mctlTreeView.EndUpdate()
-        If IsNothing(mctlTreeView.Nodes) = False Then
+        If mctlTreeView.Nodes.Count > 0 Then
             ' Clearing the selection first makes the select events fire even when the first root
             ' is already selected. Item(0) needs at least one root.
             mctlTreeView.SelectedNode = Nothing
@@ -786,7 +786,7 @@ Public Class インポートデータ選択
         mstr &= " FROM TT_製品概要,TT_部組管理"
         mstr &= " WHERE TT_製品概要.製品形式日本語='" & _Q(ProductName) & "'"
         mstr &= " AND TT_製品概要.製品分類No=TT_部組管理.製品分類No"
-        mstr &= " ORDER BY TT_製品概要.製品分類NO"
+        mstr &= " ORDER BY TT_部組管理.部組NO"
 
         DRs = New ADODB.Recordset
         DRs.Open(mstr, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)

@@ -197,6 +197,7 @@ Partial Public Class F03_ステージ用_リサイクル
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
+        Dim Del_Sheet_Name As String = F03_Combo_シート名称.Text
         F08_Sheet_Del_Func()
         F08_Kousin_Flg_Set(False)
 
@@ -207,7 +208,7 @@ Partial Public Class F03_ステージ用_リサイクル
         If EcoSysInfo.G_Keisan_Seihin_NO = CShort(Product_Data.Gai_No) Then
             EcoSysInfo.G_Keisan_Seihin_NO = -1
         End If
-        RaiseEvent SheetDelete(F03_Combo_シート名称.Text)
+        RaiseEvent SheetDelete(Del_Sheet_Name)
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
     End Sub

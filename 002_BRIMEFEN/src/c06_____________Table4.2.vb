@@ -187,7 +187,11 @@ Friend Class C06_ラベル作成用データ計算_Table4
                 rs2 = New ADODB.Recordset
                 rs2.Open(SelectSQL, EcoMDB.Conect, 0, 1, 1)
                 ' Only the first row of the lookup is read.
-                Unit_Name = Null_Check(rs2.Fields(0))
+                If rs2.EOF Then
+                    Unit_Name = ""
+                Else
+                    Unit_Name = Null_Check(rs2.Fields(0))
+                End If
                 rs2.Close()
             Else
                 Unit_Name = ""
@@ -368,6 +372,7 @@ Friend Class C06_ラベル作成用データ計算_Table4
         SelectSQL = SelectSQL & " Where "
         SelectSQL = SelectSQL & " TT_使用シート_使用データ.製品分類NO = " & Product_Data.Gai_No & " AND "
         SelectSQL = SelectSQL & " TT_使用シート_使用データ.データ区分NO = TM_データ区分.データ区分NO And "
+        SelectSQL = SelectSQL & " TT_使用シート_使用データ.製品分類NO = TT_使用シート.製品分類NO And "
         SelectSQL = SelectSQL & " TT_使用シート_使用データ.使用シート名称NO = TT_使用シート.使用シート名称NO"
         SelectSQL = SelectSQL & " ORDER BY "
         SelectSQL = SelectSQL & " TT_使用シート.計上ステージNO, "

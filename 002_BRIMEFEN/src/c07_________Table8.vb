@@ -201,13 +201,13 @@ Friend Class C07_解析用データ計算_Table8
         strSQL &= " Sum(TW810_PEIDSｼｰﾄ_素材.値*T032_特性化係数.特性化係数), "
         strSQL &= " T021_インベントリ項目.シーケンスNO"
         strSQL &= " From "
-        strSQL &= " TW810_PEIDSシート_素材, "
+        strSQL &= " TW810_PEIDSｼｰﾄ_素材, "
         strSQL &= " T032_特性化係数, "
         strSQL &= " T021_インベントリ項目"
         strSQL &= " Where "
         ' These are inner joins. Work rows with no matching factor, or factors whose inventory
         ' item is not 区分 2, add nothing to the sum.
-        strSQL &= " TW810_PEIDSシート_素材.シーケンスNO = T032_特性化係数.縦軸シーケンスNO And "
+        strSQL &= " TW810_PEIDSｼｰﾄ_素材.シーケンスNO = T032_特性化係数.縦軸シーケンスNO And "
         strSQL &= " T032_特性化係数.特性化係数キー = T021_インベントリ項目.インベントリキー And "
         strSQL &= " T021_インベントリ項目.区分 = 2"
         strSQL &= " GROUP BY "

@@ -967,7 +967,7 @@ Partial Friend Class C06_ラベル作成用データ計算_Table5
 				SQL = SQL & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
 				SQL = SQL & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
 				SQL = SQL & ")))" & vbCrLf
-				SQL = SQL & " ORDER BY TM_インベントリ.インベントリキー"
+				SQL = SQL & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
 				Count_Data2 = New Recordset
 				Count_Data2.Open(SQL, EcoMDB.Conect, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly, CommandTypeEnum.adCmdText)
 				Tate_No = 1

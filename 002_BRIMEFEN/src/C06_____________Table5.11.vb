@@ -956,7 +956,7 @@ Partial Class C06_ラベル作成用データ計算_Table5
                 SQL_Production = SQL_Production & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbNewLine
                 SQL_Production = SQL_Production & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbNewLine
                 SQL_Production = SQL_Production & ")))" & vbNewLine
-                SQL_Production = SQL_Production & " ORDER BY TM_インベントリ.インベントリキー"
+                SQL_Production = SQL_Production & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
                 Q_Table_Recordset2 = New ADODB.Recordset
                 Q_Table_Recordset2.Open(SQL_Production, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdText)
 

@@ -816,7 +816,7 @@ Partial Friend Class C06_リサイクル用データ計算_Table5
                 SQL_Sentence = SQL_Sentence & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL_Sentence = SQL_Sentence & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL_Sentence = SQL_Sentence & ")))" & vbCrLf
-                SQL_Sentence = SQL_Sentence & " ORDER BY TM_インベントリ.インベントリキー"
+                SQL_Sentence = SQL_Sentence & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
 
                 RSWTM1 = New ADODB.Recordset
                 RSWTM1.Open(SQL_Sentence, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdText)

@@ -1096,7 +1096,7 @@ Partial Class C06_リサイクル用データ計算_Table5
 
 
                 ' The LEFT JOIN from TM_インベントリ keeps one row per inventory, matched or not, in
-                ' inventory key order. This makes the running x the row's vertical sequence.
+                ' inventory code order. This makes the running x the row's vertical sequence.
                 ' Inventories with the recycle/reuse flag are left out, and an inventory with 区分
                 ' above 0 is kept only if some sheet of this product uses it.
                 SQL = "SELECT TW523_533_LCI_縦軸シーケンスNO3.値"
@@ -1111,7 +1111,7 @@ Partial Class C06_リサイクル用データ計算_Table5
                 SQL = SQL & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL = SQL & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL = SQL & ")))" & vbCrLf
-                SQL = SQL & " ORDER BY TM_インベントリ.インベントリキー"
+                SQL = SQL & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
                 Temp_Data = New ADODB.Recordset
                 Temp_Data.Open(SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, 1)
 

@@ -1121,9 +1121,9 @@ Partial Class C06_リサイクル用データ計算_Table5
                        & ")))"
                 ' One row per inventory key not flagged 1 for recycle/reuse, and either of 区分 0 or
                 ' used with 区分>0 on one of this product's sheets. The LEFT JOIN leaves 値 null
-                ' where this unit item has no coefficient. The key order fixes the vertical
+                ' where this unit item has no coefficient. The code order fixes the vertical
                 ' sequence numbers.
-                SQL = SQL & vbCrLf & " ORDER BY TM_インベントリ.インベントリキー"
+                SQL = SQL & vbCrLf & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
 
                 '2005.5.16 インベントリ出力変更終了
 

@@ -1041,7 +1041,7 @@ Partial Class C07_解析用データ計算_Table5
                 SQLstr = SQLstr & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQLstr = SQLstr & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Prod_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQLstr = SQLstr & ")))" & vbCrLf
-                SQLstr = SQLstr & " ORDER BY TM_インベントリ.インベントリキー"
+                SQLstr = SQLstr & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
                 Rs_dansuu = New ADODB.Recordset()
                 Rs_dansuu.Open(SQLstr, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdText)
 

@@ -574,7 +574,7 @@ Partial Friend Class C06_リサイクル用データ計算_Table5
                 SQL_Text = "INSERT INTO TW532_LCI_値2(製品分類NO,区分,キー,値,影響種別)"
                 SQL_Text = SQL_Text & " VALUES("
                 SQL_Text = SQL_Text & Product_Data.Gai_No & ", "  '製品分類NO
-                SQL_Text = SQL_Text & DiskA.Fields(1).Value & ", "    '区分
+                SQL_Text = SQL_Text & Second_Key & ", "    '区分
                 SQL_Text = SQL_Text & "'" & DiskA.Fields(2).Value & "', "   '原単位キー
                 If Null_Check(DiskB.Fields(0)) = "" Then            'データ値
                     SQL_Text = SQL_Text & "0"
@@ -716,7 +716,7 @@ Partial Friend Class C06_リサイクル用データ計算_Table5
                 SQL_Text = "INSERT INTO TW532_LCI_値2(製品分類NO,区分,キー,値,影響種別)"
                 SQL_Text = SQL_Text & " VALUES("
                 SQL_Text = SQL_Text & Product_Data.Gai_No & ", "  '製品分類NO
-                SQL_Text = SQL_Text & DiskA.Fields(1).Value & ", "    '区分
+                SQL_Text = SQL_Text & Second_Key & ", "    '区分
                 SQL_Text = SQL_Text & "'" & DiskA.Fields(2).Value & "', "
                 If Null_Check(DiskB.Fields(0)) = "" Then
                     SQL_Text = SQL_Text & "0"
@@ -1029,7 +1029,7 @@ Partial Friend Class C06_リサイクル用データ計算_Table5
                 SQL_Text = SQL_Text & "OR EXISTS(SELECT * FROM TT_廃棄シート_廃棄データ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL_Text = SQL_Text & "OR EXISTS(SELECT * FROM TT_リサイクルシート_リサイクルデータ WHERE 製品分類NO = " & Product_Data.Gai_No & " AND 区分>0 AND 名称項目キー = TM_インベントリ.インベントリキー)" & vbCrLf
                 SQL_Text = SQL_Text & ")))" & vbCrLf
-                SQL_Text = SQL_Text & " ORDER BY TM_インベントリ.インベントリキー"
+                SQL_Text = SQL_Text & " ORDER BY TM_インベントリ.コード1, TM_インベントリ.コード2, TM_インベントリ.コード3, TM_インベントリ.シーケンスNO"
                 DiskB = New ADODB.Recordset
                 DiskB.Open(SQL_Text, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, ADODB.CommandTypeEnum.adCmdText)
                 Tate_No = 1
@@ -1156,6 +1156,8 @@ Partial Friend Class C06_リサイクル用データ計算_Table5
                     Data2(5) = Sum_Kei2       '値
                     Data2(6) = "直接"
                     Call 計算Table_LCI.T5XX_Table_Insert(2, "T532_LCI_値2", Data2)
+                Else
+                    DiskC.Close()
                 End If
                 '2.間接------------------------------------------'
                 SQL_Text = "SELECT  Sum(値),COUNT(*) From TW532_LCI_値2 WHERE  区分 = " & DiskA.Fields(1).Value & " AND キー = '" & Second_Key & "' AND 影響種別='間接'"
@@ -1176,6 +1178,8 @@ Partial Friend Class C06_リサイクル用データ計算_Table5
                     Data2(5) = Sum_Kei4       '値
                     Data2(6) = "間接"
                     Call 計算Table_LCI.T5XX_Table_Insert(2, "T532_LCI_値2", Data2)
+                Else
+                    DiskC.Close()
                 End If
 
             End If

@@ -177,11 +177,9 @@ Partial Public Class C06_リサイクル用データ計算
 
                 'T750_製品ﾃﾞｰﾀｼｰﾄ_廃棄データ１レコード作成
                 Insert_Select_SQL = " INSERT INTO TW750_製品ﾃﾞｰﾀｼｰﾄ_廃棄 ( " & Field_Name & " )"
-                ' This block numbers rows with T730_Seq_NO, a counter held outside this method,
-                ' not with Seq_6.
                 Insert_Select_SQL = Insert_Select_SQL & " SELECT " & Product_Data.Gai_No & ",'" & Replace(KEYname, "'", "''") & "','" & Replace(Keyword, "'", "''") _
                 & "','" & Replace(Key_NO, "'", "''") & "','" & Replace(Key_Eng, "'", "''") & "'," & Null_Check(Record_Set.Fields(4)) _
-                & ",''," & Null_Check(Record_Set.Fields(2)) & ",'" & Replace(Null_Check(Record_Set.Fields(3)), "'", "''") & "'," & T730_Seq_NO
+                & ",''," & Null_Check(Record_Set.Fields(2)) & ",'" & Replace(Null_Check(Record_Set.Fields(3)), "'", "''") & "'," & Seq_6
                 EcoMDB.Conect.Execute(Insert_Select_SQL)
             End If
 
@@ -192,9 +190,9 @@ Partial Public Class C06_リサイクル用データ計算
             End If
 
             Record_Set.MoveNext()
-            ' T730_Seq_NO advances for every row read, inserted or not. Reading 12 rows moves it
+            ' Seq_6 advances for every row read, inserted or not. Reading 12 rows moves it
             ' on by 12 even though only 2 rows are written.
-            T730_Seq_NO = T730_Seq_NO + 1
+            Seq_6 = Seq_6 + 1
 
         Loop
 

@@ -238,7 +238,7 @@ Partial Public Class C06_ラベル作成用データ計算
                 sql = " INSERT INTO TW740_製品ﾃﾞｰﾀｼｰﾄ_使用_本体 ( " & keylist & " )"
                 sql = sql & " SELECT " & Product_Data.Gai_No & ",'" & Replace(区分日本語, "'", "''") & "','" & Replace(区分英語, "'", "''") & "','" & Replace(日本名称, "'", "''") & "','" & Replace(英訳名称, "'", "''") & "'," _
                                     & Null_Check(物流データ.Fields(4)) & ",''," _
-                                                & Null_Check(物流データ.Fields(2)) & ",'" & Replace(Null_Check(物流データ.Fields(3)), "'", "''") & "'," & T730_Seq_NO
+                                                & Null_Check(物流データ.Fields(2)) & ",'" & Replace(Null_Check(物流データ.Fields(3)), "'", "''") & "'," & Anken_Seq_No
                 EcoMDB.Conect.Execute(sql)
             End If
             If dummy = 5 Then
@@ -247,10 +247,9 @@ Partial Public Class C06_ラベル作成用データ計算
                 dummy = dummy + 1
             End If
             物流データ.MoveNext()
-            ' T730_Seq_NO also advances for skipped rows, and it is a field that this function
-            ' never resets. Condition rows therefore take their sequence numbers from this
-            ' counter, separate from Anken_Seq_No.
-            T730_Seq_NO = T730_Seq_NO + 1
+            ' Anken_Seq_No also advances for skipped rows, so condition rows keep their place
+            ' between the blocks before and after.
+            Anken_Seq_No = Anken_Seq_No + 1
         End While
         物流データ.Close()
         sql = " SELECT "

@@ -170,7 +170,7 @@ Partial Public Class C07_解析用データ計算
 
         'SELECT
         SQL = SQL & " SELECT " & _
-              Prod_No & ",'" & Replace(w_区分日本語, "'", "''") & "','" & Replace(w_区分英語, "'", "''") & "','" & Replace(w_内訳項目日本語, "'", "''") & "','" & Replace(w_内訳項目英語, "'", "''") & "'," & Publication.Null_Check(rs.Fields(4)) & ",''," & Publication.Null_Check(rs.Fields(2)) & ",'" & Replace(Publication.Null_Check(rs.Fields(3)), "'", "''") & "'," & T730_Seq_NO
+              Prod_No & ",'" & Replace(w_区分日本語, "'", "''") & "','" & Replace(w_区分英語, "'", "''") & "','" & Replace(w_内訳項目日本語, "'", "''") & "','" & Replace(w_内訳項目英語, "'", "''") & "'," & Publication.Null_Check(rs.Fields(4)) & ",''," & Publication.Null_Check(rs.Fields(2)) & ",'" & Replace(Publication.Null_Check(rs.Fields(3)), "'", "''") & "'," & seq_no
 
         EcoMDB.Conect.Execute(SQL)
 
@@ -184,10 +184,9 @@ Partial Public Class C07_解析用データ計算
       End If
 
       rs.MoveNext()
-      ' T730_Seq_NO rises on every row, skipped or not, so inserted rows carry numbers with gaps
-      ' of five. These rows use that counter, not seq_no, so their order among the other rows
-      ' depends on where T730_Seq_NO stands.
-      T730_Seq_NO = T730_Seq_NO + 1
+      ' seq_no rises on every row, skipped or not, so inserted rows carry numbers with gaps
+      ' of five.
+      seq_no = seq_no + 1
 
     Loop
     rs.Close()

@@ -214,13 +214,13 @@ Class C06_Table計算
     End Function
 
     ''' <summary>
-    ''' The result is a Short, so the table must hold no more than 32767 rows.
+    ''' The result is an Integer, the row count of the whole table.
     ''' </summary>
-    Public Function Table_Cnt(ByRef Tbname As String) As Short
+    Public Function Table_Cnt(ByRef Tbname As String) As Integer
 
         Dim Table_Rec As ADODB.Recordset
         Dim SQL As String
-        Dim Cnt As Short = 0
+        Dim Cnt As Integer = 0
         SQL = "SELECT COUNT(*) FROM " & Tbname
         Table_Rec = New ADODB.Recordset
         Call Table_Rec.Open(SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdText)
@@ -230,11 +230,11 @@ Class C06_Table計算
         Table_Cnt = Cnt
     End Function
 
-    Public Function Table_Cnt_Effect(ByRef Tbname As String, ByRef EffectType As String) As Short
+    Public Function Table_Cnt_Effect(ByRef Tbname As String, ByRef EffectType As String) As Integer
 
         Dim Table_Rec As ADODB.Recordset
         Dim SQL As String
-        Dim Cnt As Short = 0
+        Dim Cnt As Integer = 0
         SQL = "SELECT COUNT(*) FROM " & Tbname & " WHERE 影響種別='" & Replace(EffectType, "'", "''") & "'"
         Table_Rec = New ADODB.Recordset
         Call Table_Rec.Open(SQL, EcoMDB.Conect, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CommandTypeEnum.adCmdText)

@@ -560,7 +560,7 @@ Public Class C03_内訳データ入力共通
         SQL = SQL & " FROM TT_製品概要,TT_部組管理"
         SQL = SQL & " WHERE TT_製品概要.製品分類NO=" & Pr_Gai_No
         SQL = SQL & " AND TT_製品概要.製品分類No=TT_部組管理.製品分類No"
-        SQL = SQL & " ORDER BY TT_製品概要.製品分類NO"
+        SQL = SQL & " ORDER BY TT_部組管理.部組NO"
 
         '実行
         Rss = New ADODB.Recordset

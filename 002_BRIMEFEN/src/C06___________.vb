@@ -172,22 +172,22 @@ Public Class C06_計算マスタデータ管理
             If IsNothing(原単位_Key(Key)) = False Then
                 原単位_RST.Move(原単位_Key(Key) - 1, BookmarkEnum.adBookmarkFirst)
                 ReDim w_Name(1)
-                w_Name(0) = 原単位_RST.Fields("原単位名称日本語").Value
-                w_Name(1) = 原単位_RST.Fields("原単位名称英語").Value
+                w_Name(0) = Null_Check(原単位_RST.Fields("原単位名称日本語"))
+                w_Name(1) = Null_Check(原単位_RST.Fields("原単位名称英語"))
             End If
         ElseIf 区分 = 1 Then
             If IsNothing(特性化_Key(Key)) = False Then
                 特性化_RST.Move(特性化_Key(Key) - 1, BookmarkEnum.adBookmarkFirst)
                 ReDim w_Name(1)
-                w_Name(0) = 特性化_RST.Fields("特性化係数名称日本語").Value
-                w_Name(1) = 特性化_RST.Fields("特性化係数名称英語").Value
+                w_Name(0) = Null_Check(特性化_RST.Fields("特性化係数名称日本語"))
+                w_Name(1) = Null_Check(特性化_RST.Fields("特性化係数名称英語"))
             End If
         ElseIf 区分 = 2 Then
             If IsNothing(インベ_Key(Key)) = False Then
                 インベ_RST.Move(インベ_Key(Key) - 1, BookmarkEnum.adBookmarkFirst)
                 ReDim w_Name(1)
-                w_Name(0) = インベ_RST.Fields("インベントリ名称日本語").Value
-                w_Name(1) = インベ_RST.Fields("インベントリ名称英語").Value
+                w_Name(0) = Null_Check(インベ_RST.Fields("インベントリ名称日本語"))
+                w_Name(1) = Null_Check(インベ_RST.Fields("インベントリ名称英語"))
             End If
         End If
         Return w_Name

@@ -270,9 +270,9 @@ Class C07_Table計算
         ' Both history tables are emptied first, so the count taken later covers only this run. If
         ' the second delete fails, T900 has already been emptied.
         Ret = Table_Data_Delete("T900_更新履歴管理表情報")
-        If Ret = False Then Exit Sub
+        If Ret = False Then Throw New ApplicationException("T900_更新履歴管理表情報 のデータを削除できませんでした。")
         Ret = Table_Data_Delete("T910_更新履歴管理表データ")
-        If Ret = False Then Exit Sub
+        If Ret = False Then Throw New ApplicationException("T910_更新履歴管理表データ のデータを削除できませんでした。")
 
         '製品用シートはすべて出力
         S_No = 1

@@ -181,7 +181,7 @@ Friend Class C07_解析用データ計算_Table0
             End If
             ' When the item has several distinct units, only the first one returned is kept.
             If Not rs3.EOF Then
-                ctc = rs3.Fields.Item(0).Value
+                If Not IsDBNull(rs3.Fields.Item(0).Value) Then ctc = rs3.Fields.Item(0).Value
             End If
             rs3.Close()
             ' With no matching unit, "kg" is written.

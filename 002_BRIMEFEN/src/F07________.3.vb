@@ -193,8 +193,8 @@ Partial Public Class F07_解析データ表示
         '負荷項目名コンボボックス生成
         F07_負荷項目名_Cmb.Items.Clear()
         F07_負荷項目名_Cmb.Items.AddRange(listItems)
-        ' Index 0 requires at least one item; an empty list throws here.
-        F07_負荷項目名_Cmb.SelectedIndex = 0
+        ' Index 0 requires at least one item; an empty list leaves no selection.
+        If listItems.Length > 0 Then F07_負荷項目名_Cmb.SelectedIndex = 0
 
     End Sub
 

@@ -53,7 +53,7 @@ Module Eco_Main
             '-------------------------------------------------------------------------------------------
             If m.WaitOne(0, False) = False Then
                 EMsg.Eco_MsgBox_Cri("既にシステムが起動されています。")
-                Exit Do
+                Exit Sub
             End If
             ErtMsg = System_Start_Check()
             If ErtMsg.Length > 0 Then

@@ -60,6 +60,12 @@ Namespace ADODB
         adSearchForward = 1
     End Enum
 
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+        adEditAdd = 2
+    End Enum
+
     Public Class Connection
         Public Property Provider As String = ""
         Public Property ConnectionString As String = ""
@@ -183,6 +189,8 @@ Namespace ADODB
         Private IsOpen As Boolean
         Private IsNew As Boolean
         Private Changed As New List(Of Integer)
+        Private Before As Object()
+        Private AddFrom As Integer
 
         Public ReadOnly Property Fields As Fields
             Get
@@ -347,9 +355,29 @@ Namespace ADODB
             If Table Is Nothing Then Throw New InvalidOperationException("このレコードセットは更新できません。")
             Dim row(_fields.Count - 1) As Object
             For i = 0 To row.Length - 1 : row(i) = DBNull.Value : Next
+            AddFrom = Pos
             Rows.Add(row) : RowIds.Add(0)
             Pos = Rows.Count - 1
             IsNew = True
+        End Sub
+
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                If IsNew Then Return EditModeEnum.adEditAdd
+                Return If(Changed.Count > 0, EditModeEnum.adEditInProgress, EditModeEnum.adEditNone)
+            End Get
+        End Property
+
+        ' Drops the pending new row (back to the record current before AddNew), or puts the
+        ' edited row back as it was read.
+        Public Sub CancelUpdate()
+            If IsNew Then
+                Rows.RemoveAt(Pos) : RowIds.RemoveAt(Pos)
+                Pos = AddFrom : IsNew = False
+            ElseIf Changed.Count > 0 Then
+                Rows(Pos) = Before
+            End If
+            Changed.Clear()
         End Sub
 
         Public Sub Update(Optional Fields As Object = Nothing, Optional Values As Object = Nothing)
@@ -373,6 +401,7 @@ Namespace ADODB
         Friend Sub SetValue(i As Integer, v As Object)
             NeedRow()
             If Table Is Nothing Then Throw New InvalidOperationException("このレコードセットは更新できません。")
+            If Not IsNew AndAlso Changed.Count = 0 Then Before = CType(Rows(Pos).Clone(), Object())
             Rows(Pos)(i) = Jet.Typed(Jet.ToDb(v), _fields.List(i).Decl)
             If Not Changed.Contains(i) Then Changed.Add(i)
         End Sub

@@ -30,7 +30,7 @@ typedef struct {
     int wFunc;
     const char *pFrom;      /* a path list on Windows; see SHFileOperationA */
     const char *pTo;
-    int fFlags;
+    unsigned short fFlags;
     int fAnyOperationsAborted;
     int hNameMappings;
     const char *lpszProgressTitle;

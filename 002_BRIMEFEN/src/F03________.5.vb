@@ -68,7 +68,7 @@ Partial Public Class F03_ステージ_使用
                         ' Choosing (その他) leaves the hidden columns alone and does not mark the
                         ' data as changed.
                         If F06_Grid_list.Editor.Text <> "(その他)" Then
-                            If F06_Grid_list.Cols(eventArgs.Col).Index = -1 Then
+                            If ret <= 0 Then
                                 Exit Sub
                             End If
                             If eventArgs.Row = F06_Grid_list.Rows.Count - 1 Then

@@ -322,7 +322,7 @@ Partial Public Class F03_ステージ用_廃棄
                     ' mark the record changed.
                     If F07_Grid_list.Editor.Text = "(その他)" Then
                     Else
-                        If F07_Grid_list.Cols(eventArgs.Col).Index = -1 Then Exit Sub
+                        If dataIndex <= 0 Then Exit Sub
                         '最終行の場合、グリッドに行を追加する
                         If eventArgs.Row = F07_Grid_list.Rows.Count - 1 Then
                             F07_Grid_list.AddItem("", eventArgs.Row)

@@ -659,10 +659,11 @@ Partial Public Class F03_ステージ_使用
     '-------------------------------------------------------------------------------
     Private Sub F03_Combo_影響_使用_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Combo_影響種別.SelectedIndexChanged
 
-        ' A keyboard change is compared with the index stored at the last mouse-down.
+        ' A keyboard change is compared with the index stored at the last mouse-down or change.
         If F03_Combo_影響種別.SelectedIndex = F03_Combo_影響_old_SelectedIndex Then
             Exit Sub
         End If
+        F03_Combo_影響_old_SelectedIndex = F03_Combo_影響種別.SelectedIndex
 
         Call F06_Kousin_Flg_Set(True)
         F03_Button_UpDate_使用.Enabled = True

@@ -559,12 +559,12 @@ Partial Public Class F03_ステージ用_リサイクル
 
     'UPGRADE_WARNING: イベント F03_Combo_影響.SelectedIndexChanged にはハンドルが必要です。 をクリックしてください。
     Private Sub F03_Combo_影響_リサイクル_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Combo_影響種別.SelectedIndexChanged
-        ' The index is compared with the one saved on MouseDown. A change made without a mouse
-        ' press is compared with an older saved value.
+        ' The index is compared with the one saved on MouseDown or at the last change.
         If F03_Combo_影響種別.SelectedIndex <> F03_Combo_影響_old_SelectedIndex Then
             F08_Kousin_Flg_Set(True)
             F03_Button_UpDate_リサイクル.Enabled = True
         End If
+        F03_Combo_影響_old_SelectedIndex = F03_Combo_影響種別.SelectedIndex
     End Sub
 
     'UPGRADE_WARNING: イベント F03_Combo_影響.MouseDown にはハンドルが必要です。 をクリックしてください。

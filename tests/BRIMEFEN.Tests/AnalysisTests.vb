@@ -56,6 +56,21 @@ Public Class AnalysisTests
     End Sub
 
     <Fact>
+    Public Sub 台が空欄のサイト消耗品も物流表に量0で入る()
+        準備()
+        Try
+            製品入力()
+            ' The site sheet of 付属品 counted at the logistics stage, its consumables row without 台: the group sums to Null.
+            EcoMDB.Conect.Execute("UPDATE TT_サイト用シート SET 計上ステージNO = 3")
+            EcoMDB.Conect.Execute("UPDATE TT_サイト用シート_サイト消耗品 SET 台 = NULL")
+            計算("2")
+            Assert.Equal(0.0, CDbl(値("SELECT 量 FROM T730_製品ﾃﾞｰﾀｼｰﾄ_物流 WHERE 手段日本語 = 'ｴﾈﾙｷﾞ'")))
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J34_入力途中のシートがある部組は計算できない()
         準備()
         Try
@@ -123,6 +138,22 @@ Public Class AnalysisTests
             f.Dispose()
         Finally
             後始末()
+        End Try
+    End Sub
+
+    ' The graph lists read T021 as the calculation writes it; here it has inventory rows only, no 環境排出負荷 row.
+    <Fact>
+    Public Sub J37_インパクトの行がない項目表からも負荷項目を作る()
+        Dim t As String = Path.Combine(Path.GetTempPath(), "T021_インベントリのみ.TXT")
+        File.WriteAllText(t, String.Join(vbTab, New String() {"1", "0002-0001-0001-0001", "1", "0", "2", "1", "1", "大気圏排出", "無機物", "", _
+                                                             "二酸化炭素", "kg", "Air", "Inorganic", "", "CO2", "0"}) & vbCrLf, System.Text.Encoding.Default)
+        Try
+            Dim d As New C07_解析データ表示
+            d.F07_グラフコンボボックスデータ作成(t)
+            Assert.Equal("二酸化炭素(kg)", d.F07_インベントリアイテム取得()(0).Name)
+            Assert.Empty(d.F07_インパクトアイテム取得())
+        Finally
+            File.Delete(t)
         End Try
     End Sub
 

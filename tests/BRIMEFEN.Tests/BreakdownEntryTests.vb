@@ -381,6 +381,31 @@ Public Class BreakdownEntryTests
     End Sub
 
     <Fact>
+    Public Sub 項目選択の戻しは同じ製品の他のシートが使う項目のインベントリを残す()
+        Dim f As F03_内訳データ入力 = Nothing
+        Try
+            f = 起動()
+            EcoMDB.Conect.Execute("INSERT INTO TM_特性化係数選択 (特性化係数キー, コード1, コード2, コード3, シーケンスNO, 特性化係数名称日本語, 特性化係数名称英語, 縦軸キー, 値, 選択区分) VALUES ('0001-0001-0001-00005', 1, 1, 1, 5, '亜酸化窒素', 'N2O', '0002-0001-0001', 298, 0)")
+            部組とシート(f, "製品用", "S1")
+            ' Another sheet (number 99) of the same product holds 亜酸化窒素.
+            EcoMDB.Conect.Execute("INSERT INTO TT_製品用シート_製品DS項目 (製品分類NO, 製品用シート名称NO, シーケンスNO, 区分, 製品DS項目キー) VALUES (1, 99, 1, 1, '0002-0001-0001-5')")
+            Dim pg As F03_製品用 = 製品用(f)
+            ' 亜酸化窒素 to S1 (>) and back (<): its inventory row stays for the other sheet.
+            操作.Enqueue(Sub(d)
+                           Dim s As F09_製品用項目選択 = CType(d, F09_製品用項目選択)
+                           s.F09_Combo_Category.SelectedItem = "特性化係数"
+                           s.F09_List_001.SelectedItem = "亜酸化窒素" : s.F09_Button_001.PerformClick()
+                           s.F09_List_002.SelectedIndex = 0 : s.F09_Button_003.PerformClick() : s.F09_Button_013.PerformClick()
+                       End Sub)
+            pg.F03_Button_MenuSel_製品.PerformClick()
+            Assert.Equal(1, 件数("TM_インベントリ WHERE インベントリキー = '0002-0001-0001-5'"))
+        Finally
+            閉じる(f)
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J16_製造サイト用シートの入力は更新で保存され開き直すと戻る()
         Dim f As F03_内訳データ入力 = Nothing
         Try

@@ -149,6 +149,44 @@ Public Class LabelTests
     End Sub
 
     <Fact>
+    Public Sub 値はインベントリキーの順でなくコードの順の項目に入る()
+        準備()
+        Try
+            Dim p As 製品概要画面情報 = 製品入力()
+            ' One more inventory item, last by its codes but first by its key.
+            EcoMDB.Conect.Execute("INSERT INTO TM_インベントリ (インベントリキー, コード1, コード2, コード3, シーケンスNO, 区分, インベントリ名称日本語) VALUES ('0000-0009-0009-0009', 9, 9, 9, 9, 0, '試験')")
+            EcoMDB.Conect.Execute("INSERT INTO TM_インベントリ名称1 (コード1, 名称日本語) VALUES (9, '試験')")
+            EcoMDB.Conect.Execute("INSERT INTO TM_インベントリ名称2 (コード1, コード2, 名称日本語) VALUES (9, 9, '試験')")
+            EcoMDB.Conect.Execute("INSERT INTO TM_インベントリ名称3 (インベントリキー, コード1, コード2, コード3, 名称日本語) VALUES ('0000-0009-0009', 9, 9, 9, '試験')")
+            Dim f As New F06_ラベル作成用データ表示(p)
+            f.Show()
+            Application.DoEvents()
+            計算(f.F06_計算_Button)
+            ' As in J26, and 物流: 2 kWh × 0.4, 使用: 100 kWh × 0.4.
+            Assert.Equal(3.6, LCI("T531_LCI_値1", CO2), 6)
+            Assert.Equal(2.0, LCI("T532_LCI_値2", CO2), 6)
+            Assert.Equal(0.8, LCI("T533_LCI_値3", CO2), 6)
+            Assert.Equal(40.0, LCI("T534_LCI_値4", CO2), 6)
+            Assert.Equal(-0.5, LCI("T535_LCI_値5", CO2), 6)
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub 原単位の単位が空ならT021はkgで作る()
+        準備()
+        Try
+            Dim f As F06_ラベル作成用データ表示 = 画面("UPDATE TM_原単位 SET 単位 = NULL")
+            計算(f.F06_計算_Button)
+            Assert.Equal("計算処理が終了しました。", Messages(Messages.Count - 1))
+            Assert.Equal("kg", 値("SELECT 単位 FROM T021_インベントリ項目 WHERE インベントリキー = '" & CO2 & "'"))
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub 入力途中のシートがある製品は計算させない()
         準備()
         Try

@@ -92,6 +92,23 @@ Public Class MaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub 同じ秒のバックアップ先は番号を上げた隣のフォルダになる()
+        起動()
+        Try
+            ' bak_..._1 already there for this second and the next, as after a backup started a moment ago.
+            For Each t As Date In {Now, Now.AddSeconds(1)}
+                Directory.CreateDirectory(Path.Combine(Root, "bk", "bak_" & t.ToString("yyyyMMdd HHmmss", Globalization.DateTimeFormatInfo.InvariantInfo) & "_1"))
+            Next
+            Dim b As New C16_データ保守_バックアップ With {.BackUp_Directryname = Path.Combine(Root, "bk") & "\"}
+            Answers.Enqueue(DialogResult.OK)
+            Assert.True(b.データ保守_BackUpファイルチェック(b.BackUp_Directryname))
+            Assert.Matches("bk\\bak_\d{8} \d{6}_2$", b.BackUp_Directryname)
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub リストアはバックアップ時のデータに戻しお試し版は今のまま()
         起動()
         Try
@@ -191,6 +208,17 @@ Public Class MaintenanceTests
             Assert.Equal(4, Messages.Where(Function(m) m = "１件のインポート処理に成功しました。").Count())
         Finally
             f.Dispose()
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub インポートの行分けは行末の引用符付き項目も引用符を外す()
+        起動()
+        Try
+            Dim 行 As String = """P1"",""'12"""
+            Assert.Equal(New String() {"P1", "'12"}, CType(New C16_データ保守_インポート_チェック2().G_Str_Split(行, ","), String()))
+        Finally
             後始末()
         End Try
     End Sub

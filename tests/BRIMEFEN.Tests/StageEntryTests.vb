@@ -103,6 +103,47 @@ Public Class StageEntryTests
     End Sub
 
     <Fact>
+    Public Sub J17_J20_影響種別をキーで戻しても変更として書かれる()
+        準備()
+        Try
+            製品入力()
+            For n As Integer = 0 To 3
+                Dim f As F03_内訳データ入力 = 開く(n)
+                Dim 影響 As ComboBox = ページ(f).F03_Combo_影響種別
+                ページ(f).F03_Text_実施者.Text = "試験"
+                ' Changed without a mouse press (keys): 直接 to 間接, saved, then back to 直接.
+                影響.SelectedIndex = 1
+                ボタン(f, "UpDate").PerformClick()
+                Assert.Equal("間接", 値("SELECT 影響種別 FROM TT_" & 頁(n) & "シート"))
+                影響.SelectedIndex = 0
+                Assert.True(CallByName(ページ(f), "F0" & (n + 5) & "_Kousin_Flg_Get", CallType.Method))
+                ボタン(f, "UpDate").PerformClick()
+                Assert.Equal("直接", 値("SELECT 影響種別 FROM TT_" & 頁(n) & "シート"))
+                f.Dispose()
+            Next
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J17_閉じるを取り消した内訳画面は頁を残す()
+        準備()
+        Try
+            製品入力()
+            Dim f As F03_内訳データ入力 = 開く(0)
+            ' A close not made through the page's back button (the title bar's close, Alt+F4) is cancelled.
+            f.Close()
+            Assert.True(f.Visible)
+            Assert.NotNull(ページ(f))
+            Assert.False(DirectCast(ページ(f), Control).IsDisposed)
+            f.Dispose()
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J17_物流の条件行はステージ物流条件の五行で負荷を計算して書く()
         準備()
         Try
@@ -159,6 +200,27 @@ Public Class StageEntryTests
             f.f14_名称単位選択入力("ステージ用", g)
             Assert.Equal("メタン|2|0002-0001-0001-2|メタン", g.GetData(2, 5) & "|" & g.GetData(2, 8) & "|" & g.GetData(2, 9) & "|" & 値("SELECT インベントリ名称日本語 FROM TM_インベントリ WHERE インベントリキー = '0002-0001-0001-2' AND 区分 = 2"))
             f.Dispose()
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub 名称欄に一覧にない名称を打つと落ちずにそのまま入る()
+        準備()
+        Try
+            製品入力()
+            For n As Integer = 1 To 3
+                Dim f As F03_内訳データ入力 = 開く(n)
+                Dim g As C1.Win.C1FlexGrid.C1FlexGrid = 表(f)
+                Dim 内部 = Function(名 As String, a As Object()) GetType(C1.Win.C1FlexGrid.C1FlexGrid).GetMethod(名, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, a)
+                g.Select(2, 5)
+                Assert.True(CBool(内部("StartEditing", {2, 5, ChrW(0)})))
+                g.Editor.Text = "一覧にない名称"
+                Assert.True(CBool(内部("FinishEditing", {False})))
+                Assert.Equal("一覧にない名称", g.GetData(2, 5))
+                f.Dispose()
+            Next
         Finally
             後始末()
         End Try

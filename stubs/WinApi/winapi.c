@@ -37,7 +37,7 @@ typedef struct {
 } SHFILEOPSTRUCT;
 #pragma pack(pop)
 
-/* SHFILEINFO as フォルダー選択 (_______.vb) declares it: default layout, Ansi ByValTStr 260 and 80. */
+/* SHFILEINFO as フォルダー選択.vb declares it: default layout, Ansi ByValTStr 260 and 80. */
 typedef struct {
     intptr_t hIcon;
     int iIcon;

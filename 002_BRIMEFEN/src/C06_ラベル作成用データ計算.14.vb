@@ -349,8 +349,8 @@ Class C06_Table計算
 
     ''' <summary>
     ''' Rebuilds T900 and T910 from scratch and exports both as T900.TXT and T910.TXT. If either
-    ''' delete fails, it raises an error before inserting or exporting anything, so the old table contents and
-    ''' the old files are left as they were.
+    ''' delete fails, it raises an error before inserting or exporting anything, so the old table
+    ''' contents and the old files are left as they were.
     ''' </summary>
     Public Sub T9XX_Table_Add()
 

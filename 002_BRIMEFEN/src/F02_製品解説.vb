@@ -296,9 +296,9 @@ Public Class F02_製品解説
     End Sub
     ''' <summary>
     ''' Checks the texts currently on screen, in box order, and stops at the first failure; the
-    ''' other language's cached texts are then checked, with no focus move. For the read-only boxes, focus goes to the
-    ''' item's option button. For the two editable boxes, focus goes to the box itself. Returns True
-    ''' only when every box passes.
+    ''' other language's cached texts are then checked, with no focus move. For the read-only
+    ''' boxes, focus goes to the item's option button. For the two editable boxes, focus goes to
+    ''' the box itself. Returns True only when every box passes.
     ''' </summary>
     Private Function F12_Err_Check_Func() As Boolean
         F12_Err_Check_Func = False

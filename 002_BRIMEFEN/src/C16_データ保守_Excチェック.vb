@@ -55,6 +55,8 @@ Public Class C16_データ保守_Excチェック
 
         If strRow < 3 Then
           If strRow = 1 Then
+            ' Each sub-assembly folder sits in the product folder, as the export writes it.
+            ExcelPath = 部組_BKPath & "\"
             部組_選択(ExcelPath, 部組_list(部組_Cnt).Name, 製品_No, 製品分類, str内容(0))
           ElseIf str内容(1) = 部組_list(部組_Cnt).Name Then
             部組_選択(ExcelPath, 部組_list(部組_Cnt).Name, 製品_No, 製品分類, str内容(0))
@@ -65,7 +67,7 @@ Public Class C16_データ保守_Excチェック
         End If
 
         If strRow < 4 Then
-          If strRow = 3 Then
+          If strRow = 3 AndAlso str内容(1) = 部組_list(部組_Cnt).Name Then
             Sys_Kubun = str内容(2)
             If Sys_Kubun = "製品用" Then
               カテゴリ_選択("製品用", 部組_list(部組_Cnt).Value, 部組_list(部組_Cnt).Name, ExcelPath, 製品_No, str内容(0))
@@ -314,7 +316,7 @@ Public Class C16_データ保守_Excチェック
         採番_Combo = データ検索.シート名称_各カテゴリシート検索(部組_list_No, "リサイクルシート名称", "リサイクルシート名称NO", "TT_リサイクルシート")
         If 採番_Combo Is Nothing Then Exit Sub
         For リサイクル_Cnt = 0 To 採番_Combo.Length - 1
-          For lngCnt = 0 To 2
+          For lngCnt = 0 To 1
             If 採番_Combo(リサイクル_Cnt).Name = シート名称 Or シート名称 = "" Then
               Select Case lngCnt
                 Case 0

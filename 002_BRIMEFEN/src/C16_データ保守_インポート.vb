@@ -266,10 +266,10 @@ Public Class C16_データ保守_インポート
                 End If
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 ' On a one-segment entry the run ends after this item. Templates and user files
-                ' are copied only for a root-level destination, and they use the first record's
-                ' new name.
+                ' are copied only for a root-level destination whose rename was not declined, and
+                ' they use the first record's new name.
                 If Import_Data_Check.Length = 1 Then
-                    If Import先_Path = "JEMAIデ－タ" Then
+                    If Import先_Path = "JEMAIデ－タ" AndAlso Start_Name_A(0).Flg Then
                         ' Pattern_File_Copy deletes and recreates the folder that UserFolderImport
                         ' copies into, so it has to run first. Swapping the two calls would wipe
                         ' the copied user result files.

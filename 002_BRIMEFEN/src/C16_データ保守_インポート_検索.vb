@@ -209,6 +209,11 @@ Public Class C16_データ保守_インポート_検索
                 Dim dt_inv As New C16_インポート_インベントリ
                 '①インベントリキーの有無検索
                 If csvdata(i, 9) = 1 Then
+                    ' Find searches forward from the current row, so each lookup rewinds first.
+                    ' MoveFirst is skipped on an empty recordset, where BOF and EOF are both true.
+                    If Not (rtn.BOF And rtn.EOF) Then
+                        rtn.MoveFirst()
+                    End If
                     rtn.Find("インベントリ名称日本語 = '" & Publication._Q(csvdata(i, 2)) & "'", , 1)
                     If Not rtn.EOF Then
                         '①キーが存在する場合
@@ -541,24 +546,24 @@ Public Class C16_データ保守_インポート_検索
                     '最初の文字がダブルクォートで始まる場合
                     If Mid(rec, pointer, 1) = Chr(34) Then     'Chr(34) = ダブルクォート
                         ' A quoted item ends only at a quote that is directly followed by the
-                        ' delimiter, so delimiters inside the quotes are kept. Any other quote
-                        ' makes the scan step over the next character. A doubled quote is
-                        ' therefore skipped but not collapsed: "a""b",c gives a""b. Quoted items
-                        ' are not trimmed.
+                        ' delimiter or that ends the line, so delimiters inside the quotes are kept.
+                        ' Any other quote makes the scan step over the next character. A doubled
+                        ' quote is therefore skipped but not collapsed: "a""b",c gives a""b. Quoted
+                        ' items are not trimmed.
                         pointer = pointer + 1
                         StrTop = pointer
                         CKptr = pointer
                         For pointer = CKptr To arec_len
                             If Mid(rec, pointer, 1) = Chr(34) Then
-                                If Mid(rec, pointer + 1, 1) = Delimiter Then
+                                If Mid(rec, pointer + 1, 1) = Delimiter OrElse pointer = arec_len Then
                                     Exit For
                                 Else
                                     pointer = pointer + 1
                                 End If
                             End If
                         Next
-                        ' If no closing quote comes before a delimiter, everything after the
-                        ' opening quote up to the end of the line is returned.
+                        ' If no closing quote is found, everything after the opening quote up to
+                        ' the end of the line is returned.
                         If pointer > arec_len Then
                             GetStrItem = Mid(rec, StrTop)
                         Else
@@ -659,7 +664,9 @@ Public Class C16_データ保守_インポート_検索
                         M_SQLStr &= " WHERE インベントリキー Like '" & Tokusei_Key & "*'"
                         Work_R = New ADODB.Recordset
                         Work_R.Open(M_SQLStr, EcoMDB.Conect, 1, 3, 1)
-                        If Work_R.RecordCount Then
+                        ' Max over no rows comes back as one row holding NULL, and then the first
+                        ' row under 縦軸キー gets シーケンスNO 1.
+                        If Not IsDBNull(Work_R.Fields.Item(0).Value) Then
                             ' The new row's シーケンスNO is one past the highest among inventory keys
                             ' that start with 縦軸キー.
                             Unit_Sequence = Work_R.Fields.Item(0).Value + 1

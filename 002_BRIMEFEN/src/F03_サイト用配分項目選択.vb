@@ -180,9 +180,8 @@ Public Class F03_サイト用配分項目選択
     '*  処理概要　　：OKボタン押下後処理                              *
     '********************************************************************************
     Private Sub F03_Button_OK_サイト用_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles F03_Button_OK_サイト用.Click
-        ' Callers read ResultStatus after the dialog closes. It is set before the checks, and Load
-        ' leaves it empty for Cancel and Close.
-        ResultStatus = "OK"
+        ' Callers read ResultStatus after the dialog closes. It is set only once the checks pass,
+        ' and Load leaves it empty for Cancel and Close.
         '新規入力
         If F03_Option_New_サイト用.Checked = True Then
             If C03サイト用分配項目.F13_OK_New_Main(Me) = False Then
@@ -208,7 +207,7 @@ Public Class F03_サイト用配分項目選択
             End If
         End If
 
-
+        ResultStatus = "OK"
         Me.Close()
 
     End Sub

@@ -80,13 +80,12 @@ Partial Public Class F09_製品用項目選択
 				' its records are then kept.
 				Dele_Flg = False
 				
-				' This counts only rows whose class number and sheet number both differ from the
-				' current ones. Quotes in the key are doubled so that the key stays one SQL
-				' literal.
+				' This counts the rows of every sheet but the current one, of this product too.
+				' Quotes in the key are doubled so that the key stays one SQL literal.
 				record1.Open("SELECT Count(*) From TT_製品用シート_製品DS項目 " _
 							& "WHERE 製品DS項目キー = '" & Replace(項目キー2, "'", "''") & "'" _
-							& " And 製品分類NO <> " & CShort(Product_Data.Gai_No) _
-							& " And 製品用シート名称NO <> " & CF03_製品用.F03_Combo_Sheet_no.Items.Item(CF03_製品用.F03_Combo_シート名称.SelectedIndex), EcoMDB.Conect, 1, 3)
+							& " And NOT (製品分類NO = " & CShort(Product_Data.Gai_No) _
+							& " And 製品用シート名称NO = " & CF03_製品用.F03_Combo_Sheet_no.Items.Item(CF03_製品用.F03_Combo_シート名称.SelectedIndex) & ")", EcoMDB.Conect, 1, 3)
 				If record1.Fields(0).Value > 0 Then
 					Dele_Flg = True
 				End If

@@ -387,18 +387,21 @@ Public Class BreakdownEntryTests
             f = 起動()
             EcoMDB.Conect.Execute("INSERT INTO TM_特性化係数選択 (特性化係数キー, コード1, コード2, コード3, シーケンスNO, 特性化係数名称日本語, 特性化係数名称英語, 縦軸キー, 値, 選択区分) VALUES ('0001-0001-0001-00005', 1, 1, 1, 5, '亜酸化窒素', 'N2O', '0002-0001-0001', 298, 0)")
             部組とシート(f, "製品用", "S1")
-            ' Another sheet (number 99) of the same product holds 亜酸化窒素.
+            ' Another sheet (number 99) of the same product holds 亜酸化窒素 and メタン.
             EcoMDB.Conect.Execute("INSERT INTO TT_製品用シート_製品DS項目 (製品分類NO, 製品用シート名称NO, シーケンスNO, 区分, 製品DS項目キー) VALUES (1, 99, 1, 1, '0002-0001-0001-5')")
+            EcoMDB.Conect.Execute("INSERT INTO TT_製品用シート_製品DS項目 (製品分類NO, 製品用シート名称NO, シーケンスNO, 区分, 製品DS項目キー) VALUES (1, 99, 2, 1, '0002-0001-0001-2')")
             Dim pg As F03_製品用 = 製品用(f)
-            ' 亜酸化窒素 to S1 (>) and back (<): its inventory row stays for the other sheet.
+            ' 亜酸化窒素 to S1 (>) and back (<), then メタン to S1 and all back (<<): their inventory rows stay for the other sheet.
             操作.Enqueue(Sub(d)
                            Dim s As F09_製品用項目選択 = CType(d, F09_製品用項目選択)
                            s.F09_Combo_Category.SelectedItem = "特性化係数"
                            s.F09_List_001.SelectedItem = "亜酸化窒素" : s.F09_Button_001.PerformClick()
-                           s.F09_List_002.SelectedIndex = 0 : s.F09_Button_003.PerformClick() : s.F09_Button_013.PerformClick()
+                           s.F09_List_002.SelectedIndex = 0 : s.F09_Button_003.PerformClick()
+                           s.F09_List_001.SelectedItem = "メタン" : s.F09_Button_001.PerformClick()
+                           Answers.Enqueue(DialogResult.OK) : s.F09_Button_004.PerformClick() : s.F09_Button_013.PerformClick()
                        End Sub)
             pg.F03_Button_MenuSel_製品.PerformClick()
-            Assert.Equal(1, 件数("TM_インベントリ WHERE インベントリキー = '0002-0001-0001-5'"))
+            Assert.Equal(2, 件数("TM_インベントリ WHERE インベントリキー IN ('0002-0001-0001-5', '0002-0001-0001-2')"))
         Finally
             閉じる(f)
             後始末()
@@ -418,6 +421,14 @@ Public Class BreakdownEntryTests
             pg.F04_Grid_製品一覧.Rows.Fixed = 4
             Assert.True(入力(pg.F04_Grid_製品一覧, 5, 1, "ProdA"))
             ' The allocation item is chosen in F03_サイト用配分項目選択 (消費エネルギー, the first).
+            ' First 新規 with no name: OK refuses it, and キャンセル after that writes nothing.
+            操作.Enqueue(Sub(d)
+                           Dim s As F03_サイト用配分項目選択 = CType(d, F03_サイト用配分項目選択)
+                           s.F03_Option_New_サイト用.Checked = True : s.F03_Button_OK_サイト用.PerformClick() : s.F03_Button_Cancel_サイト用.PerformClick()
+                       End Sub)
+            Dim 行数 As Integer = pg.F04_Grid_配分一覧.Rows.Count
+            入力(pg.F04_Grid_配分一覧, 0, 2, "")
+            Assert.Equal("名称が入力されていません。|" & 行数, 最後() & "|" & pg.F04_Grid_配分一覧.Rows.Count)
             操作.Enqueue(Sub(d)
                            Dim s As F03_サイト用配分項目選択 = CType(d, F03_サイト用配分項目選択)
                            s.F03_List_Entry_サイト用.SelectedIndex = 0 : s.F03_Button_OK_サイト用.PerformClick()

@@ -171,15 +171,62 @@ Public Class MaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub 再度のエクスポートは選んだ部組とカテゴリのファイルを一度ずつ数える()
+        起動()
+        Try
+            製品作成("P1")
+            Call New C03_内訳データ入力_部組操作().新規部組追加("P1", "Sub")
+            Dim p As New 製品概要画面情報
+            p.F08_ShtCrt_New(p.Get_製品分類No("P1"), p.Get_部組番号("P1\Sub"), "TT_物流シート", "物流", "L2", "3", "直接")
+            p.F08_ShtCrt_New(p.Get_製品分類No("P1"), p.Get_部組番号("P1\Sub"), "TT_リサイクルシート", "リサイクル", "R1", "5", "直接")
+            Dim 数 = Function(項目 As String) New C16_データ保守_Excチェック().エクスポート_項目別処理(New ArrayList({項目}), エクスポート(項目))
+            ' The product folder, TT_製品概要, and two CSVs for each of L1 (in Main), L2 and R1 (in Sub).
+            Assert.Equal(8, 数("P1"))
+            Assert.Equal(2, 数("P1\Sub\ステージ-物流"))
+            Assert.Equal(2, 数("P1\Sub\ステージ-リサイクル"))
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub インポートの名称検索は前の行によらず登録済みの項目を見つけ新しい縦軸は1から数える()
+        起動()
+        Try
+            EcoMDB.Conect.Execute("INSERT INTO TM_インベントリ (インベントリキー, コード1, コード2, コード3, シーケンスNO, 区分, インベントリ名称日本語) VALUES ('0003-0001-0001-0001', 3, 1, 1, 1, 1, '鉄')")
+            ' Rows 4 and 5 of an inventory CSV: a name not stored yet, then 鉄.
+            Dim csv(5, 9) As Object
+            For r = 4 To 5
+                For c = 0 To 9 : csv(r, c) = "" : Next
+                csv(r, 4) = 3 : csv(r, 5) = 1 : csv(r, 6) = 1 : csv(r, 9) = 1
+            Next
+            csv(4, 1) = "K1" : csv(4, 2) = "新素材" : csv(5, 1) = "K2" : csv(5, 2) = "鉄"
+            Dim h As Hashtable = New C16_データ保守_インポート_検索().TM_インベントリ_H作成(New Hashtable, csv, 5)
+            Assert.Equal("0003-0001-0001-0002|0003-0001-0001-0001", h("K1").Key & "|" & h("K2").Key)
+            ' A factor whose 縦軸キー has no inventory rows yet becomes its first, with シーケンスNO 1.
+            EcoMDB.Conect.Execute("INSERT INTO TM_特性化係数選択 (特性化係数キー, コード1, コード2, コード3, シーケンスNO, 特性化係数名称日本語, 特性化係数名称英語, 縦軸キー, 値, 選択区分) VALUES ('0001-0001-0001-00005', 1, 1, 1, 5, '亜酸化窒素', 'N2O', '0002-0001-0001', 298, 0)")
+            Dim 区分 As String = "", 鍵 As String = ""
+            Assert.True(New C16_データ保守_インポート_検索().F01_DS_Check("亜酸化窒素", 区分, 鍵))
+            Assert.Equal("2|0002-0001-0001-5", 区分 & "|" & 鍵)
+            Assert.Equal(1, CInt(値("SELECT シーケンスNO FROM TM_インベントリ WHERE インベントリキー = '0002-0001-0001-5'")))
+        Finally
+            後始末()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub インポートは名前が重なれば新しい名前を聞き断れば何も足さない()
         起動()
         Dim f As New F16_データ保守
         Try
             製品作成("P1")
             Dim 元 As String = エクスポート("P1") & _HZ("P1") & "製品\"
-            Dim imp As New C16_データ保守_インポート With {.Import_Directryname = 元}
+            ' A file the user saved after the export, which the declined import must leave.
+            File.WriteAllText(Path.Combine(User_Path("P1"), "後.txt"), "P1")
+            Dim imp As New C16_データ保守_インポート With {.Import_Directryname = 元, .Import先_Path = "JEMAIデ－タ"}
             Assert.False(imp.新Import設定(New ArrayList({"P1"}), f))
             Assert.Equal("P1", 製品一覧())
+            Assert.True(File.Exists(Path.Combine(User_Path("P1"), "後.txt")))
             入力.Enqueue("P1") : 入力.Enqueue("P1B")
             Assert.True(New C16_データ保守_インポート With {.Import_Directryname = 元}.新Import設定(New ArrayList({"P1"}), f), String.Join("|", Messages))
             Assert.Equal("P1,P1B", 製品一覧())
@@ -218,6 +265,7 @@ Public Class MaintenanceTests
         Try
             Dim 行 As String = """P1"",""'12"""
             Assert.Equal(New String() {"P1", "'12"}, CType(New C16_データ保守_インポート_チェック2().G_Str_Split(行, ","), String()))
+            Assert.Equal(New String() {"P1", "'12"}, CType(New C16_データ保守_インポート_検索().G_Str_Split(行, ","), String()))
         Finally
             後始末()
         End Try
